@@ -1,0 +1,11 @@
+using System.Windows;
+
+namespace Excel
+{
+    /// <summary>
+    /// Holds no members.
+    /// </summary>
+    public class ExcelStub
+    {
+    }
+}

@@ -1,0 +1,164 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class BalanceSheet
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.XtraUserControlDevexGrid1 = New BribeLor.XtraUserControlDevexGrid()
+        Me.GroupControl1 = New DevExpress.XtraEditors.GroupControl()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.dtpFrom = New DevExpress.XtraEditors.DateEdit()
+        Me.GroupControl2 = New DevExpress.XtraEditors.GroupControl()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.txtTotalLiabPlusEquity = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.txtTotalAssets = New System.Windows.Forms.TextBox()
+        CType(Me.GroupControl1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupControl1.SuspendLayout()
+        CType(Me.dtpFrom.Properties.VistaTimeProperties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.dtpFrom.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GroupControl2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupControl2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'XtraUserControlDevexGrid1
+        '
+        Me.XtraUserControlDevexGrid1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.XtraUserControlDevexGrid1.Location = New System.Drawing.Point(0, 58)
+        Me.XtraUserControlDevexGrid1.Name = "XtraUserControlDevexGrid1"
+        Me.XtraUserControlDevexGrid1.Size = New System.Drawing.Size(737, 442)
+        Me.XtraUserControlDevexGrid1.TabIndex = 125
+        '
+        'GroupControl1
+        '
+        Me.GroupControl1.Controls.Add(Me.Label1)
+        Me.GroupControl1.Controls.Add(Me.dtpFrom)
+        Me.GroupControl1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GroupControl1.Location = New System.Drawing.Point(0, 0)
+        Me.GroupControl1.Name = "GroupControl1"
+        Me.GroupControl1.Size = New System.Drawing.Size(737, 58)
+        Me.GroupControl1.TabIndex = 126
+        Me.GroupControl1.Text = "Criteria Pane"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(13, 32)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(36, 13)
+        Me.Label1.TabIndex = 126
+        Me.Label1.Text = "As of:"
+        '
+        'dtpFrom
+        '
+        Me.dtpFrom.EditValue = New Date(2015, 1, 6, 20, 45, 59, 0)
+        Me.dtpFrom.Location = New System.Drawing.Point(54, 29)
+        Me.dtpFrom.Name = "dtpFrom"
+        Me.dtpFrom.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.dtpFrom.Properties.DisplayFormat.FormatString = "dd-MMM-yyyy"
+        Me.dtpFrom.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Me.dtpFrom.Properties.EditFormat.FormatString = "dd-MMM-yyyy"
+        Me.dtpFrom.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Me.dtpFrom.Properties.VistaTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton()})
+        Me.dtpFrom.Size = New System.Drawing.Size(85, 20)
+        Me.dtpFrom.TabIndex = 125
+        '
+        'GroupControl2
+        '
+        Me.GroupControl2.AppearanceCaption.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold)
+        Me.GroupControl2.AppearanceCaption.Options.UseFont = True
+        Me.GroupControl2.Controls.Add(Me.Label3)
+        Me.GroupControl2.Controls.Add(Me.txtTotalLiabPlusEquity)
+        Me.GroupControl2.Controls.Add(Me.Label2)
+        Me.GroupControl2.Controls.Add(Me.txtTotalAssets)
+        Me.GroupControl2.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.GroupControl2.Location = New System.Drawing.Point(0, 471)
+        Me.GroupControl2.Name = "GroupControl2"
+        Me.GroupControl2.Size = New System.Drawing.Size(737, 29)
+        Me.GroupControl2.TabIndex = 129
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.Location = New System.Drawing.Point(272, 3)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(143, 13)
+        Me.Label3.TabIndex = 132
+        Me.Label3.Text = "Total Liabilities && Equity"
+        '
+        'txtTotalLiabPlusEquity
+        '
+        Me.txtTotalLiabPlusEquity.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtTotalLiabPlusEquity.Location = New System.Drawing.Point(421, 0)
+        Me.txtTotalLiabPlusEquity.Name = "txtTotalLiabPlusEquity"
+        Me.txtTotalLiabPlusEquity.ReadOnly = True
+        Me.txtTotalLiabPlusEquity.Size = New System.Drawing.Size(155, 20)
+        Me.txtTotalLiabPlusEquity.TabIndex = 131
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(11, 3)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(77, 13)
+        Me.Label2.TabIndex = 130
+        Me.Label2.Text = "Total Assets"
+        '
+        'txtTotalAssets
+        '
+        Me.txtTotalAssets.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtTotalAssets.Location = New System.Drawing.Point(89, 0)
+        Me.txtTotalAssets.Name = "txtTotalAssets"
+        Me.txtTotalAssets.ReadOnly = True
+        Me.txtTotalAssets.Size = New System.Drawing.Size(155, 20)
+        Me.txtTotalAssets.TabIndex = 24
+        '
+        'BalanceSheet
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(737, 500)
+        Me.Controls.Add(Me.GroupControl2)
+        Me.Controls.Add(Me.XtraUserControlDevexGrid1)
+        Me.Controls.Add(Me.GroupControl1)
+        Me.MaximizeBox = False
+        Me.Name = "BalanceSheet"
+        Me.Text = "Report"
+        CType(Me.GroupControl1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupControl1.ResumeLayout(False)
+        Me.GroupControl1.PerformLayout()
+        CType(Me.dtpFrom.Properties.VistaTimeProperties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dtpFrom.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GroupControl2, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupControl2.ResumeLayout(False)
+        Me.GroupControl2.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents XtraUserControlDevexGrid1 As BribeLor.XtraUserControlDevexGrid
+    Friend WithEvents GroupControl1 As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents dtpFrom As DevExpress.XtraEditors.DateEdit
+    Friend WithEvents GroupControl2 As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtTotalLiabPlusEquity As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtTotalAssets As System.Windows.Forms.TextBox
+End Class
