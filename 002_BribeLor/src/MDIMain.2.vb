@@ -23,19 +23,19 @@ Partial Public Class MDIMain
     ''' can be used by any code in the same assembly.
     ''' </summary>
     Private WithEvents siStatus As BarStaticItem
-    Private WithEvents iClose As BarButtonItem, iFind As BarButtonItem
+    Private WithEvents iClose As BarButtonItem
     ''' <summary>
     ''' This line mixes BarButtonGroup and BarButtonItem declarators. Each name takes the type of
     ''' its own As clause, so reordering or splitting the line must keep every name paired with its
     ''' type.
     ''' </summary>
-    Private WithEvents alignButtonGroup As BarButtonGroup, iBoldFontStyle As BarButtonItem, iItalicFontStyle As BarButtonItem, iUnderlinedFontStyle As BarButtonItem, fontStyleButtonGroup As BarButtonGroup, iLeftTextAlign As BarButtonItem, iCenterTextAlign As BarButtonItem, iRightTextAlign As BarButtonItem
-    Private WithEvents skinsRibbonPageGroup As RibbonPageGroup, rgbiSkins As RibbonGalleryBarItem
+    Private WithEvents alignButtonGroup As BarButtonGroup
+    Private WithEvents skinsRibbonPageGroup As RibbonPageGroup
 
     Private WithEvents iExit As BarButtonItem
-    Private WithEvents appMenu As ApplicationMenu, ribbonStatusBar As RibbonStatusBar
-    Private WithEvents ribbonImageCollection As ImageCollection, ribbonImageCollectionLarge As ImageCollection
-    Private WithEvents navbarImageList As ImageList, navbarImageListLarge As ImageList
+    Private WithEvents appMenu As ApplicationMenu
+    Private WithEvents ribbonImageCollection As ImageCollection
+    Private WithEvents navbarImageList As ImageList
     Private WithEvents fileRibbonPageGroup As RibbonPageGroup
     Private WithEvents exitRibbonPageGroup As RibbonPageGroup
 

@@ -44,4 +44,8 @@ Partial Class MDIMain
     Friend WithEvents BarButtonItem49 As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents RibbonPageGroup14 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
 
+    ' Placeholder until its issue writes it (README, "Not done yet").
+    Private Sub InitializeComponent()
+    End Sub
+
 End Class

@@ -1,4 +1,4 @@
-Imports JellyEntityFormSimple
+Imports BribeLor.JellyEntityFormSimple
 
 Partial Public Class NewSaleOrderPharma
     Inherits DevExpress.XtraEditors.XtraForm
@@ -564,5 +564,32 @@ Partial Public Class NewSaleOrderPharma
 
 #End Region
 
+
+    Function GetDueAmount()
+        If Me.txtSaleOrderID.Text <> String.Empty Then
+            Dim SQLDB As New DBConn
+            Try
+                SQLDB.Open()
+                SQLDB.AddParameter("@SaleID", CLng(Me.txtSaleOrderID.Text))
+                Return SQLDB.ExecuteScalar("Select TotalAmount - PaidAmount From SalesOrder Where SaleID=@SaleID")
+            Catch ex As Exception
+                MsgBox(ex.Message)
+            Finally
+                SQLDB.Close()
+            End Try
+        End If
+    End Function
+
+    Sub LoadDiscount()
+        Dim SQLDB As New DBConn
+        Try
+            SQLDB.Open()
+            txtDiscountPercentage.Text = SQLDB.ExecuteScalar("Select Value From Options Where Name='Discount' ")
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            SQLDB.Close()
+        End Try
+    End Sub
 
 End Class

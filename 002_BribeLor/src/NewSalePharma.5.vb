@@ -101,7 +101,7 @@ Partial Public Class NewSalePharma
             End If
 
             ' Bonus is checked against its own bonus stock, separately from the quantity check.
-            If CLng(objrow.Cells("Bonus").Value) > GetBonusForProduct(objrow.Cells("ProductCode").Value.ToString, Nothing) Then
+            If CLng(objrow.Cells("Bonus").Value) > GetBonusForProduct(objrow.Cells("ProductCode").Value.ToString) Then
                 ShowMessageToast(Me, "The selected bonus for [" & objrow.Cells("ProductName").Value.ToString & "] exceeds its available bonus stock.", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
                 Return False
             End If

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports DevExpress.XtraEditors.Controls
 Imports System.Data.SqlServerCe
-Imports JellyEntityFormSimple
+Imports BribeLor.JellyEntityFormSimple
 
 Public Class PDCToCDC
     Public PDCID As Long = -1

@@ -42,6 +42,13 @@ Public Class PaymentMethod
         AddHandler Me.Load, AddressOf PaymentMethod_Load
     End Sub
 
+    Private Sub PaymentMethod_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        topLocation = grpCheque.Location
+        notesOrigionalLocation = grpNotes.Location
+        notesBottomLocation = New Point(grpCheque.Left, grpCheque.Bottom + 6)
+        LoadData()
+    End Sub
+
     ''' <summary>
     ''' Reads only row 0 of the MethodDetail table, so the caller's DataSet must hold that table
     ''' with at least one row.

@@ -107,7 +107,7 @@ Public Class Recovery
         Dim DT As DataTable
         DT = ExecuteDataTable(query, Nothing)
 
-        SearchLookupEdit(lkpCustomers, DT, 8, 490, "Code", "Name", "Code,Name,Payment Account,Payment Terms", "100,130,130,130", "Code,Name,Payment Account,Payment Terms", "Name", "")
+        XtraSuiteFunctions.SearchLookupEdit(lkpCustomers, DT, 8, 490, "Code", "Name", "Code,Name,Payment Account,Payment Terms", "100,130,130,130", "Code,Name,Payment Account,Payment Terms", "Name", "")
     End Sub
     Public Sub PopulateBalance()
         If Not lkpCustomers.EditValue Is Nothing Then

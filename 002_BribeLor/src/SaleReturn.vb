@@ -664,7 +664,7 @@ Public Class SaleReturn
 
                 Dim dBonus As Double = dr.Cells(8).Value
                 ' The new bonus is the stored bonus plus this row's bonus, e.g. 5 + 2 = 7.
-                Dim dStockOnHandBonus As Double = GetBonusForProduct(CStr(dr.Cells(2).Value), Nothing)
+                Dim dStockOnHandBonus As Double = GetBonusForProduct(CStr(dr.Cells(2).Value))
                 Dim dNewStockOnHandBonus As Double = dStockOnHandBonus + dBonus
 
 

@@ -37,6 +37,13 @@ Public Class cmd
         '***
         GetCommand_ItemAttributesCurrentStock_UpdateAccounts = cmdTmp
     End Function
+    Public Shared Function GetCommand_ItemAttributesCurrentStock_UpdateAccounts(ByVal ProductCode As Long, ByVal Attributes As String, ByVal InventoryAccountCode As String) As SqlCommand
+        Dim cmdTmp As New SqlCommand("UPDATE [ItemAttributesCurrentStock] SET [InventoryAccountCode] = @InventoryAccountCode WHERE ProductCode = @ProductCode And Attributes = @Attributes")
+        cmdTmp.Parameters.AddWithValue("@InventoryAccountCode", InventoryAccountCode)
+        cmdTmp.Parameters.AddWithValue("@ProductCode", ProductCode)
+        cmdTmp.Parameters.AddWithValue("@Attributes", Attributes)
+        Return cmdTmp
+    End Function
     Public Shared Function GetCommand_ItemAttributesCurrentStock_UpdateDecrementStock(ByVal ProductCode As Long, ByVal Attributes As String, ByVal Stock As Double, ByVal Value As Decimal) As SqlCommand
         Dim cmdTmp As New SqlCommand
         '***

@@ -1,15 +1,5 @@
 Module mdlEnumerations
 
-    ''' <summary>
-    ''' Members without explicit values number from 0 in declaration order (Trial = 0, Final = 1,
-    ''' FinalWithRenewal = 2), so inserting or reordering members changes each name's number.
-    ''' </summary>
-    Public Enum Versions
-        Trial
-        Final
-        FinalWithRenewal
-    End Enum
-
     Public Enum LookForEnums
         Code
         Name

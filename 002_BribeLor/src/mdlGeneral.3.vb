@@ -163,6 +163,51 @@ Partial Module mdlGeneral
     End Function
 
     ''' <summary>
+    ''' Makes the folder of the compact database, so that the first start can create the file.
+    ''' </summary>
+    Public Sub CreateCompactDatabaseFolder()
+        Directory.CreateDirectory(Path.GetDirectoryName(CompactDatabasePath))
+    End Sub
+
+    ''' <summary>
+    ''' Fills an empty database (no company yet) with the rows of the embedded resource
+    ''' BribeLor.SeedData.xml, one table per element name, in one transaction.
+    ''' </summary>
+    Public Sub LoadSeedData()
+        Dim db As New DBConn
+        Try
+            db.Open()
+            If db.ExecuteScalar("Select Count(*) From CompaniesManager") > 0 Then Exit Sub
+
+            Dim dsSeed As New DataSet
+            dsSeed.ReadXml(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("BribeLor.SeedData.xml"))
+
+            db.BeginTransaction()
+            For Each dt As DataTable In dsSeed.Tables
+                Dim columns As New List(Of String), values As New List(Of String)
+                For i As Integer = 0 To dt.Columns.Count - 1
+                    columns.Add("[" & dt.Columns(i).ColumnName & "]")
+                    values.Add("@p" & i)
+                Next
+                Dim sql As String = "Insert Into [" & dt.TableName & "] (" & String.Join(",", columns) & ") Values (" & String.Join(",", values) & ")"
+                For Each dr As DataRow In dt.Rows
+                    db.ClearParameters()
+                    For i As Integer = 0 To dt.Columns.Count - 1
+                        db.AddParameter("@p" & i, dr(i))
+                    Next
+                    db.ExecuteNonQuery(sql)
+                Next
+            Next
+            db.CommitTransaction()
+        Catch ex As Exception
+            db.RollbackTransaction()
+            AppendSyncLog(ex.Message)
+        Finally
+            db.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Appends one line per call to %AppData%\BribeLor\dbsync.txt, creating the folder when needed.
     ''' Each line ends with " @ " and the time. An IO error here is not caught and reaches the
     ''' caller.
@@ -182,7 +227,7 @@ Partial Module mdlGeneral
     ''' "Color=Red,Size=L". Only Attribute-tagged columns with a non-empty value are included. The
     ''' result is empty when item attributes are off or no value is set.
     ''' </summary>
-    Public Function GetSelectedAttributesFromGrid(ByRef GridViewAttributes As GridView, ByVal RowHandle As Integer) As String
+    Public Function GetSelectedAttributesFromGrid(ByRef GridViewAttributes As GridView, Optional ByVal RowHandle As Integer = 0) As String
         GetSelectedAttributesFromGrid = String.Empty
 
         If Utility.GlobalOptions.bItemAttributes = True Then

@@ -210,7 +210,7 @@ Partial Module mdlGeneral
         End Try
     End Function
 
-    Public Sub ShowMessageToast(ByRef frm As Form, ByVal Message As String, ByVal Postion As JellyEntityFormSimple.ToastPosition, _
+    Public Sub ShowMessageToast(ByRef frm As Form, ByVal Message As String, Optional ByVal Postion As JellyEntityFormSimple.ToastPosition = JellyEntityFormSimple.ToastPosition.ScreenCenter, _
              Optional ByVal Type As JellyEntityFormSimple.ToastIcon = JellyEntityFormSimple.ToastIcon.Information)
         Dim ttc As New DevExpress.Utils.ToolTipController
         ttc.AutoPopDelay = 5000

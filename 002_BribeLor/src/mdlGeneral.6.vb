@@ -205,7 +205,7 @@ Partial Module mdlGeneral
     End Sub
 
 #Region "ListView Methods"
-    Public Sub FillListView(ByRef listView As Windows.Forms.ListView, ByRef DView As DataView, ByVal alternateColor As Drawing.Color, Optional ByVal autoResizeColIndex As Integer = -1, Optional ByVal colMinWidth As Integer = 10, Optional ByVal stateImageIndex As Integer = -1, Optional ByVal selectFirstRecord As Boolean = True)
+    Public Sub FillListView(ByRef listView As Windows.Forms.ListView, ByRef DView As DataView, ByVal alternateColor As System.Drawing.Color, Optional ByVal autoResizeColIndex As Integer = -1, Optional ByVal colMinWidth As Integer = 10, Optional ByVal stateImageIndex As Integer = -1, Optional ByVal selectFirstRecord As Boolean = True)
         listView.Items.Clear()
         Dim numOfCols As Int16 = DView.Table.Columns.Count
         Dim ColCounter As Int16

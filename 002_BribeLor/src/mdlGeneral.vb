@@ -36,28 +36,9 @@ Partial Module mdlGeneral
 
     Public LowStockThreshold As Integer = Integer.MaxValue
 
-    Public Enum ApplicationModes
-        General
-        Accounts
-        CheckBook
-        ContactManager
-        SalesAndInvoicing
-        Item
-    End Enum
-
     Public ApplicationMode As ApplicationModes = ApplicationModes.General
 
-    Public Enum BusinessTypes
-        GeneralRetail
-        Warehouse
-    End Enum
-
     Public BusinessType As BusinessTypes = BusinessTypes.GeneralRetail
-
-    Enum DatabaseModes
-        SQLCompact
-        SQLServer
-    End Enum
 
     Public DatabaseMode As DatabaseModes = DatabaseModes.SQLCompact '' defaults to compact database
 
@@ -70,15 +51,7 @@ Partial Module mdlGeneral
 
     Public g_bHideDevelopedByLabel As Boolean = True
 
-    Public Enum Clients
-        General
-    End Enum
-
     Public Client As Clients = Clients.General
-
-    Enum LabelPrinters
-        ThreeStickers
-    End Enum
 
     Public LabelPrinterType As LabelPrinters = LabelPrinters.ThreeStickers
 

@@ -1,0 +1,4 @@
+' Placeholder until its issue writes it (README, "Not done yet").
+Public Class XtraReportHeader
+    Inherits DevExpress.XtraReports.UI.XtraReport
+End Class
