@@ -1,0 +1,87 @@
+' Shared set-up of the tests: a fresh database in a temporary folder, made as the program's first
+' start makes it, and a way to drive screens whose paths end in a message box or a modal dialog.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module TestDatabase
+
+    ''' <summary>
+    ''' Points the program at a new database file and creates it as the first start does: schema,
+    ''' seed rows, company 1 selected, options loaded.
+    ''' </summary>
+    Public Sub UseFreshDatabase()
+        Dim folder = Path.Combine(Path.GetTempPath(), "BribeLorTests", Guid.NewGuid().ToString("N"))
+        CompactDatabasePath = Path.Combine(folder, "BribeLor.sdf")
+        ConnectionString_Compact = "Data Source=" + CompactDatabasePath
+        CreateCompactDatabaseFolder()
+        Assert.True(SynchronizeDatabase())
+        LoadSeedData()
+        g_SelectedCompanyCode = "1"
+        g_SelectedCompany = "1 - Default Company"
+        BribeLor.Utility.GlobalOptions.LoadOptions()
+    End Sub
+
+    Public Function Scalar(ByVal query As String) As Object
+        Dim db As New DBConn
+        db.Open()
+        Try
+            Return db.ExecuteScalar(query)
+        Finally
+            db.Close()
+        End Try
+    End Function
+
+    Public Function Table(ByVal query As String) As DataTable
+        Dim db As New DBConn
+        db.Open()
+        Try
+            Return db.ExecuteDataTable(query)
+        Finally
+            db.Close()
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Runs action; every modal window it opens (message boxes, dialogs) is closed with answer as
+    ''' soon as it shows, after onDialog (if given) has seen it. Returns the texts of the closed
+    ''' windows: caption, then the text of their labels.
+    ''' </summary>
+    Public Function CloseDialogs(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK, Optional ByVal onDialog As Action(Of Form) = Nothing) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If f.Modal AndAlso Not before.Contains(f) Then
+                        before.Add(f)
+                        seen.Add(f.Text & " " & String.Join(" ", AllTexts(f)))
+                        If onDialog IsNot Nothing Then onDialog(f)
+                        If f.Visible Then
+                            f.DialogResult = answer
+                            f.Close()
+                        End If
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    Private Function AllTexts(ByVal c As Control) As IEnumerable(Of String)
+        Dim texts As New List(Of String)
+        ' Mono's message box draws its text itself and keeps it in a private field.
+        Dim field = c.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If field IsNot Nothing Then texts.Add(CStr(field.GetValue(c)))
+        For Each child As Control In c.Controls
+            If TypeOf child Is Label Then texts.Add(child.Text)
+            texts.AddRange(AllTexts(child))
+        Next
+        Return texts
+    End Function
+End Module
