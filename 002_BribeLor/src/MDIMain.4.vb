@@ -111,6 +111,7 @@ Partial Public Class MDIMain
 #End Region
 
     Private Sub MDIMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        SplashScreenManager1 = New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(WaitForm1), True, True)
 
         Try
 
@@ -131,7 +132,7 @@ Partial Public Class MDIMain
             If DatabaseMode = DatabaseModes.SQLServer Then
                 BuildConnectionString()
             Else
-
+                CreateCompactDatabaseFolder()
             End If
 
 
@@ -142,6 +143,7 @@ Partial Public Class MDIMain
             End If
 
             SynchronizeDatabase()
+            LoadSeedData()
             ' 60000 ms = 1 minute.
             TimerLicensing.Interval = 60000
             TimerLicensing.Enabled = True
@@ -215,7 +217,6 @@ Partial Public Class MDIMain
 
         End Try
 
-        SplashScreenManager1 = New DevExpress.XtraSplashScreen.SplashScreenManager(Me, GetType(WaitForm1), True, True)
 
 
         If LoginedName <> String.Empty Then

@@ -1,0 +1,112 @@
+' The start: MDIMain's Load on a database in a temporary folder, its ribbon, its tabs and the company selector.
+<Collection("Database")>
+Public Class StartTests
+    Implements IDisposable
+
+    Private ReadOnly mOldPath As String = CompactDatabasePath
+    Private ReadOnly mOldConnection As String = ConnectionString_Compact
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.OfType(Of MDIMain)().ToList()
+            f.Close()
+        Next
+        CompactDatabasePath = mOldPath
+        ConnectionString_Compact = mOldConnection
+    End Sub
+
+    ' Shows the main window as the start does (Load runs), closing any modal window it opens.
+    Private Shared Function Start() As MDIMain
+        Dim main = Global.BribeLor.My.MyProject.Forms.MDIMain
+        CloseDialogs(Sub() main.Show())
+        Application.DoEvents()
+        Return main
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal text As String) As T
+        For Each c As Control In parent.Controls
+            If TypeOf c Is T AndAlso c.Text = text Then Return DirectCast(c, T)
+            Dim inner = Find(Of T)(c, text)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+
+    ' Clicks a ribbon button as a user does: its page's tab first, then the button.
+    Private Shared Sub ClickRibbon(ByVal main As MDIMain, ByVal page As String, ByVal caption As String)
+        Dim tab = Find(Of TabPage)(main, page)
+        DirectCast(tab.Parent, TabControl).SelectedTab = tab
+        Find(Of Button)(tab, caption).PerformClick()
+    End Sub
+
+    Private Shared Function Resource(ByVal name As String) As DataSet
+        Dim ds As New DataSet
+        ds.ReadXml(GetType(MDIMain).Assembly.GetManifestResourceStream(name))
+        Return ds
+    End Function
+
+    <Fact>
+    Public Sub FirstStartCreatesTheDatabaseAndASecondStartReusesIt()
+        CompactDatabasePath = Path.Combine(Path.GetTempPath(), "BribeLorTests", Guid.NewGuid().ToString("N"), "BribeLor.sdf")
+        ConnectionString_Compact = "Data Source=" + CompactDatabasePath
+        Start().Close()
+        Assert.True(File.Exists(CompactDatabasePath))
+
+        Dim tables = Table("select distinct table_name from INFORMATION_SCHEMA.Columns").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).ToLower()).ToList()
+        For Each r As DataRow In Resource("BribeLor.Schema.xml").Tables("ServerSchema").Rows
+            Assert.Contains(CStr(r("tablename")).ToLower(), tables)
+        Next
+
+        Start().Close()
+        For Each seed As DataTable In Resource("BribeLor.SeedData.xml").Tables
+            Assert.Equal(seed.Rows.Count, CInt(Scalar("Select Count(*) From [" & seed.TableName & "]")))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub MainWindowShowsTrialStatusAndOpensScreensAsTabs()
+        UseFreshDatabase()
+        Dim main = Start()
+        Assert.Equal("1", g_SelectedCompanyCode)
+        Assert.Contains("(Trial Version)", main.Text)
+        Assert.NotNull(Find(Of Label)(main.ribbonStatusBar, "Trial version only supports 500 transactions at max. Only 500 transaction remaining. Please consider purchasing the software."))
+
+        Dim before = main.TabbedView1.Documents.Count
+        ClickRibbon(main, "Sales", "Sales Dashboard")
+        ClickRibbon(main, "Sales", "Sales Dashboard")
+        Assert.Equal(before + 1, main.TabbedView1.Documents.Count)
+        Dim doc = main.TabbedView1.Documents.Last()
+        Assert.Same(Global.BribeLor.My.MyProject.Forms.SalesDashboard, doc.Control)
+        Assert.Equal(doc.Control.Text, doc.Caption)
+
+        DirectCast(doc.Control, Form).Close()
+        Assert.Equal(before, main.TabbedView1.Documents.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SwitchingTheCompanyClosesTheTabsAndSetsTheSelectedCompany()
+        UseFreshDatabase()
+        Dim main = Start()
+        ClickRibbon(main, "Sales", "Sales Dashboard")
+        Assert.NotEqual(0, main.TabbedView1.Documents.Count)
+
+        Dim shown = CloseDialogs(Sub() main.BarEditItem1.EditValue = "2 - Branch")
+        Assert.Contains(shown, Function(s) s.Contains("close all the forms"))
+        Assert.Equal("2", g_SelectedCompanyCode)
+        Assert.Equal("Branch", g_SelectedCompany)
+        Assert.Equal(0, main.TabbedView1.Documents.Count)
+
+        main.BarEditItem1.EditValue = "none"
+        Assert.Equal("-1", g_SelectedCompanyCode)
+        shown = CloseDialogs(Sub() ClickRibbon(main, "Sales", "Sales Dashboard"))
+        Assert.Contains(shown, Function(s) s.Contains("Please select some Company first"))
+        Assert.Equal(0, main.TabbedView1.Documents.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ExitClosesTheMainWindow()
+        UseFreshDatabase()
+        Dim main = Start()
+        ClickRibbon(main, "Help", "Exit")
+        Assert.True(main.IsDisposed)
+    End Sub
+End Class
