@@ -151,6 +151,13 @@ Partial Public Class MDIMain
 
             PopulateGlobalCompanies()
 
+            ' The first run sets up the business until the wizard's Finish marks it completed.
+            If Not IsWizardCompleted() Then
+                Dim wizardFrm As New SettingsWizard
+                wizardFrm.StartPosition = FormStartPosition.CenterScreen
+                wizardFrm.ShowDialog()
+            End If
+
             Utility.GlobalOptions.LoadOptions()
             ' This runs again after the options load, and it also runs inside VerifyLicense, so
             ' every call must be safe to repeat.

@@ -1,11 +1,15 @@
 Public Class MonthlyExpenseTypes
+    ' The other list dialogs (Countries, Units...) derive from this one and set these to their table.
+    Protected ListQuery As String = "Select Category From MonthlyExpenseTypes Order By Category"
+    Protected InsertCommand As Func(Of String, System.Data.SqlClient.SqlCommand) = AddressOf GetCommand_MonthlyExpenseTypes_Insert
+    Protected DeleteCommand As Func(Of String, System.Data.SqlClient.SqlCommand) = AddressOf GetCommand_MonthlyExpenseTypes_Delete
 
     ''' <summary>
     ''' The placeholder is cleared only while unchanged, so typed text survives later focus. The
-    ''' string must match the designer's initial Text exactly.
+    ''' string must start like the initial Text that the designer or a derived dialog sets.
     ''' </summary>
     Private Sub txtCategory_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCategory.GotFocus
-        If txtCategory.Text = "<Type here new category>" Then txtCategory.Text = ""
+        If txtCategory.Text.StartsWith("<Type here new ") Then txtCategory.Text = ""
     End Sub
 
     Private Sub ProductCategories_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -16,9 +20,9 @@ Public Class MonthlyExpenseTypes
         Dim conn As New DBConn
         Try
             conn.Open()
-            Dim dt As DataTable = conn.ExecuteDataTable("Select Category From MonthlyExpenseTypes Order By Category")
+            Dim dt As DataTable = conn.ExecuteDataTable(ListQuery)
             For Each dr As DataRow In dt.Rows
-                Me.lstCategories.Items.Add(dr("Category"))
+                Me.lstCategories.Items.Add(dr(0))
             Next
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -33,7 +37,7 @@ Public Class MonthlyExpenseTypes
         Try
             If txtCategory.Text <> String.Empty Then
                 conn.Open()
-                conn.ExecuteNonQuery(GetCommand_MonthlyExpenseTypes_Insert(txtCategory.Text), True)
+                conn.ExecuteNonQuery(InsertCommand(txtCategory.Text), True)
                 ' Reached only if the insert raised no exception, so a failed insert leaves the
                 ' list unchanged.
                 Me.lstCategories.Items.Add(txtCategory.Text)
@@ -50,7 +54,7 @@ Public Class MonthlyExpenseTypes
             Dim conn As New DBConn
             Try
                 conn.Open()
-                conn.ExecuteNonQuery(GetCommand_MonthlyExpenseTypes_Delete(CStr(Me.lstCategories.SelectedItem)), True)
+                conn.ExecuteNonQuery(DeleteCommand(CStr(Me.lstCategories.SelectedItem)), True)
                 ' The item is removed from the list only after the delete command succeeds.
                 Me.lstCategories.Items.Remove(Me.lstCategories.SelectedItem)
             Catch ex As Exception

@@ -156,7 +156,7 @@ Partial Public Class NewSaleOrderPharma
         XtraSuiteFunctions.SearchLookupEdit(lkpCustomers, dt, 8, 490, "Code", "Name", "Code,Name,Payment Account,Payment Terms", "100,130,130,130", "Code,Name,Payment Account,Payment Terms", "Name", "")
     End Sub
 
-    Private Sub lkpCustomers_ButtonClick(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs)
+    Private Sub lkpCustomers_ButtonClick(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles lkpCustomers.ButtonClick
         If e.Button.Caption = "Refresh" Then
             PopulateCustomers()
         ElseIf e.Button.Caption = "Add" Then
@@ -168,7 +168,7 @@ Partial Public Class NewSaleOrderPharma
         End If
     End Sub
 
-    Private Sub lkpProducts_ButtonClick(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs)
+    Private Sub lkpProducts_ButtonClick(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles SearchLookUpEditProducts.ButtonClick
         If e.Button.Caption = "Refresh" Then
             PopulateProductsSearchLookupEdit()
         ElseIf e.Button.Caption = "Add" Then

@@ -48,7 +48,7 @@ Partial Public Class NewSaleOrderPharma
         If Not bFound Then
             ' Argument order must follow the grid's column order. The merge check above reads Type
             ' at 5, quantity at 7, Batch No at 13 and attributes at 17.
-            dgvNewSaleOrder.Rows.Add("",      '"Supplier
+            dgvNewSaleOrder.Rows.Add((dgvNewSaleOrder.Rows.Count + 1).ToString,      '"Supplier
                                   txtBarcode.Text,    '"Barcode
                                   txtProductCode.Text,     '"ID
                                   SearchLookUpEditProducts.Properties.GetDisplayTextByKeyValue(SearchLookUpEditProducts.EditValue),     '"Name
@@ -433,7 +433,7 @@ Partial Public Class NewSaleOrderPharma
     End Sub
 
 
-    Private Sub btnShowVoucher_Click(sender As Object, e As EventArgs)
+    Private Sub btnShowVoucher_Click(sender As Object, e As EventArgs) Handles btnShowVoucher.Click
         If Not VerifySave() Then
             Exit Sub
         End If
@@ -451,7 +451,7 @@ Partial Public Class NewSaleOrderPharma
         frmJournalVoucher.ShowDialog()
     End Sub
 
-    Private Sub lkpCustomers_EditValueChanged(sender As Object, e As EventArgs)
+    Private Sub lkpCustomers_EditValueChanged(sender As Object, e As EventArgs) Handles lkpCustomers.EditValueChanged
         If lkpCustomers.EditValue IsNot Nothing Then
             CustomerCode = lkpCustomers.EditValue
         End If
@@ -467,12 +467,12 @@ Partial Public Class NewSaleOrderPharma
 
     End Sub
 
-    Private Sub SearchLookUpEditProducts_EditValueChanged(sender As Object, e As EventArgs)
+    Private Sub SearchLookUpEditProducts_EditValueChanged(sender As Object, e As EventArgs) Handles SearchLookUpEditProducts.EditValueChanged
         txtProductCode.Text = SearchLookUpEditProducts.EditValue
         PopulateProductInfoByCode()
     End Sub
 
-    Private Sub btnConvertToSale_Click(sender As Object, e As EventArgs)
+    Private Sub btnConvertToSale_Click(sender As Object, e As EventArgs) Handles btnConvertToSale.Click
         ' The new sale form is opened with this order's ID as its invoice ID and bConvertToSale
         ' set.
         Dim InvoiceID = txtSaleOrderID.Text
@@ -492,7 +492,7 @@ Partial Public Class NewSaleOrderPharma
 
 #Region "Pharma new code"
 
-    Private Sub txtDiscRs_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtDiscRs_TextChanged(sender As Object, e As EventArgs) Handles txtDiscRs.TextChanged
 
         Try
 
@@ -590,6 +590,97 @@ Partial Public Class NewSaleOrderPharma
         Finally
             SQLDB.Close()
         End Try
+    End Sub
+
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        dtpSaleOrderDateTime.Value = Now
+    End Sub
+
+    Private Sub NewSaleOrderPharma_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        If g_bShowVoucherButtons = False Or bViewMode = True Then btnShowVoucher.Visible = False
+        If BusinessType = BusinessTypes.Pharmacy Then
+            lblBarcode.Visible = False
+            txtBarcode.Visible = False
+            lblSalePrice.Text = "Retail Price"
+        Else
+            lblSalePrice.Text = "Sale Price"
+            lblPackQuantity.Visible = False
+            txtPackQuantity.Visible = False
+            lblType.Visible = False
+            cmbType.Visible = False
+            txtBonus.Text = "0"
+            lblBarcode.Location = New Point(8, 16)
+            txtBarcode.Location = New Point(107, 15)
+            lblProductCode.Location = New Point(8, 43)
+            txtProductCode.Location = New Point(107, 42)
+            lblProductName.Location = New Point(8, 72)
+            SearchLookUpEditProducts.Location = New Point(107, 69)
+        End If
+        txtBarcode.Visible = Utility.GlobalOptions.BarcodeField.ToString = "1"
+        lblBarcode.Visible = txtBarcode.Visible
+        txtProductCode.Visible = Utility.GlobalOptions.ProductCodeField.ToString <> "0"
+        lblProductCode.Visible = txtProductCode.Visible
+
+        PopulateCustomers()
+        PopulateItemAttributes(GridAttributes, GridViewAttributes, 3)
+        LookupEdit_AddNewAndRefreshButtons(lkpCustomers)
+        LookupEdit_AddNewAndRefreshButtons(SearchLookUpEditProducts)
+        LoadDiscount()
+
+        ' Same columns, in the same order, as the sale grid: the code reads cells by these indexes.
+        cmbType.SelectedIndex = 1
+        For Each col As String In ("SRNo,SR#,30;Barcode,Barcode,70;ProductCode,Product Code,70;ProductName,Name,150;PackQuantity,Pack Quantity,65;Type,Type,65;" & _
+            "RetailPrice,Retail Price,60;Quantity,Quantity,50;Bonus,Bonus,50;StockOnHand,Stock OnHand,50;Discount%,Disc %,50;Discount,Disc,50;LineTotal,Line Total,60;" & _
+            "BatchNo,Batch No.,60;Original_Quantity,Original Quantity,50;ExpiryDate,ExpDate,100;Company,Company,100;Attributes,Attributes,100;" & _
+            "InventoryAccountCode,InventoryAccount,100;IncomeAccountCode,IncomeAccount,100;COGSAccountCode,COGSAccount,100").Split(";"c)
+            dgvNewSaleOrder.Columns.Add(col.Split(","c)(0), col.Split(","c)(1))
+            dgvNewSaleOrder.Columns(col.Split(","c)(0)).Width = CInt(col.Split(","c)(2))
+        Next
+        dgvNewSaleOrder.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        dgvNewSaleOrder.ColumnHeadersHeight = 50
+        dgvNewSaleOrder.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        dgvNewSaleOrder.Columns("Original_Quantity").Visible = False
+        dgvNewSaleOrder.Columns("Barcode").Visible = BusinessType = BusinessTypes.GeneralRetail
+        dgvNewSaleOrder.Columns("PackQuantity").Visible = BusinessType = BusinessTypes.Pharmacy
+        dgvNewSaleOrder.Columns("Type").Visible = BusinessType = BusinessTypes.Pharmacy
+        For Each name As String In {"Bonus", "Company", "ExpiryDate"}
+            dgvNewSaleOrder.Columns(name).Visible = BusinessType = BusinessTypes.Distribution
+        Next
+        lbBonus.Visible = BusinessType = BusinessTypes.Distribution
+        txtBonus.Visible = lbBonus.Visible
+        For Each name As String In {"Attributes", "InventoryAccountCode", "IncomeAccountCode", "COGSAccountCode"}
+            dgvNewSaleOrder.Columns(name).Visible = Utility.GlobalOptions.bItemAttributes
+        Next
+        GroupControlItemAttributes.Visible = Utility.GlobalOptions.bItemAttributes
+        If Not Utility.GlobalOptions.bItemAttributes Then
+            dgvNewSaleOrder.Location = New Point(12, 243)
+            dgvNewSaleOrder.Height = 245
+        End If
+        For Each col As DataGridViewColumn In dgvNewSaleOrder.Columns
+            col.SortMode = DataGridViewColumnSortMode.NotSortable
+            col.ReadOnly = col.Name <> "Quantity" And col.Name <> "Bonus"
+        Next
+
+        If bConertToSale Then
+            ConvertSaleOrderToActualSale(InvoiceID, False)
+        ElseIf Not bViewMode Then
+            Dim chk As New DataGridViewCheckBoxColumn()
+            chk.Name = "chk"
+            chk.HeaderText = ""
+            dgvNewSaleOrder.Columns.Add(chk)
+            txtTotalAmount.Text = "0.00"
+            txtPaidAmount.Text = "0.00"
+            PopulateProductsSearchLookupEdit()
+            txtSaleOrderID.Text = GetNewSaleID().ToString
+        Else
+            ' A saved order is shown with its own date and can still be changed and saved again.
+            Me.Text = "View Sale Order"
+            Timer1.Enabled = False
+            lkpCustomers.Enabled = False
+            btnReset.Enabled = False
+            PopulateProductsSearchLookupEdit()
+            PopulateGrid(InvoiceID, False)
+        End If
     End Sub
 
 End Class

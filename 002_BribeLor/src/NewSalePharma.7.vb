@@ -63,7 +63,7 @@ Partial Public Class NewSalePharma
             ' Attributes, and quantity is passed twice, the second time as Original_Quantity.
             ' Batch is empty when the batch lookup is disabled, and expiry is empty when
             ' GetExpiryDate returns the default date.
-            dgvNewSale.Rows.Add("",
+            dgvNewSale.Rows.Add((dgvNewSale.Rows.Count + 1).ToString,
                                 txtBarcode.Text,
                                 txtProductCode.Text,
                                 SearchLookUpEditProducts.Properties.GetDisplayTextByKeyValue(SearchLookUpEditProducts.EditValue),

@@ -742,7 +742,7 @@ Public Class ProductsManager
             If CDbl(txtSalePriceLoose.Text) = 0 Then txtDiscRs.Text = CInt(0)
             bDiscChanging = False
         Catch ex As Exception
-
+            bDiscChanging = False
         End Try
     End Sub
     Private Sub txtDiscRs_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDiscRs.TextChanged
@@ -759,7 +759,7 @@ Public Class ProductsManager
             If CDbl(txtSalePriceLoose.Text) = 0 Then txtdiscount.Text = CInt(0)
             bDiscChanging = False
         Catch ex As Exception
-
+            bDiscChanging = False
         End Try
     End Sub
 End Class

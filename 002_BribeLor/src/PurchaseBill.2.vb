@@ -146,7 +146,7 @@ Partial Public Class PurchaseBill
         Return NoOfItems
     End Function
 
-    Private Sub btnSave_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnSave_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         Call SaveBill()
     End Sub
 

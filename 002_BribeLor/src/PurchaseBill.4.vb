@@ -9,7 +9,7 @@ Partial Public Class PurchaseBill
     Friend WithEvents txtPurchasePrice As System.Windows.Forms.TextBox
     Friend WithEvents txtStockOnHand As System.Windows.Forms.TextBox
 
-    Private Sub btnReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReset.Click
         ResetControls()
     End Sub
 
@@ -54,7 +54,7 @@ Partial Public Class PurchaseBill
         txtBarcode.Focus()
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Me.Close()
     End Sub
 
@@ -65,7 +65,7 @@ Partial Public Class PurchaseBill
     Private Sub btnPurchaseReturn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         AddToGridView()
         ' This runs even when validation rejected the line, so the bonus shows 0 instead of the
         ' blank left by AddToGridView.
@@ -233,7 +233,7 @@ Partial Public Class PurchaseBill
         Return True
     End Function
 
-    Private Sub txtProductCode_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtProductCode_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtProductCode.KeyUp
     End Sub
 
     Public Sub PopulateProductInfoByCode()
@@ -275,7 +275,7 @@ Partial Public Class PurchaseBill
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub txtProductCode_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtProductCode_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtProductCode.LostFocus
         PopulateProductInfoByCode()
     End Sub
 
@@ -319,17 +319,17 @@ Partial Public Class PurchaseBill
     Private Sub txtProductName_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub txtProfit_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtProfit_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtProfit.KeyUp
 
     End Sub
 
-    Private Sub txtExtraDiscount_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtExtraDiscount_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtExtraDiscount.KeyUp
     End Sub
 
-    Private Sub txtSalePrice_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtSalePrice_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSalePrice.KeyUp
     End Sub
 
-    Private Sub txtPurchasePrice_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPurchasePrice_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPurchasePrice.KeyUp
     End Sub
 
     ''' <summary>
@@ -352,11 +352,11 @@ Partial Public Class PurchaseBill
         End Try
     End Sub
 
-    Private Sub dgvPurchase_RowsAdded(ByVal sender As Object, ByVal e As DataGridViewRowsAddedEventArgs)
+    Private Sub dgvPurchase_RowsAdded(ByVal sender As Object, ByVal e As DataGridViewRowsAddedEventArgs) Handles dgvPurchase.RowsAdded
         UpdateTotals()
     End Sub
 
-    Private Sub dgvPurchase_RowsRemoved(ByVal sender As Object, ByVal e As DataGridViewRowsRemovedEventArgs)
+    Private Sub dgvPurchase_RowsRemoved(ByVal sender As Object, ByVal e As DataGridViewRowsRemovedEventArgs) Handles dgvPurchase.RowsRemoved
         UpdateTotals()
     End Sub
 

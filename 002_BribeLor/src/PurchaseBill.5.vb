@@ -8,7 +8,7 @@ Partial Public Class PurchaseBill
 
     Private txtSalePriceTextChanging, txtPurchasePriceTextChanging As Boolean
 
-    Private Sub txtPurchasePrice_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtPurchasePrice_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPurchasePrice.TextChanged
         If BusinessType <> BusinessTypes.Pharmacy Then
             ' Profit is markup on purchase price, not margin on sale price: purchase 80 and sale
             ' 100 give 25.00.
@@ -48,7 +48,7 @@ Partial Public Class PurchaseBill
     End Sub
 
 
-    Private Sub txtSalePrice_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtSalePrice_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSalePrice.TextChanged
         ' Outside Pharmacy mode, editing either price only refreshes the profit figure, so neither
         ' price overwrites the other.
         If BusinessType <> BusinessTypes.Pharmacy Then
@@ -83,7 +83,7 @@ Partial Public Class PurchaseBill
         End If
     End Sub
 
-    Private Sub cmbType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbType.SelectedIndexChanged
         If txtProductCode.Text.Trim <> String.Empty Then
             Dim oConn As New DBConn()
             Try
@@ -108,30 +108,30 @@ Partial Public Class PurchaseBill
 
     End Sub
 
-    Private Sub txtProfit_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtProfit_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtProfit.TextChanged
 
     End Sub
 
     Private Sub txtProductName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub txtProductCode_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtProductCode_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtProductCode.TextChanged
     End Sub
 
     ''' <summary>
     ''' Any key typed on the form moves focus to the barcode box, so scanner input lands there.
     ''' </summary>
-    Private Sub PurchaseBill_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub PurchaseBill_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         If Not txtBarcode.Focused Then
             txtBarcode.Focus()
         End If
     End Sub
 
-    Private Sub txtBarcode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtBarcode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBarcode.KeyPress
 
     End Sub
 
-    Private Sub txtBarcode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtBarcode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBarcode.KeyUp
         If e.KeyCode = Keys.Enter And txtBarcode.Text.Trim <> String.Empty Then
             txtBarcode.Text = txtBarcode.Text.Trim
             ' If the barcode lookup fails, no row is added.
@@ -209,7 +209,7 @@ Partial Public Class PurchaseBill
         Next
         Return True
     End Function
-    Private Sub dgvPurchase_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvPurchase_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvPurchase.CellValueChanged
         Try
             ' A non-numeric quantity or price throws here. The empty Catch then leaves the line
             ' total and bill totals unchanged.
@@ -217,8 +217,8 @@ Partial Public Class PurchaseBill
             ' Line total is purchase price times quantity. Bonus units add nothing: price 12.5 and
             ' quantity 4 give 50.
             Dim Total As Double = (dgvPurchase.Rows(e.RowIndex).Cells(GridColumns.PurchasePrice).Value) * Quantity
-            dgvPurchase.Rows(e.RowIndex).Cells(GridColumns.Quantity).Value = Quantity
-            dgvPurchase.Rows(e.RowIndex).Cells(GridColumns.LineTotal).Value = Total
+            SetCellValue(dgvPurchase.Rows(e.RowIndex).Cells(GridColumns.Quantity), Quantity)
+            SetCellValue(dgvPurchase.Rows(e.RowIndex).Cells(GridColumns.LineTotal), Total)
             Dim oSalePrice = dgvPurchase.Rows(e.RowIndex).Cells("SalePrice").Value
             Dim oPurchasePrice = dgvPurchase.Rows(e.RowIndex).Cells("PurchasePrice").Value
 
@@ -226,9 +226,9 @@ Partial Public Class PurchaseBill
             If BusinessType <> BusinessTypes.Pharmacy Then
                 If IsNumeric(oSalePrice) And oSalePrice <> String.Empty And IsNumeric(oPurchasePrice) And oPurchasePrice <> String.Empty Then
                     If CDbl(oPurchasePrice) = 0 Then
-                        dgvPurchase.Rows(e.RowIndex).Cells("Profit").Value = "0.00"
+                        SetCellValue(dgvPurchase.Rows(e.RowIndex).Cells("Profit"), "0.00")
                     Else
-                        dgvPurchase.Rows(e.RowIndex).Cells("Profit").Value = ((CDbl(oSalePrice) - CDbl(oPurchasePrice)) / CDbl(oPurchasePrice) * 100).ToString("N2")
+                        SetCellValue(dgvPurchase.Rows(e.RowIndex).Cells("Profit"), ((CDbl(oSalePrice) - CDbl(oPurchasePrice)) / CDbl(oPurchasePrice) * 100).ToString("N2"))
                     End If
                 End If
             End If
@@ -239,19 +239,25 @@ Partial Public Class PurchaseBill
    
     End Sub
 
-    Private Sub txtBarcode_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    ' Mono raises CellValueChanged for an equal value too; setting only a changed value keeps the handler from
+    ' calling itself without end.
+    Private Sub SetCellValue(ByVal cell As DataGridViewCell, ByVal value As Object)
+        If Not Object.Equals(cell.Value, value) Then cell.Value = value
+    End Sub
+
+    Private Sub txtBarcode_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtBarcode.TextChanged
 
     End Sub
 
-    Private Sub txtFreight_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtFreight_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFreight.TextChanged
         UpdateTotalAmount()
     End Sub
 
-    Private Sub txtPaidToday_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtPaidToday_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPaidToday.TextChanged
 
     End Sub
 
-    Private Sub btnSave2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnSave2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave2.Click
 
         ' The payment screen opens only after a successful save, and it is given the chosen
         ' supplier.
@@ -263,7 +269,7 @@ Partial Public Class PurchaseBill
         objForm.ShowDialog()
     End Sub
 
-    Private Sub txtDiscountPercentage_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtDiscountPercentage_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDiscountPercentage.TextChanged
         UpdateRupeesDiscount()
     End Sub
 
@@ -281,7 +287,7 @@ Partial Public Class PurchaseBill
         End Try
     End Sub
 
-    Private Sub txtDiscountRs_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtDiscountRs_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDiscountRs.TextChanged
         UpdateTotalAmount()
     End Sub
 
@@ -312,7 +318,7 @@ Partial Public Class PurchaseBill
         End Try
     End Sub
 
-    Private Sub btnShowVoucher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnShowVoucher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShowVoucher.Click
         SaveBill()
         Dim objForm As New JournalVoucher()
         ' The voucher opens read-only for this bill's VoucherID.

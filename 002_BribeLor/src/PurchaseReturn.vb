@@ -976,7 +976,8 @@ AttributeValidationSkip:
         Next
 
         If Added = False Then
-            dgvPR.Rows.Add("", txtBarcode.Text, txtProductCode.Text, SearchLookUpEditProducts.Properties.GetDisplayTextByKeyValue(SearchLookUpEditProducts.EditValue), _
+            ' Mono raises RowsAdded before it puts these values in, so the SR# RowsAdded writes is given here too.
+            dgvPR.Rows.Add((dgvPR.Rows.Count + 1).ToString, txtBarcode.Text, txtProductCode.Text, SearchLookUpEditProducts.Properties.GetDisplayTextByKeyValue(SearchLookUpEditProducts.EditValue), _
                            txtPackQuantity.Text, cmbType.SelectedItem, txtReturnPrice.Text, _
                            txtQuantity.Text, txtBonus.Text, LineTotal, _
                            IIf(cmbBatchNo.Enabled, cmbBatchNo.SelectedItem, ""), selected_attributes_ids, InventoryAccountCode)
@@ -1010,14 +1011,19 @@ AttributeValidationSkip:
             LineTotal = CDbl(dgvPR.Rows(e.RowIndex).Cells(6).Value) * lineQuantity
 
             'Grid data here
-            dgvPR.Rows(e.RowIndex).Cells(7).Value = lineQuantity
-            dgvPR.Rows(e.RowIndex).Cells(9).Value = LineTotal
+            SetCellValue(dgvPR.Rows(e.RowIndex).Cells(7), lineQuantity)
+            SetCellValue(dgvPR.Rows(e.RowIndex).Cells(9), LineTotal)
             UpdateTotals()
         Catch ex As Exception
         End Try
 
     End Sub
 
+    ' Mono raises CellValueChanged for an equal value too; setting only a changed value keeps the handler from
+    ' calling itself without end.
+    Private Sub SetCellValue(ByVal cell As DataGridViewCell, ByVal value As Object)
+        If Not Object.Equals(cell.Value, value) Then cell.Value = value
+    End Sub
 
     Private Sub cmbType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbType.SelectedIndexChanged
         If txtProductCode.Text.Trim <> String.Empty Then

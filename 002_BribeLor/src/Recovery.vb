@@ -68,7 +68,7 @@ Public Class Recovery
     End Sub
 
 #Region "Lookup Button Clicks"
-    Private Sub lkpPaymentAccount_ButtonClick(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs)
+    Private Sub lkpPaymentAccount_ButtonClick(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles lkpPaymentAccount.ButtonClick
         If e.Button.Caption = "Refresh" Then
             PopulatePaymentAccountsCombo()
         ElseIf e.Button.Caption = "Add" Then
@@ -514,7 +514,7 @@ Public Class Recovery
             End Try
         End If
     End Sub
-    Private Sub dtpDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub dtpDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDate.ValueChanged
     End Sub
     Private Sub btnReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReset.Click
         ResetControls()

@@ -1031,9 +1031,9 @@ Public Class SaleReturn
                 End If
             Next
             If add = False Then
-                ' Cell 0 is left blank for RowsAdded to number. The batch is stored as "" when the
+                ' Cell 0 gets the row's number (Mono raises RowsAdded before it fills the cells). The batch is stored as "" when the
                 ' batch box is disabled, and the merge check above compares against that.
-                dgvSR.Rows.Add("", txtBarcode.Text, txtProductCode.Text, SearchLookUpEditProducts.Properties.GetDisplayTextByKeyValue(SearchLookUpEditProducts.EditValue), txtPackQuantity.Text, Me.cmbType.SelectedItem, txtReturnPrice.Text, txtQuantity.Text, txtBonus.Text, dPrice, IIf(Me.cmbBatchNo.Enabled = True, Me.cmbBatchNo.SelectedItem, ""), strAttributes, strInventoryAccount, strIncomeAccount, strCOGSAccount)
+                dgvSR.Rows.Add((dgvSR.Rows.Count + 1).ToString, txtBarcode.Text, txtProductCode.Text, SearchLookUpEditProducts.Properties.GetDisplayTextByKeyValue(SearchLookUpEditProducts.EditValue), txtPackQuantity.Text, Me.cmbType.SelectedItem, txtReturnPrice.Text, txtQuantity.Text, txtBonus.Text, dPrice, IIf(Me.cmbBatchNo.Enabled = True, Me.cmbBatchNo.SelectedItem, ""), strAttributes, strInventoryAccount, strIncomeAccount, strCOGSAccount)
             End If
             txtProductCode.Text = String.Empty
             SearchLookUpEditProducts.EditValue = Nothing
@@ -1064,8 +1064,9 @@ Public Class SaleReturn
         Try
             Dim iQuantity As Double = CDbl(dgvSR.Rows(e.RowIndex).Cells("Quantity").Value)
             Dim dLineTotal As Double = CDbl(dgvSR.Rows(e.RowIndex).Cells(6).Value) * iQuantity
-            dgvSR.Rows(e.RowIndex).Cells(7).Value = iQuantity
-            dgvSR.Rows(e.RowIndex).Cells(9).Value = dLineTotal
+            ' Mono raises CellValueChanged on every write, so unchanged values are not written again.
+            If Not Equals(dgvSR.Rows(e.RowIndex).Cells(7).Value, iQuantity) Then dgvSR.Rows(e.RowIndex).Cells(7).Value = iQuantity
+            If Not Equals(dgvSR.Rows(e.RowIndex).Cells(9).Value, dLineTotal) Then dgvSR.Rows(e.RowIndex).Cells(9).Value = dLineTotal
             UpdateTotals()
         Catch ex As Exception
 

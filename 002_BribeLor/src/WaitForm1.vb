@@ -1,4 +1,3 @@
-' Placeholder until its issue writes it (README, "Not done yet").
 Public Class WaitForm1
-    Inherits DevExpress.XtraWaitForm.WaitForm
+
 End Class

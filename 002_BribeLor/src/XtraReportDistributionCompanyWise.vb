@@ -1,4 +1,4 @@
-' Placeholder until its issue writes it (README, "Not done yet").
+' Company-wise sale report: the heading (Master) and the products sold (Detail) of a DSDistribution1.
 Public Class XtraReportDistributionCompanyWise
-    Inherits DevExpress.XtraReports.UI.XtraReport
+
 End Class

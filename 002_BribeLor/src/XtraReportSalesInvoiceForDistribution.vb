@@ -1,4 +1,5 @@
-' Placeholder until its issue writes it (README, "Not done yet").
+' Distribution sale invoice (A4): the options, the products with bonus, batch and expiry, and
+' the totals of a DSInvoiceDistribution.
 Public Class XtraReportSalesInvoiceForDistribution
-    Inherits DevExpress.XtraReports.UI.XtraReport
+
 End Class

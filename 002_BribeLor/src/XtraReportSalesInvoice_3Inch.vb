@@ -1,4 +1,4 @@
-' Placeholder until its issue writes it (README, "Not done yet").
+' Thermal sale invoice, 3 inches wide: the shop's options, the products and the totals of a DSSalesInvoice.
 Public Class XtraReportSalesInvoice_3Inch
-    Inherits DevExpress.XtraReports.UI.XtraReport
+
 End Class

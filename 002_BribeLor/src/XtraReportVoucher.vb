@@ -1,5 +1,12 @@
-' Placeholder until its issue writes it (README, "Not done yet").
+' Voucher report: the voucher's header (Main) and its lines (Accounts) of a DSVoucher, titled by
+' VoucherType (e.g. "Journal Voucher").
 Public Class XtraReportVoucher
-    Inherits DevExpress.XtraReports.UI.XtraReport
-    Public VoucherType As String
+
+    Public VoucherType As String = ""
+
+    Private Sub XtraReportVoucher_BeforePrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles Me.BeforePrint
+        lblBusinessTitle.Text = GlobalOptions.BusinessTitle
+        lblVoucherType.Text = VoucherType
+    End Sub
+
 End Class

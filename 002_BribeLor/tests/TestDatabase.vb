@@ -17,6 +17,7 @@ Public Module TestDatabase
         LoadSeedData()
         g_SelectedCompanyCode = "1"
         g_SelectedCompany = "1 - Default Company"
+        FillLinkedAccountsDataSet()
         BribeLor.Utility.GlobalOptions.LoadOptions()
     End Sub
 
@@ -83,5 +84,35 @@ Public Module TestDatabase
             texts.AddRange(AllTexts(child))
         Next
         Return texts
+    End Function
+    ''' <summary>Shows the main window as the start does (Load runs), closing any modal window it opens.</summary>
+    Public Function StartMain() As MDIMain
+        Dim main = Global.BribeLor.My.MyProject.Forms.MDIMain
+        CloseDialogs(Sub() main.Show())
+        Application.DoEvents()
+        Return main
+    End Function
+
+    Public Function FindControl(Of T As Control)(ByVal parent As Control, ByVal text As String) As T
+        For Each c As Control In parent.Controls
+            If TypeOf c Is T AndAlso c.Text = text Then Return DirectCast(c, T)
+            Dim inner = FindControl(Of T)(c, text)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Clicks a ribbon button as a user does: its page's tab first, then the button.</summary>
+    Public Sub ClickRibbon(ByVal main As MDIMain, ByVal page As String, ByVal caption As String)
+        Dim tab = FindControl(Of TabPage)(main, page)
+        DirectCast(tab.Parent, TabControl).SelectedTab = tab
+        FindControl(Of Button)(tab, caption).PerformClick()
+    End Sub
+
+    ''' <summary>Starts the main window, clicks a ribbon button and returns the tab's form it opened.</summary>
+    Public Function OpenFromRibbon(Of T As Form)(ByVal page As String, ByVal caption As String) As T
+        Dim main = StartMain()
+        ClickRibbon(main, page, caption)
+        Return main.MdiChildren.OfType(Of T)().Single()
     End Function
 End Module

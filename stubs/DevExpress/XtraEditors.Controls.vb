@@ -64,6 +64,20 @@ Namespace DevExpress.XtraEditors.Controls
     Public Class EditorButtonCollection
         Inherits Collection(Of EditorButton)
 
+        Friend Event Changed As EventHandler
+
+        Protected Overrides Sub InsertItem(index As Integer, item As EditorButton)
+            MyBase.InsertItem(index, item) : RaiseEvent Changed(Me, EventArgs.Empty)
+        End Sub
+
+        Protected Overrides Sub RemoveItem(index As Integer)
+            MyBase.RemoveItem(index) : RaiseEvent Changed(Me, EventArgs.Empty)
+        End Sub
+
+        Protected Overrides Sub ClearItems()
+            MyBase.ClearItems() : RaiseEvent Changed(Me, EventArgs.Empty)
+        End Sub
+
         Public Sub AddRange(buttons As EditorButton())
             For Each b As EditorButton In buttons
                 Add(b)
@@ -85,6 +99,24 @@ Namespace DevExpress.XtraEditors.Controls
 
     Public Class ComboBoxItemCollection
         Inherits Collection(Of Object)
+
+        Friend Event Changed As EventHandler
+
+        Protected Overrides Sub InsertItem(index As Integer, item As Object)
+            MyBase.InsertItem(index, item) : RaiseEvent Changed(Me, EventArgs.Empty)
+        End Sub
+
+        Protected Overrides Sub RemoveItem(index As Integer)
+            MyBase.RemoveItem(index) : RaiseEvent Changed(Me, EventArgs.Empty)
+        End Sub
+
+        Protected Overrides Sub SetItem(index As Integer, item As Object)
+            MyBase.SetItem(index, item) : RaiseEvent Changed(Me, EventArgs.Empty)
+        End Sub
+
+        Protected Overrides Sub ClearItems()
+            MyBase.ClearItems() : RaiseEvent Changed(Me, EventArgs.Empty)
+        End Sub
 
         Public Sub AddRange(items As Object())
             For Each o As Object In items

@@ -1,4 +1,5 @@
 ' Stand-in for DevExpress DevExpress.XtraGrid (+ .Columns): the grid control, its columns, summaries and format conditions.
+' GridControl hosts a WinForms DataGridView and a footer strip; its MainView (a GridView, XtraGrid.Views.vb) does the data work.
 Imports System.Collections.ObjectModel
 Imports DevExpress.Data
 Imports DevExpress.Utils
@@ -35,12 +36,45 @@ Namespace DevExpress.XtraGrid
         Inherits Control
         Implements ISupportInitialize
 
+        Public Const InvalidRowHandle As Integer = Integer.MinValue
+        Public Const NewItemRowHandle As Integer = Integer.MinValue + 1
+
+        Friend ReadOnly Sheet As New GridSheet With {.Dock = DockStyle.Fill, .AutoGenerateColumns = False, .AllowUserToDeleteRows = False,
+            .BackgroundColor = SystemColors.Window, .BorderStyle = BorderStyle.FixedSingle, .EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2}
+        Friend ReadOnly Footer As New Panel With {.Dock = DockStyle.Bottom, .Height = 22, .Visible = False, .BackColor = SystemColors.Control}
+        Private _dataSource As Object
+        Private _mainView As BaseView
+
+        Public Sub New()
+            Controls.Add(Sheet)
+            Controls.Add(Footer)
+        End Sub
+
         Public Property DataSource As Object
+            Get
+                Return _dataSource
+            End Get
+            Set(value As Object)
+                _dataSource = value
+                _mainView?.OnDataSourceChanged()
+            End Set
+        End Property
+
         Public Property MainView As BaseView
+            Get
+                Return _mainView
+            End Get
+            Set(value As BaseView)
+                _mainView = value
+                If value IsNot Nothing Then value.AttachTo(Me)
+            End Set
+        End Property
+
         Public ReadOnly Property RepositoryItems As New RepositoryItemCollection()
         Public ReadOnly Property ViewCollection As New ViewRepositoryCollection()
 
         Public Sub ForceInitialize()
+            _mainView?.OnDataSourceChanged()
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -50,13 +84,99 @@ Namespace DevExpress.XtraGrid
         End Sub
     End Class
 
+    ' The DataGridView of a GridControl. UserInput tells the view that a change of the current cell or selection comes from the user,
+    ' not from the DataGridView binding its rows again.
+    Friend Class GridSheet
+        Inherits DataGridView
+
+        Friend UserInput As Boolean
+
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            Dim was As Boolean = UserInput
+            UserInput = True
+            Try
+                MyBase.OnMouseDown(e)
+            Finally
+                UserInput = was
+            End Try
+        End Sub
+
+        Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
+            Dim was As Boolean = UserInput
+            UserInput = True
+            Try
+                MyBase.OnMouseMove(e)
+            Finally
+                UserInput = was
+            End Try
+        End Sub
+
+        Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
+            Dim was As Boolean = UserInput
+            UserInput = True
+            Try
+                MyBase.OnKeyDown(e)
+            Finally
+                UserInput = was
+            End Try
+        End Sub
+
+        Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
+            Dim was As Boolean = UserInput
+            UserInput = True
+            Try
+                Return MyBase.ProcessDialogKey(keyData)
+            Finally
+                UserInput = was
+            End Try
+        End Function
+
+        Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
+            Dim was As Boolean = UserInput
+            UserInput = True
+            Try
+                Return MyBase.ProcessDataGridViewKey(e)
+            Finally
+                UserInput = was
+            End Try
+        End Function
+    End Class
+
     Public Class GridSummaryItem
         Public Property DisplayFormat As String = ""
         Public Property FieldName As String = ""
         Public Property SummaryType As SummaryItemType = SummaryItemType.None
 
         Public Function GetDisplayText(value As Object, isExport As Boolean) As String
-            Return ""
+            If DisplayFormat = "" Then Return Convert.ToString(value)
+            Return String.Format(DisplayFormat, value)
+        End Function
+
+        ' The summary of this item's field over the given rows (Nothing when there is nothing to add up).
+        Friend Function Compute(rows As IEnumerable(Of DataRowView)) As Object
+            Dim values As New List(Of Object)
+            Dim count As Integer = 0
+            For Each r As DataRowView In rows
+                count += 1
+                If r.DataView.Table.Columns.Contains(FieldName) AndAlso Not IsDBNull(r(FieldName)) Then values.Add(r(FieldName))
+            Next
+            Select Case SummaryType
+                Case SummaryItemType.Count
+                    Return count
+                Case SummaryItemType.Sum
+                    Return values.Sum(Function(v) CDbl(v))
+                Case SummaryItemType.Average
+                    Return If(values.Count = 0, Nothing, CObj(values.Average(Function(v) CDbl(v))))
+                Case SummaryItemType.Min, SummaryItemType.Max
+                    If values.Count = 0 Then Return Nothing
+                    Dim best As Object = values(0)
+                    For Each v As Object In values
+                        Dim c As Integer = StyleFormatCondition.CompareValues(v, best)
+                        If If(SummaryType = SummaryItemType.Min, c < 0, c > 0) Then best = v
+                    Next
+                    Return best
+            End Select
+            Return Nothing
         End Function
     End Class
 
@@ -74,10 +194,35 @@ Namespace DevExpress.XtraGrid
 
     Public Class StyleFormatCondition
         Public ReadOnly Property Appearance As New AppearanceObject()
+        Public Property ApplyToRow As Boolean
         Public Property Column As GridColumn
         Public Property Condition As FormatConditionEnum
         Public Property Value1 As Object
         Public Property Value2 As Object
+
+        Friend Function Matches(value As Object) As Boolean
+            Dim c1 As Integer = CompareValues(value, Value1)
+            Select Case Condition
+                Case FormatConditionEnum.Equal : Return c1 = 0
+                Case FormatConditionEnum.NotEqual : Return c1 <> 0
+                Case FormatConditionEnum.Less : Return c1 < 0
+                Case FormatConditionEnum.Greater : Return c1 > 0
+                Case FormatConditionEnum.GreaterOrEqual : Return c1 >= 0
+                Case FormatConditionEnum.LessOrEqual : Return c1 <= 0
+                Case FormatConditionEnum.Between : Return c1 >= 0 AndAlso CompareValues(value, Value2) <= 0
+                Case FormatConditionEnum.NotBetween : Return c1 < 0 OrElse CompareValues(value, Value2) > 0
+            End Select
+            Return False
+        End Function
+
+        ' Orders two cell values: empty (Nothing or DBNull) first, then numbers, dates or text.
+        Friend Shared Function CompareValues(a As Object, b As Object) As Integer
+            Dim aEmpty As Boolean = a Is Nothing OrElse IsDBNull(a), bEmpty As Boolean = b Is Nothing OrElse IsDBNull(b)
+            If aEmpty OrElse bEmpty Then Return If(aEmpty, 0, 1) - If(bEmpty, 0, 1)
+            If IsNumeric(a) AndAlso IsNumeric(b) Then Return CDbl(a).CompareTo(CDbl(b))
+            If TypeOf a Is Date AndAlso TypeOf b Is Date Then Return CDate(a).CompareTo(CDate(b))
+            Return String.Compare(a.ToString(), b.ToString(), StringComparison.CurrentCultureIgnoreCase)
+        End Function
     End Class
 
     Public Class StyleFormatConditionCollection
@@ -108,10 +253,40 @@ Namespace DevExpress.XtraGrid.Columns
     End Enum
 
     Public Class OptionsColumn
-        Public Property AllowEdit As Boolean = True
-        Public Property AllowFocus As Boolean = True
+        Friend Owner As GridColumn
+        Private _edit As Boolean = True, _focus As Boolean = True, _readOnly As Boolean
+
+        Public Property AllowEdit As Boolean
+            Get
+                Return _edit
+            End Get
+            Set(value As Boolean)
+                _edit = value
+                Owner?.Changed()
+            End Set
+        End Property
+
+        Public Property AllowFocus As Boolean
+            Get
+                Return _focus
+            End Get
+            Set(value As Boolean)
+                _focus = value
+                Owner?.Changed()
+            End Set
+        End Property
+
         Public Property AllowSort As DefaultBoolean = DefaultBoolean.Default
+
         Public Property [ReadOnly] As Boolean
+            Get
+                Return _readOnly
+            End Get
+            Set(value As Boolean)
+                _readOnly = value
+                Owner?.Changed()
+            End Set
+        End Property
     End Class
 
     Public Class OptionsColumnFilter
@@ -122,6 +297,8 @@ Namespace DevExpress.XtraGrid.Columns
 
     Public Class GridColumnSummaryItemCollection
         Inherits Collection(Of GridSummaryItem)
+
+        Friend Owner As GridColumn
 
         Public ReadOnly Property ActiveCount As Integer
             Get
@@ -134,30 +311,161 @@ Namespace DevExpress.XtraGrid.Columns
             Add(item)
             Return item
         End Function
+
+        Protected Overrides Sub InsertItem(index As Integer, item As GridSummaryItem)
+            If item.FieldName = "" AndAlso Owner IsNot Nothing Then item.FieldName = Owner.FieldName
+            MyBase.InsertItem(index, item)
+            Owner?.View?.OnSummaryChanged()
+        End Sub
     End Class
 
+    ' A column of a view. Visible/VisibleIndex, GroupIndex and SortIndex are kept contiguous by the view, as the grid keeps them.
     Public Class GridColumn
         Inherits Component
 
+        Friend _view As ColumnView
+        Friend TableColumn As DataGridViewColumn
+        Friend VisibleIndexValue As Integer = -1
+        Friend GroupIndexValue As Integer = -1
+        Friend SortIndexValue As Integer = -1
+        Friend SortOrderValue As ColumnSortOrder
+        Friend WidthValue As Integer = 75
+        Private _caption As String = "", _edit As RepositoryItem, _field As String = "", _fixed As FixedStyle
+
+        Public Sub New()
+            OptionsColumn.Owner = Me
+            Summary.Owner = Me
+        End Sub
+
+        Friend Sub Changed()
+            _view?.OnColumnChanged(Me)
+        End Sub
+
         Public ReadOnly Property AppearanceCell As New AppearanceObject()
         Public ReadOnly Property AppearanceHeader As New AppearanceObject()
-        Public Property Caption As String = ""
+
+        Public Property Caption As String
+            Get
+                Return _caption
+            End Get
+            Set(value As String)
+                _caption = value
+                Changed()
+            End Set
+        End Property
+
         Public Property ColumnEdit As RepositoryItem
-        Public Property ColumnType As Type = GetType(Object)
+            Get
+                Return _edit
+            End Get
+            Set(value As RepositoryItem)
+                _edit = value
+                TableColumn = Nothing
+                Changed()
+            End Set
+        End Property
+
+        ' The type of the bound data field (Object when the field is not in the data).
+        Public ReadOnly Property ColumnType As Type
+            Get
+                Return If(_view?.FieldType(FieldName), GetType(Object))
+            End Get
+        End Property
+
         Public ReadOnly Property DisplayFormat As New FormatInfo()
-        Public Property FieldName As String = ""
+
+        Public Property FieldName As String
+            Get
+                Return _field
+            End Get
+            Set(value As String)
+                _field = value
+                TableColumn = Nothing
+                Changed()
+            End Set
+        End Property
+
         Public Property Fixed As FixedStyle
-        Public Property GroupIndex As Integer = -1
+            Get
+                Return _fixed
+            End Get
+            Set(value As FixedStyle)
+                _fixed = value
+                Changed()
+            End Set
+        End Property
+
+        Public Property GroupIndex As Integer
+            Get
+                Return GroupIndexValue
+            End Get
+            Set(value As Integer)
+                If _view Is Nothing Then GroupIndexValue = value Else _view.PlaceGroup(Me, value)
+            End Set
+        End Property
+
         Public Property Name As String = ""
         Public ReadOnly Property OptionsColumn As New OptionsColumn()
         Public ReadOnly Property OptionsFilter As New OptionsColumnFilter()
+
+        Public Property SortIndex As Integer
+            Get
+                Return SortIndexValue
+            End Get
+            Set(value As Integer)
+                If _view Is Nothing Then SortIndexValue = value Else _view.PlaceSort(Me, value, If(value < 0, ColumnSortOrder.None, If(SortOrderValue = ColumnSortOrder.None, ColumnSortOrder.Ascending, SortOrderValue)))
+            End Set
+        End Property
+
         Public Property SortOrder As ColumnSortOrder
+            Get
+                Return SortOrderValue
+            End Get
+            Set(value As ColumnSortOrder)
+                If _view Is Nothing Then
+                    SortOrderValue = value
+                Else
+                    _view.PlaceSort(Me, If(value = ColumnSortOrder.None, -1, If(SortIndexValue >= 0, SortIndexValue, Integer.MaxValue)), value)
+                End If
+            End Set
+        End Property
+
         Public ReadOnly Property Summary As New GridColumnSummaryItemCollection()
         Public Property Tag As Object
-        Public Property View As ColumnView
-        Public Property Visible As Boolean = True
+
+        Public ReadOnly Property View As ColumnView
+            Get
+                Return _view
+            End Get
+        End Property
+
+        Public Property Visible As Boolean
+            Get
+                Return VisibleIndexValue >= 0
+            End Get
+            Set(value As Boolean)
+                If value <> Visible Then VisibleIndex = If(value, Integer.MaxValue, -1)
+            End Set
+        End Property
+
         Public Property VisibleIndex As Integer
-        Public Property Width As Integer = 75
+            Get
+                Return VisibleIndexValue
+            End Get
+            Set(value As Integer)
+                If _view Is Nothing Then VisibleIndexValue = Math.Max(value, -1) Else _view.PlaceColumn(Me, value)
+            End Set
+        End Property
+
+        Public Property Width As Integer
+            Get
+                Return WidthValue
+            End Get
+            Set(value As Integer)
+                WidthValue = value
+                Changed()
+            End Set
+        End Property
     End Class
 
     Public Class GridColumnCollection
@@ -186,13 +494,35 @@ Namespace DevExpress.XtraGrid.Columns
         End Property
 
         Protected Overrides Sub InsertItem(index As Integer, item As GridColumn)
-            item.View = _view
+            item._view = _view
             MyBase.InsertItem(index, item)
+            _view.OnColumnAdded(item)
+        End Sub
+
+        Protected Overrides Sub RemoveItem(index As Integer)
+            Dim item As GridColumn = Me(index)
+            MyBase.RemoveItem(index)
+            item._view = Nothing
+            item.TableColumn = Nothing
+            _view.OnColumnsRemoved()
+        End Sub
+
+        Protected Overrides Sub ClearItems()
+            For Each c As GridColumn In Me
+                c._view = Nothing
+                c.TableColumn = Nothing
+            Next
+            MyBase.ClearItems()
+            _view.OnColumnsRemoved()
         End Sub
     End Class
 
     Public Class GridColumnReadOnlyCollection
-        Inherits Collection(Of GridColumn)
+        Inherits ReadOnlyCollection(Of GridColumn)
+
+        Public Sub New(columns As IList(Of GridColumn))
+            MyBase.New(columns)
+        End Sub
     End Class
 
 End Namespace

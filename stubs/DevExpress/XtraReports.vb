@@ -1,6 +1,8 @@
-' Stand-in for DevExpress DevExpress.XtraReports (+ .UI): the report, its bands and report controls.
+' Stand-in for DevExpress DevExpress.XtraReports (+ .UI): the report, its bands and report controls. CreateDocument lays
+' them out with the rows of the DataSource as a plain text page, which the preview windows show and Print prints.
 Imports System.Collections.ObjectModel
 Imports System.Drawing.Printing
+Imports System.Text
 Imports DevExpress.Utils
 Imports DevExpress.XtraPrinting
 
@@ -123,22 +125,70 @@ Namespace DevExpress.XtraReports.UI
         Public ReadOnly Property DataBindings As New XRBindingCollection()
         Public Property Font As Font
         Public Property ForeColor As Color = Color.Black
-        Public Property Height As Integer
-        Public Property HeightF As Single
-        Public Property Location As Point
-        Public Property LocationF As PointF
         Public Property LocationFloat As PointFloat
         Public Property Multiline As Boolean
         Public Property Name As String = ""
         Public Property Padding As PaddingInfo
-        Public Property Size As Size
         Public Property SizeF As SizeF
         Public ReadOnly Property StylePriority As New StylePriority()
         Public Property Text As String = ""
         Public Property TextAlignment As TextAlignment
         Public Property Visible As Boolean = True
-        Public Property Width As Integer
         Public Property WordWrap As Boolean = True
+
+        Public Property Location As Point
+            Get
+                Return New Point(CInt(LocationFloat.X), CInt(LocationFloat.Y))
+            End Get
+            Set(value As Point)
+                LocationFloat = New PointFloat(value.X, value.Y)
+            End Set
+        End Property
+
+        Public Property LocationF As PointF
+            Get
+                Return New PointF(LocationFloat.X, LocationFloat.Y)
+            End Get
+            Set(value As PointF)
+                LocationFloat = New PointFloat(value.X, value.Y)
+            End Set
+        End Property
+
+        Public Property Size As Size
+            Get
+                Return System.Drawing.Size.Round(SizeF)
+            End Get
+            Set(value As Size)
+                SizeF = value
+            End Set
+        End Property
+
+        Public Property HeightF As Single
+            Get
+                Return SizeF.Height
+            End Get
+            Set(value As Single)
+                SizeF = New SizeF(SizeF.Width, value)
+            End Set
+        End Property
+
+        Public Property Height As Integer
+            Get
+                Return CInt(HeightF)
+            End Get
+            Set(value As Integer)
+                HeightF = value
+            End Set
+        End Property
+
+        Public Property Width As Integer
+            Get
+                Return CInt(SizeF.Width)
+            End Get
+            Set(value As Integer)
+                SizeF = New SizeF(value, SizeF.Height)
+            End Set
+        End Property
 
         Public Event BeforePrint As PrintEventHandler
 
@@ -346,6 +396,7 @@ Namespace DevExpress.XtraReports.UI
 
     Public Class XtraReport
         Inherits XtraReportBase
+        Implements ISupportInitialize
 
         Public ReadOnly Property Bands As New BandCollection()
         Public ReadOnly Property DefaultPrinterSettingsUsing As New DefaultPrinterSettingsUsing()
@@ -363,20 +414,256 @@ Namespace DevExpress.XtraReports.UI
         Public Property SnappingMode As SnappingMode
         Public Property Version As String = ""
 
+        Private Shared sLastPageText As String = ""
+        Private mPage As String
+        Private mCurrent As New Dictionary(Of DataTable, DataRow)
+        Private mShown As New HashSet(Of DataTable)
+        Private mRows As New List(Of DataRow)
+        Private mGroupRows As New List(Of DataRow)
+
+        ''' <summary>The page the last CreateDocument of any report laid out: its name, its bands' texts and its rows.</summary>
+        Public Shared ReadOnly Property LastPageText As String
+            Get
+                Return sLastPageText
+            End Get
+        End Property
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+
         Public Sub CreateDocument()
+            mPage = LayOut(True)
+            sLastPageText = mPage
         End Sub
 
         Public Sub Print()
+            If mPage Is Nothing Then CreateDocument()
+            Dim document As New PrintDocument With {.DocumentName = Title()}
+            document.DefaultPageSettings.Margins = Margins
+            PrintingSystem.RaiseStartPrint(document)
+            If Not HasPrinter() Then
+                ShowPage(True)
+                Return
+            End If
+            Dim lines = mPage.Split({vbCrLf}, StringSplitOptions.None), index = 0
+            AddHandler document.PrintPage,
+                Sub(sender, e)
+                    Dim y As Single = e.MarginBounds.Top
+                    Using font As New Font(FontFamily.GenericMonospace, 9)
+                        While index < lines.Length AndAlso y + font.Height <= e.MarginBounds.Bottom
+                            e.Graphics.DrawString(lines(index), font, Brushes.Black, e.MarginBounds.Left, y)
+                            y += font.Height
+                            index += 1
+                        End While
+                    End Using
+                    e.HasMorePages = index < lines.Length
+                End Sub
+            document.Print()
         End Sub
 
         Public Sub ShowPreview()
+            ShowPage(False)
         End Sub
 
         Public Sub ShowRibbonPreview()
+            ShowPage(False)
         End Sub
 
         Public Sub ShowRibbonPreviewDialog()
+            ShowPage(True)
         End Sub
+
+        Private Function Title() As String
+            Return If(Name <> "", Name, Me.GetType().Name)
+        End Function
+
+        Private Shared Function HasPrinter() As Boolean
+            Try
+                Return PrinterSettings.InstalledPrinters.Count > 0
+            Catch ex As Exception
+                Return False
+            End Try
+        End Function
+
+        Private Sub ShowPage(modal As Boolean)
+            If mPage Is Nothing Then CreateDocument()
+            Dim box As New TextBox With {.Multiline = True, .ReadOnly = True, .WordWrap = False, .ScrollBars = ScrollBars.Both,
+                .Dock = DockStyle.Fill, .Font = New Font(FontFamily.GenericMonospace, 9), .Text = mPage}
+            Dim window As New Form With {.Text = "Print Preview - " & Title(), .Size = New Size(720, 800), .StartPosition = FormStartPosition.CenterScreen}
+            window.Controls.Add(box)
+            AddHandler window.Shown, Sub() box.Select(0, 0)
+            If modal Then
+                window.ShowDialog()
+                window.Dispose()
+            Else
+                window.Show()
+            End If
+        End Sub
+
+        ' The page: the name, the bands in print order (the detail band once per row of its table, each
+        ' group header where its group starts), then the rows of the tables no bound control showed.
+        Private Function LayOut(withName As Boolean) As String
+            OnBeforePrint(New PrintEventArgs())
+            Dim page As New StringBuilder()
+            If withName Then page.Append(Title()).Append(vbCrLf)
+            Dim tables = TablesOf(DataSource)
+            Dim listed = If(MemberTable(tables) IsNot Nothing, {MemberTable(tables)}.ToList(), tables)
+            Dim detail = DetailTable(tables)
+            Dim groups = Bands.OfType(Of GroupHeaderBand)().Reverse().ToList()
+            mCurrent.Clear()
+            mShown.Clear()
+            For Each t In tables.Where(Function(x) x.Rows.Count > 0)
+                mCurrent(t) = t.Rows(0)
+            Next
+            mRows = New List(Of DataRow)
+            If detail IsNot Nothing Then
+                Dim view As New DataView(detail)
+                view.Sort = String.Join(",", groups.SelectMany(Function(g) g.GroupFields).Where(Function(f) detail.Columns.Contains(f.FieldName)).Select(Function(f) "[" & f.FieldName & "]" & If(f.SortOrder = XRColumnSortOrder.Descending, " DESC", "")))
+                mRows = view.Cast(Of DataRowView).Select(Function(v) v.Row).ToList()
+            End If
+            mGroupRows = mRows
+            WriteBands(page, BandKind.TopMargin, BandKind.ReportHeader, BandKind.PageHeader)
+            If detail Is Nothing Then
+                WriteBands(page, BandKind.Detail)
+            Else
+                Dim previous As DataRow = Nothing
+                For Each row In mRows
+                    mCurrent(detail) = row
+                    For level = 0 To groups.Count - 1
+                        Dim current = row, depth = level
+                        If previous Is Nothing OrElse Not SameGroup(previous, current, groups, depth) Then
+                            mGroupRows = mRows.Where(Function(r) SameGroup(r, current, groups, depth)).ToList()
+                            WriteControls(page, groups(depth).Controls)
+                        End If
+                    Next
+                    WriteBands(page, BandKind.Detail)
+                    previous = row
+                Next
+                mGroupRows = mRows
+            End If
+            WriteBands(page, BandKind.GroupFooter, BandKind.ReportFooter, BandKind.PageFooter, BandKind.BottomMargin)
+            For Each t In listed.Where(Function(x) Not mShown.Contains(x))
+                page.Append(t.TableName).Append(vbCrLf)
+                page.Append(String.Join(" | ", t.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName))).Append(vbCrLf)
+                For Each r As DataRow In t.Rows
+                    page.Append(String.Join(" | ", r.ItemArray.Select(Function(v) Convert.ToString(v)))).Append(vbCrLf)
+                Next
+            Next
+            Return page.ToString()
+        End Function
+
+        Private Shared Function SameGroup(a As DataRow, b As DataRow, groups As List(Of GroupHeaderBand), level As Integer) As Boolean
+            For i = 0 To level
+                For Each f In groups(i).GroupFields.Where(Function(x) a.Table.Columns.Contains(x.FieldName))
+                    If Not Equals(a(f.FieldName), b(f.FieldName)) Then Return False
+                Next
+            Next
+            Return True
+        End Function
+
+        Private Sub WriteBands(page As StringBuilder, ParamArray kinds As BandKind())
+            For Each wanted In kinds
+                For Each band In Bands.Where(Function(b) b.Kind = wanted AndAlso b.Visible)
+                    WriteControls(page, band.Controls)
+                Next
+            Next
+        End Sub
+
+        ' Controls at the same height make one line, left to right.
+        Private Sub WriteControls(page As StringBuilder, controls As IEnumerable(Of XRControl))
+            Dim line As New List(Of String)
+            Dim lineY = Integer.MinValue
+            For Each c In controls.Where(Function(x) x.Visible).OrderBy(Function(x) CInt(x.LocationFloat.Y)).ThenBy(Function(x) x.LocationFloat.X).ToList()
+                If CInt(c.LocationFloat.Y) <> lineY OrElse TypeOf c Is XRTable OrElse TypeOf c Is XRSubreport OrElse c.Controls.Count > 0 Then
+                    If line.Count > 0 Then page.Append(String.Join("  ", line)).Append(vbCrLf)
+                    line.Clear()
+                    lineY = CInt(c.LocationFloat.Y)
+                End If
+                If TypeOf c Is XRTable Then
+                    For Each row In DirectCast(c, XRTable).Rows
+                        page.Append(String.Join(" | ", row.Cells.Select(Function(cell) ControlText(cell)))).Append(vbCrLf)
+                    Next
+                ElseIf TypeOf c Is XRSubreport Then
+                    Dim source = DirectCast(c, XRSubreport).ReportSource
+                    If source IsNot Nothing Then page.Append(source.LayOut(False))
+                ElseIf c.Controls.Count > 0 Then
+                    WriteControls(page, c.Controls)
+                ElseIf ControlText(c) <> "" Then
+                    line.Add(ControlText(c))
+                End If
+            Next
+            If line.Count > 0 Then page.Append(String.Join("  ", line)).Append(vbCrLf)
+        End Sub
+
+        ' A hosted control shows its text, a bound control the value of its table's current row (a summary
+        ' the sum over its group's or the report's rows), any other its Text.
+        Private Function ControlText(c As XRControl) As String
+            If TypeOf c Is WinControlContainer Then
+                Dim hosted = DirectCast(c, WinControlContainer).WinControl
+                Return If(hosted Is Nothing, "", hosted.Text)
+            End If
+            Dim binding = c.DataBindings.FirstOrDefault(Function(b) b.PropertyName = "Text")
+            If binding Is Nothing Then Return c.Text
+            Dim tables = If(binding.DataSource Is Nothing, TablesOf(DataSource), TablesOf(binding.DataSource))
+            Dim column = binding.DataMember
+            Dim table = If(MemberTable(tables), tables.FirstOrDefault())
+            If column.Contains(".") Then
+                table = tables.FirstOrDefault(Function(t) t.TableName = column.Substring(0, column.LastIndexOf("."c)))
+                column = column.Substring(column.LastIndexOf("."c) + 1)
+            End If
+            If table Is Nothing OrElse Not table.Columns.Contains(column) Then Return ""
+            mShown.Add(table)
+            Dim label = TryCast(c, XRLabel)
+            If label IsNot Nothing AndAlso label.Summary.Running <> SummaryRunning.None Then
+                Dim rows = If(label.Summary.Running = SummaryRunning.Group AndAlso mGroupRows.Count > 0 AndAlso mGroupRows(0).Table Is table, mGroupRows, table.Rows.Cast(Of DataRow).ToList())
+                Dim total = rows.Where(Function(r) IsNumeric(r(column))).Sum(Function(r) CDec(r(column)))
+                Return FormatValue(label.Summary.FormatString, total)
+            End If
+            Return If(mCurrent.ContainsKey(table), FormatValue(binding.FormatString, mCurrent(table)(column)), "")
+        End Function
+
+        Private Shared Function FormatValue(format As String, value As Object) As String
+            If value Is DBNull.Value Then Return ""
+            Return If(String.IsNullOrEmpty(format), Convert.ToString(value), String.Format(format, value))
+        End Function
+
+        Private Shared Function TablesOf(source As Object) As List(Of DataTable)
+            If TypeOf source Is DataSet Then Return DirectCast(source, DataSet).Tables.Cast(Of DataTable).ToList()
+            If TypeOf source Is DataTable Then Return New List(Of DataTable) From {DirectCast(source, DataTable)}
+            If TypeOf source Is DataView Then Return New List(Of DataTable) From {DirectCast(source, DataView).ToTable()}
+            Return New List(Of DataTable)
+        End Function
+
+        Private Function MemberTable(tables As List(Of DataTable)) As DataTable
+            Return If(String.IsNullOrEmpty(DataMember), Nothing, tables.FirstOrDefault(Function(t) t.TableName = DataMember))
+        End Function
+
+        ' The detail band runs over DataMember's table, else over the table its bindings name.
+        Private Function DetailTable(tables As List(Of DataTable)) As DataTable
+            If MemberTable(tables) IsNot Nothing Then Return MemberTable(tables)
+            For Each band In Bands.Where(Function(b) b.Kind = BandKind.Detail)
+                For Each binding In AllControls(band.Controls).SelectMany(Function(c) c.DataBindings)
+                    If Not binding.DataMember.Contains(".") Then Return tables.FirstOrDefault()
+                    Dim table = tables.FirstOrDefault(Function(t) t.TableName = binding.DataMember.Substring(0, binding.DataMember.LastIndexOf("."c)))
+                    If table IsNot Nothing Then Return table
+                Next
+            Next
+            Return Nothing
+        End Function
+
+        Private Shared Iterator Function AllControls(controls As IEnumerable(Of XRControl)) As IEnumerable(Of XRControl)
+            For Each c In controls
+                Yield c
+                Dim children As IEnumerable(Of XRControl) = c.Controls
+                If TypeOf c Is XRTable Then children = DirectCast(c, XRTable).Rows.SelectMany(Function(r) r.Cells)
+                For Each child In AllControls(children)
+                    Yield child
+                Next
+            Next
+        End Function
     End Class
 
 End Namespace
