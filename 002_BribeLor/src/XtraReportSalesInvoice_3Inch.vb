@@ -1,4 +1,8 @@
-' Thermal sale invoice, 3 inches wide: the shop's options, the products and the totals of a DSSalesInvoice.
+' Thermal sale invoice, 3 inches wide: the 2.5 inch invoice on a wider page.
 Public Class XtraReportSalesInvoice_3Inch
+    Inherits XtraReportSalesInvoice
 
+    Public Sub New()
+        ScaleToPageWidth(300)
+    End Sub
 End Class
