@@ -351,7 +351,13 @@ Partial Public Class PurchaseBill
             ' One label holds three units, so copies round up: 7 units give 3 copies, and 9 units
             ' give 3.
             Dim nCopies As Int16 = CType(IIf(CInt(oRow.Cells(5).Value) Mod 3 = 0, CShort(CInt(oRow.Cells(5).Value) / 3), CShort(CInt(oRow.Cells(5).Value) \ 3 + 1)), Int16)
-            Dim Barcode As String = GetBarcodeForProduct(oRow.Cells(1).Value)
+            PrintLabel(oRow.Cells(1).Value, Code, nPrice, nCopies)
+        Next
+    End Sub
+
+    ' One product's labels on the report LabelPrinterType chooses; PrintBarcodes prints through it too.
+    Shared Sub PrintLabel(ByVal ProductCode As String, ByVal Code As String, ByVal nPrice As Double, ByVal nCopies As Int16)
+            Dim Barcode As String = GetBarcodeForProduct(ProductCode)
             ' Barcodes are cut to at most 13 characters. Products without a barcode are skipped.
             Barcode = Microsoft.VisualBasic.Left(Barcode, 13)
             If Barcode <> String.Empty Then
@@ -363,10 +369,9 @@ Partial Public Class PurchaseBill
                     PrintReport_Stickers(Code, nPrice, Barcode, nCopies)
                 End If
             End If
-        Next
     End Sub
 
-    Sub PrintReport(ByVal ProductName As String, ByVal Price As Double, ByVal Barcode As String, ByVal copies As Int16)
+    Shared Sub PrintReport(ByVal ProductName As String, ByVal Price As Double, ByVal Barcode As String, ByVal copies As Int16)
         Dim xtraReport = New BarcodeXtraReport
         ' The copy count is passed only through g_PrintCopies, never to the report itself.
         g_PrintCopies = copies
@@ -383,7 +388,7 @@ Partial Public Class PurchaseBill
         xtraReport.Print()
 
     End Sub
-    Sub PrintReport_Stickers(ByVal ProductName As String, ByVal Price As Double, ByVal Barcode As String, ByVal copies As Int16)
+    Shared Sub PrintReport_Stickers(ByVal ProductName As String, ByVal Price As Double, ByVal Barcode As String, ByVal copies As Int16)
         Dim xtraReport = New BarcodeXtraReport_Stickers
         g_PrintCopies = copies
         xtraReport.Label = ProductName
@@ -398,7 +403,7 @@ Partial Public Class PurchaseBill
         xtraReport.CreateDocument()
         xtraReport.Print()
     End Sub
-    Sub PrintReport_Price(ByVal ProductName As String, ByVal Price As Double, ByVal Barcode As String, ByVal copies As Int16)
+    Shared Sub PrintReport_Price(ByVal ProductName As String, ByVal Price As Double, ByVal Barcode As String, ByVal copies As Int16)
         Dim xtraReport = New BarcodeXtraReport_Price
         g_PrintCopies = copies
         xtraReport.Label = ProductName

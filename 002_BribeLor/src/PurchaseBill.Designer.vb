@@ -379,7 +379,7 @@ Partial Class PurchaseBill
         Me.lblPurchasePrice.Location = New System.Drawing.Point(449, 71)
         Me.lblPurchasePrice.Name = "lblPurchasePrice"
         Me.lblPurchasePrice.Size = New System.Drawing.Size(75, 17)
-        Me.lblPurchasePrice.Text = "Purchase Price"
+        Me.lblPurchasePrice.Text = "Purch. Price"
         '
         'txtPurchasePrice
         '
@@ -404,9 +404,9 @@ Partial Class PurchaseBill
         '
         'Label7
         '
-        Me.Label7.Location = New System.Drawing.Point(745, 19)
+        Me.Label7.Location = New System.Drawing.Point(736, 19)
         Me.Label7.Name = "Label7"
-        Me.Label7.Size = New System.Drawing.Size(80, 17)
+        Me.Label7.Size = New System.Drawing.Size(92, 17)
         Me.Label7.Text = "Batch No."
         '
         'txtBatchNo
@@ -418,9 +418,9 @@ Partial Class PurchaseBill
         '
         'Label8
         '
-        Me.Label8.Location = New System.Drawing.Point(745, 45)
+        Me.Label8.Location = New System.Drawing.Point(736, 45)
         Me.Label8.Name = "Label8"
-        Me.Label8.Size = New System.Drawing.Size(80, 17)
+        Me.Label8.Size = New System.Drawing.Size(92, 17)
         Me.Label8.Text = "Expiry Date"
         '
         'dtpExpiryDate
@@ -434,9 +434,9 @@ Partial Class PurchaseBill
         '
         'Label9
         '
-        Me.Label9.Location = New System.Drawing.Point(745, 71)
+        Me.Label9.Location = New System.Drawing.Point(736, 71)
         Me.Label9.Name = "Label9"
-        Me.Label9.Size = New System.Drawing.Size(80, 17)
+        Me.Label9.Size = New System.Drawing.Size(92, 17)
         Me.Label9.Text = "Stock On Hand"
         '
         'txtStockOnHand
@@ -562,6 +562,7 @@ Partial Class PurchaseBill
         Me.txtFreight.Name = "txtFreight"
         Me.txtFreight.Size = New System.Drawing.Size(90, 21)
         Me.txtFreight.TabIndex = 6
+        Me.txtFreight.Text = "0.00"
         Me.txtFreight.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label14
@@ -604,6 +605,7 @@ Partial Class PurchaseBill
         Me.btnShowVoucher.TabIndex = 8
         Me.btnShowVoucher.Text = "Save && Show Voucher"
         Me.btnShowVoucher.UseVisualStyleBackColor = True
+        Me.btnShowVoucher.Visible = False
         '
         'btnPrintBarcodes
         '
@@ -652,8 +654,7 @@ Partial Class PurchaseBill
         '
         'PurchaseBill
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(1022, 513)
         Me.Controls.Add(Me.dgvPurchase)
         Me.Controls.Add(Me.GroupControlItemAttributes)

@@ -76,10 +76,8 @@ Public Class AccountingTests
 
         Assert.Equal(250.0, Balance("005-005"))
         Assert.Equal(-250.0, Balance("001-001"))
-        Dim lines = Table("Select AccountCode, DebitAmount, CreditAmount From Journal Where TransactionID=" & voucher & " Order By AccountCode")
-        Assert.Equal(2, lines.Rows.Count)
-        Assert.Equal(250.0, CDbl(lines.Rows(0)("CreditAmount")))
-        Assert.Equal(250.0, CDbl(lines.Rows(1)("DebitAmount")))
+        Assert.Equal("005-005 250 0, 001-001 0 250", Lines(Sources.Journal_Voucher))
+        Assert.Equal(voucher, CLng(Scalar("Select Max(TransactionID) From Journal")))
         Assert.Equal("C-17", Scalar("Select ChequeNo From PaymentMethodDetail Where Type='Voucher' And PaymentMethod='Cheque'"))
     End Sub
 
@@ -126,6 +124,19 @@ Public Class AccountingTests
         Assert.True(sheet.BeginEdit(True))
         sheet.EditingControl.Text = text
         Assert.True(sheet.EndEdit())
+    End Sub
+
+    <Fact>
+    Public Sub JournalVoucherInViewModeOnlyShowsTheVoucher()
+        Dim accounts As New List(Of BribeLor.Utility.AccountInfoForVoucher) From {
+            New BribeLor.Utility.AccountInfoForVoucher("001-001", "Petty Cash", "Sale # 4", 300, 0),
+            New BribeLor.Utility.AccountInfoForVoucher("004-003", "Sales", "Sale # 4", 0, 300)}
+        Dim frm = Shown(New JournalVoucher With {.bViewMode = True, .VoucherID = 12, .AccountsListForVoucher = accounts})
+        Assert.Equal("12", frm.txtVoucherID.Text)
+        Assert.Equal(2, frm.lvAccounts.Items.Count)
+        Assert.Equal("300.00", frm.lblCredit.Text)
+        Assert.False(frm.btnAdd.Enabled Or frm.btnSave.Enabled Or frm.btnSelectAccount.Enabled)
+        frm.Close()
     End Sub
 
     <Fact>
@@ -204,6 +215,21 @@ Public Class AccountingTests
         Assert.Equal(2, lines.Rows.Count)
         Assert.Equal("002-002 700 0", String.Join(" ", lines.Rows(0).ItemArray))
         Assert.Equal("001-001 0 700", String.Join(" ", lines.Rows(1).ItemArray))
+    End Sub
+
+    <Fact>
+    Public Sub CancellingAPDCPayableReversesThePayment()
+        AddPDC(True)
+        Dim frm = Shown(New ViewPDCs With {.Title = "PDC Payables"})
+        frm.GridView.FocusedRowHandle = 0
+        Click(frm.btnCancelPDC)
+        Assert.Contains("PDC Cancelled.", Toasts())
+        frm.Close()
+
+        Assert.Equal(0, CInt(Scalar("Select Count(*) From Payments")) + CInt(Scalar("Select Count(*) From PaymentsDetail")))
+        Assert.Equal(0.0, CDbl(Scalar("Select AppliedAmount From PurchaseBill Where POID=1")))
+        Assert.Equal(0.0, CDbl(Scalar("Select Balance From Suppliers Where Code=1")))
+        Assert.Equal("002-002 700 0, 002-001 0 700", Lines(Sources.Payment_Reversal))
     End Sub
 
     <Fact>
@@ -450,6 +476,22 @@ Public Class AccountingTests
         Assert.Equal(DialogResult.OK, frm.DialogResult)
         Assert.Contains("New Account Added.", Toasts())
         Assert.Equal("005 Rent Debitor Expenses 0", String.Join(" ", Table("Select ParentAccountCode, Name, DebitorOrCreditor, AccountType, OpeningBalance From ChartOfAccounts Where AccountCode='005-006'").Rows(0).ItemArray))
+    End Sub
+
+    <Fact>
+    Public Sub PDCListExportsToExcel()
+        AddPDC(True)
+        Dim frm = Shown(New ViewPDCs With {.Title = "PDC Payables"})
+        Dim file = Path.Combine(Path.GetDirectoryName(CompactDatabasePath), "pdc.xls")
+        ' The save dialog: its file name box, then Save.
+        CloseDialogs(Sub() frm.Button1.PerformClick(), DialogResult.Cancel,
+                     Sub(f)
+                         f.Controls.OfType(Of ComboBox)().Single(Function(c) c.Text = "").Text = file
+                         f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Save").PerformClick()
+                     End Sub)
+        Assert.Contains("Export Done!", Toasts())
+        frm.Close()
+        Assert.Contains("Zafar Mills", IO.File.ReadAllText(file))
     End Sub
 
     <Fact>

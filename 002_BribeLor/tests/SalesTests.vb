@@ -152,15 +152,26 @@ Public Class SalesTests
     End Sub
 
     <Fact>
-    Public Sub CustomerWithASaleIsNotDeleted()
-        Dim customer = AddCustomer("Bilal")
-        Sell(customer, AddProduct("Soap", 50, 10, 30), 1)
+    Public Sub CustomerFoundByTypingIsUpdatedAndDeletedOnlyWithoutSales()
+        Dim bilal = AddCustomer("Bilal")
+        Dim kamran = AddCustomer("Kamran")
+        Sell(bilal, AddProduct("Soap", 50, 10, 30), 1)
         Dim frm = Shown(New CustomersManager)
-        frm.txtSelectCustomer.Text = "Bil"
-        frm.ListCustomers.SelectedIndex = frm.ListCustomers.FindString("Bil")
+        frm.txtSelectCustomer.Text = "bil"
+        Raise(frm.txtSelectCustomer, "OnKeyUp", New KeyEventArgs(Keys.L))
+        Assert.Equal("Bilal", frm.txtName.Text)
+        frm.txtCity.Text = "Lahore"
+        Click(frm.Button2)
+        Assert.Equal("Lahore", Scalar("Select City From Customers Where Code=" & bilal))
+
+        ' Bilal has a sale, so Delete refuses without asking; Kamran is asked about and deactivated.
         Assert.Empty(CloseDialogs(Sub() frm.Button1.PerformClick(), DialogResult.Yes))
-        Assert.Equal(1, CInt(Scalar("Select IsActive From Customers Where Code=" & customer)))
+        frm.txtSelectCustomer.Text = "Kam"
+        Raise(frm.txtSelectCustomer, "OnKeyUp", New KeyEventArgs(Keys.M))
+        Assert.Single(CloseDialogs(Sub() frm.Button1.PerformClick(), DialogResult.Yes))
         frm.Close()
+        Assert.Equal(1, CInt(Scalar("Select IsActive From Customers Where Code=" & bilal)))
+        Assert.Equal(0, CInt(Scalar("Select IsActive From Customers Where Code=" & kamran)))
     End Sub
 
     <Fact>
@@ -276,6 +287,11 @@ Public Class SalesTests
         Assert.Equal(1, CInt(Scalar("Select Count(*) From SaleReturnDetail")))
         Dim journal = Table("Select Sum(DebitAmount) D, Sum(CreditAmount) C From Journal").Rows(0)
         Assert.Equal(CDbl(journal("D")), CDbl(journal("C")), 2)
+
+        Dim past = Shown(New SaleReturn With {.bViewMode = True, .SRID = 1})
+        Assert.Equal("View Sale Return", past.Text)
+        Assert.Equal(2.0, CDbl(past.dgvSR.Rows.Cast(Of DataGridViewRow)().Single().Cells("Quantity").Value))
+        past.Close()
     End Sub
 
     <Fact>
@@ -325,8 +341,8 @@ Public Class SalesTests
             Dim tab = Find(Of TabPage)(main, parts(0))
             DirectCast(tab.Parent, TabControl).SelectedTab = tab
             Dim before = main.TabbedView1.Documents.Count
-            Dim shown = CloseDialogs(Sub() Find(Of Button)(tab, parts(1)).PerformClick())
-            Assert.True(shown.Count = 0, item & ": " & String.Join(" | ", shown))
+            Dim seen = CloseDialogs(Sub() Find(Of Button)(tab, parts(1)).PerformClick())
+            Assert.True(seen.Count = 0, item & ": " & String.Join(" | ", seen))
             Assert.Equal(before + 1, main.TabbedView1.Documents.Count)
         Next
     End Sub
