@@ -15,15 +15,6 @@ Public Class AccountingTests
         Next
     End Sub
 
-    Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal text As String) As T
-        For Each c As Control In parent.Controls
-            If TypeOf c Is T AndAlso c.Text = text Then Return DirectCast(c, T)
-            Dim inner = Find(Of T)(c, text)
-            If inner IsNot Nothing Then Return inner
-        Next
-        Return Nothing
-    End Function
-
     Private Shared Function Shown(Of T As Form)(ByVal frm As T) As T
         Assert.Empty(CloseDialogs(Sub() frm.Show()))
         Return frm
@@ -500,10 +491,10 @@ Public Class AccountingTests
         CloseDialogs(Sub() main.Show())
         For Each item In {"Accounting/Journal Voucher", "Accounting/Opening Balances", "Accounting/PDC Payables", "Accounting/PDC Receivables", "Inventory/Transfer Stock", "Inventory/Item Attributes", "Employees/Expense Manager", "Employees/Employee Payment", "Options/Options"}
             Dim parts = item.Split("/"c)
-            Dim tab = Find(Of TabPage)(main, parts(0))
+            Dim tab = FindControl(Of TabPage)(main, parts(0))
             DirectCast(tab.Parent, TabControl).SelectedTab = tab
             Dim before = main.TabbedView1.Documents.Count
-            Dim shown = CloseDialogs(Sub() Find(Of Button)(tab, parts(1)).PerformClick())
+            Dim shown = CloseDialogs(Sub() FindControl(Of Button)(tab, parts(1)).PerformClick())
             Assert.True(shown.Count = 0, item & ": " & String.Join(" | ", shown))
             Assert.Equal(before + 1, main.TabbedView1.Documents.Count)
         Next

@@ -120,29 +120,10 @@ Public Class GridReportsTests
         Return view.Columns(column).Summary.Any(Function(s) s.SummaryType = DevExpress.Data.SummaryItemType.Sum)
     End Function
 
-    Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal text As String) As T
-        For Each c As Control In parent.Controls
-            If TypeOf c Is T AndAlso c.Text = text Then Return DirectCast(c, T)
-            Dim inner = Find(Of T)(c, text)
-            If inner IsNot Nothing Then Return inner
-        Next
-        Return Nothing
-    End Function
-
-    ' Starts the main window, clicks a ribbon button as a user does and returns the tab it opened.
-    Private Shared Function Open(Of T As Form)(ByVal page As String, ByVal caption As String) As T
-        Dim main = Global.BribeLor.My.MyProject.Forms.MDIMain
-        CloseDialogs(Sub() main.Show())
-        Dim tab = Find(Of TabPage)(main, page)
-        DirectCast(tab.Parent, TabControl).SelectedTab = tab
-        Find(Of Button)(tab, caption).PerformClick()
-        Return main.MdiChildren.OfType(Of T)().Single()
-    End Function
-
     <Fact>
     Public Sub SalesMasterReportListsEachSaleWithItsProfitSummed()
         SampleBooks()
-        Dim report = Open(Of DevexGridReport2)("Reports", "Sales Master")
+        Dim report = OpenFromRibbon(Of DevexGridReport2)("Reports", "Sales Master")
         Assert.Equal("Sales Master Report", report.Text)
         Dim view = report.XtraUserControlDevexGrid1.GridView
         Dim sales = Rows(view)
@@ -158,7 +139,7 @@ Public Class GridReportsTests
     <Fact>
     Public Sub MonthlyRevenueReportGroupsSalesByMonthName()
         SampleBooks()
-        Dim report = Open(Of DevexGridReport2)("Reports", "Monthly Revenue")
+        Dim report = OpenFromRibbon(Of DevexGridReport2)("Reports", "Monthly Revenue")
         Dim months = Rows(report.XtraUserControlDevexGrid1.GridView).ToDictionary(Function(r) CStr(r("DateName")))
         Assert.Equal({"February-2024", "January-2024"}, months.Keys.OrderBy(Function(k) k))
         ' January: sales 1 and 2 and a daily expense of 50; February: sale 3 and a monthly 300.
@@ -169,7 +150,7 @@ Public Class GridReportsTests
     <Fact>
     Public Sub CustomerBalanceReportTakesTheLedgerOrTheStoredBalance()
         SampleBooks()
-        Dim view = Open(Of DevexGridReport2)("Reports", "Customer Balances").XtraUserControlDevexGrid1.GridView
+        Dim view = OpenFromRibbon(Of DevexGridReport2)("Reports", "Customer Balances").XtraUserControlDevexGrid1.GridView
         Dim customers = Rows(view).ToDictionary(Function(r) CStr(r("Customer")))
         ' Ali's ledger account took 700 - 20 + 400; Bano has no ledger account, so her stored
         ' balance of 75 + 100 counts.
@@ -183,14 +164,14 @@ Public Class GridReportsTests
     <Fact>
     Public Sub ExportWritesTheReportRowsToTheChosenFile()
         SampleBooks()
-        Dim grid = Open(Of DevexGridReport2)("Reports", "Sales Master").XtraUserControlDevexGrid1
+        Dim grid = OpenFromRibbon(Of DevexGridReport2)("Reports", "Sales Master").XtraUserControlDevexGrid1
         Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xls")
         ' The save dialog takes the file name as a user types it and presses Save.
         CloseDialogs(Sub() grid.Button1.PerformClick(), DialogResult.OK,
                      Sub(dialog)
-                         If Find(Of ComboBox)(dialog, "") Is Nothing Then Return
-                         Find(Of ComboBox)(dialog, "").Text = file
-                         Find(Of Button)(dialog, "Save").PerformClick()
+                         If FindControl(Of ComboBox)(dialog, "") Is Nothing Then Return
+                         FindControl(Of ComboBox)(dialog, "").Text = file
+                         FindControl(Of Button)(dialog, "Save").PerformClick()
                      End Sub)
         Dim lines = IO.File.ReadAllLines(file)
         IO.File.Delete(file)
@@ -202,7 +183,7 @@ Public Class GridReportsTests
     Public Sub TrialBalanceDebitsEqualCreditsAfterASale()
         SampleBooks()
         AddSale(4, Now, "1", 10, {300, 120})
-        Dim accounts = Rows(Open(Of TrialBalance)("Accounting", "Trial Balance").XtraUserControlDevexGrid1.GridView)
+        Dim accounts = Rows(OpenFromRibbon(Of TrialBalance)("Accounting", "Trial Balance").XtraUserControlDevexGrid1.GridView)
         ' Only this month's sale is activity; the 2024 sales are in the beginning balances.
         Assert.Equal(430, accounts.Sum(Function(r) CDbl(r("TotalDebits"))))
         Assert.Equal(430, accounts.Sum(Function(r) CDbl(r("TotalCredits"))))
@@ -213,7 +194,7 @@ Public Class GridReportsTests
     <Fact>
     Public Sub PrintPreviewShowsTheTitleCriteriaAndRows()
         SampleBooks()
-        Dim grid = Open(Of TrialBalance)("Accounting", "Trial Balance").XtraUserControlDevexGrid1
+        Dim grid = OpenFromRibbon(Of TrialBalance)("Accounting", "Trial Balance").XtraUserControlDevexGrid1
         Dim page As String = ""
         CloseDialogs(Sub() grid.btnPrintReport.PerformClick(), DialogResult.OK, Sub(preview) page = preview.Controls.OfType(Of TextBox)().Single().Text)
         Assert.Contains("Trial Balance", page)
@@ -224,7 +205,7 @@ Public Class GridReportsTests
     <Fact>
     Public Sub LedgerShowsTheRunningBalanceOfAnAccountAsDrOrCr()
         SampleBooks()
-        Dim grid = Open(Of Ledger)("Accounting", "General Ledger").XtraUserControlDevexGrid1
+        Dim grid = OpenFromRibbon(Of Ledger)("Accounting", "General Ledger").XtraUserControlDevexGrid1
         Dim refreshed As Integer = 0
         AddHandler grid.CustomEventRefreshButtonClicked, Sub() refreshed += 1
         ' A receipt of 1200 from Ali, made after the ledger opened, shows on Refresh.
@@ -240,7 +221,7 @@ Public Class GridReportsTests
     <Fact>
     Public Sub BalanceSheetGroupsByAccountTypeAndBalances()
         SampleBooks()
-        Dim form = Open(Of BalanceSheet)("Accounting", "Balance Sheet")
+        Dim form = OpenFromRibbon(Of BalanceSheet)("Accounting", "Balance Sheet")
         Dim type = form.XtraUserControlDevexGrid1.GridView.Columns("AccountType")
         Assert.Equal(0, type.GroupIndex)
         Assert.False(type.Visible)

@@ -14,30 +14,6 @@ Public Class StartTests
         ConnectionString_Compact = mOldConnection
     End Sub
 
-    ' Shows the main window as the start does (Load runs), closing any modal window it opens.
-    Private Shared Function Start() As MDIMain
-        Dim main = Global.BribeLor.My.MyProject.Forms.MDIMain
-        CloseDialogs(Sub() main.Show())
-        Application.DoEvents()
-        Return main
-    End Function
-
-    Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal text As String) As T
-        For Each c As Control In parent.Controls
-            If TypeOf c Is T AndAlso c.Text = text Then Return DirectCast(c, T)
-            Dim inner = Find(Of T)(c, text)
-            If inner IsNot Nothing Then Return inner
-        Next
-        Return Nothing
-    End Function
-
-    ' Clicks a ribbon button as a user does: its page's tab first, then the button.
-    Private Shared Sub ClickRibbon(ByVal main As MDIMain, ByVal page As String, ByVal caption As String)
-        Dim tab = Find(Of TabPage)(main, page)
-        DirectCast(tab.Parent, TabControl).SelectedTab = tab
-        Find(Of Button)(tab, caption).PerformClick()
-    End Sub
-
     Private Shared Function Resource(ByVal name As String) As DataSet
         Dim ds As New DataSet
         ds.ReadXml(GetType(MDIMain).Assembly.GetManifestResourceStream(name))
@@ -48,7 +24,7 @@ Public Class StartTests
     Public Sub FirstStartCreatesTheDatabaseAndASecondStartReusesIt()
         CompactDatabasePath = Path.Combine(Path.GetTempPath(), "BribeLorTests", Guid.NewGuid().ToString("N"), "BribeLor.sdf")
         ConnectionString_Compact = "Data Source=" + CompactDatabasePath
-        Start().Close()
+        StartMain().Close()
         Assert.True(File.Exists(CompactDatabasePath))
 
         Dim tables = Table("select distinct table_name from INFORMATION_SCHEMA.Columns").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)).ToLower()).ToList()
@@ -56,7 +32,7 @@ Public Class StartTests
             Assert.Contains(CStr(r("tablename")).ToLower(), tables)
         Next
 
-        Start().Close()
+        StartMain().Close()
         For Each seed As DataTable In Resource("BribeLor.SeedData.xml").Tables
             Assert.Equal(seed.Rows.Count, CInt(Scalar("Select Count(*) From [" & seed.TableName & "]")))
         Next
@@ -65,10 +41,10 @@ Public Class StartTests
     <Fact>
     Public Sub MainWindowShowsTrialStatusAndOpensScreensAsTabs()
         UseFreshDatabase()
-        Dim main = Start()
+        Dim main = StartMain()
         Assert.Equal("1", g_SelectedCompanyCode)
         Assert.Contains("(Trial Version)", main.Text)
-        Assert.NotNull(Find(Of Label)(main.ribbonStatusBar, "Trial version only supports 500 transactions at max. Only 500 transaction remaining. Please consider purchasing the software."))
+        Assert.NotNull(FindControl(Of Label)(main.ribbonStatusBar, "Trial version only supports 500 transactions at max. Only 500 transaction remaining. Please consider purchasing the software."))
 
         Dim before = main.TabbedView1.Documents.Count
         ClickRibbon(main, "Sales", "Sales Dashboard")
@@ -85,7 +61,7 @@ Public Class StartTests
     <Fact>
     Public Sub SwitchingTheCompanyClosesTheTabsAndSetsTheSelectedCompany()
         UseFreshDatabase()
-        Dim main = Start()
+        Dim main = StartMain()
         ClickRibbon(main, "Sales", "Sales Dashboard")
         Assert.NotEqual(0, main.TabbedView1.Documents.Count)
 
@@ -105,7 +81,7 @@ Public Class StartTests
     <Fact>
     Public Sub ExitClosesTheMainWindow()
         UseFreshDatabase()
-        Dim main = Start()
+        Dim main = StartMain()
         ClickRibbon(main, "Help", "Exit")
         Assert.True(main.IsDisposed)
     End Sub

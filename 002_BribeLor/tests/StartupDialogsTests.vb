@@ -32,21 +32,6 @@ Public Class StartupDialogsTests
         Return main
     End Function
 
-    Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal text As String) As T
-        For Each c As Control In parent.Controls
-            If TypeOf c Is T AndAlso c.Text = text Then Return DirectCast(c, T)
-            Dim inner = Find(Of T)(c, text)
-            If inner IsNot Nothing Then Return inner
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Sub ClickRibbon(ByVal main As MDIMain, ByVal page As String, ByVal caption As String)
-        Dim tab = Find(Of TabPage)(main, page)
-        DirectCast(tab.Parent, TabControl).SelectedTab = tab
-        Find(Of Button)(tab, caption).PerformClick()
-    End Sub
-
     Private Shared Sub AddUser(ByVal login As String, ByVal password As String, ByVal role As String, ByVal name As String)
         ExecuteNonQuery("Insert Into EmployeeManager (EmployeeCode, Name, Login, Password, Role, IsActive) Values (" & (CInt(Scalar("Select Count(*) From EmployeeManager")) + 1) & ", '" & name & "', '" & login & "', '" & password & "', '" & role & "', 1)")
     End Sub
@@ -107,7 +92,7 @@ Public Class StartupDialogsTests
                          wiz.rdLocYes.Checked = True
                          wiz.rdAccYes.Checked = True
                          wiz.WizardControl1.SelectedPageIndex = wiz.WizardControl1.Pages.Count - 1
-                         Find(Of Button)(wiz.WizardControl1, "Finish").PerformClick()
+                         FindControl(Of Button)(wiz.WizardControl1, "Finish").PerformClick()
                      End Sub).Close()
         Assert.Contains(shown, Function(s) s.StartsWith("BribeLor Configuration Wizard"))
         Assert.Equal("Green Pharmacy", Scalar("Select Value From Options Where Name='BusinessTitle'"))
