@@ -79,7 +79,7 @@ Public Class Ledger
 
             If bFirstTime Then
                 ' An empty payment method leaves the title as "Journal Voucher".
-                If dr("PaymentMethod") <> "" Then VoucherType = dr("PaymentMethod") & " Voucher"
+                If dr("PaymentMethod").ToString <> "" Then VoucherType = dr("PaymentMethod") & " Voucher"
                 DS.Main.AddMainRow(EntryDate, TransactionID, "", "", "", dr("PaymentMethod"), dr("BankName"), dr("BankAccountNumber"), dr("ChequeNo"), dr("ChequeDate"), VoucherType)
 
                 bFirstTime = False

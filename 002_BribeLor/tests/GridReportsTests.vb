@@ -219,6 +219,18 @@ Public Class GridReportsTests
     End Sub
 
     <Fact>
+    Public Sub LedgerPrintsTheVoucherOfTheChosenLineWithNoPaymentMethod()
+        SampleBooks()
+        Dim ledger = OpenFromRibbon(Of Ledger)("Accounting", "General Ledger")
+        Dim view = ledger.XtraUserControlDevexGrid1.GridView
+        view.FocusedRowHandle = Rows(view).FindIndex(Function(r) CStr(r("Account")).EndsWith(" Ali"))
+        Assert.Empty(CloseDialogs(Sub() ledger.btnPrintVoucher.PerformClick()))
+        Dim page = DevExpress.XtraReports.UI.XtraReport.LastPageText
+        Assert.Contains("Journal Voucher", page)
+        Assert.Contains("Ali", page)
+    End Sub
+
+    <Fact>
     Public Sub BalanceSheetGroupsByAccountTypeAndBalances()
         SampleBooks()
         Dim form = OpenFromRibbon(Of BalanceSheet)("Accounting", "Balance Sheet")
