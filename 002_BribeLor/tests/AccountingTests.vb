@@ -15,16 +15,6 @@ Public Class AccountingTests
         Next
     End Sub
 
-    Private Shared Function Shown(Of T As Form)(ByVal frm As T) As T
-        Assert.Empty(CloseDialogs(Sub() frm.Show()))
-        Return frm
-    End Function
-
-    ' Clicks as a user does; a message box or dialog the click opens fails the test with its text.
-    Private Shared Sub Click(ByVal button As Button)
-        Assert.Empty(CloseDialogs(Sub() button.PerformClick()))
-    End Sub
-
     Private Shared Function Balance(ByVal account As String) As Double
         Return CDbl(Scalar("Select ClosingBalance From ChartOfAccounts Where AccountCode='" & account & "'"))
     End Function
@@ -152,15 +142,6 @@ Public Class AccountingTests
         Assert.Equal(5000.0, CDbl(view.GetRowCellValue(RowOf(view, "Account", "001-001"), "BeginningBalance")))
         Assert.Equal(5000.0, CDbl(view.GetRowCellValue(RowOf(view, "Account", "003-001"), "EndingBalance")))
         tb.Close()
-    End Sub
-
-    Private Shared Sub Execute(ByVal ParamArray commands As Object())
-        Dim db As New DBConn
-        db.Open()
-        For Each c In commands
-            If TypeOf c Is String Then db.ExecuteNonQuery(CStr(c)) Else db.ExecuteNonQuery(c, True)
-        Next
-        db.Close()
     End Sub
 
     ' A post-dated cheque (PaymentMethodDetail ID 1, amount 700) to or from party 1: a payment to

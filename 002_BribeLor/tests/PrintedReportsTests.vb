@@ -5,15 +5,6 @@ Imports DevExpress.XtraReports.UI
 <Collection("Database")>
 Public Class PrintedReportsTests
 
-    Private Shared Sub Execute(ByVal command As SqlClient.SqlCommand)
-        Dim db As New DBConn
-        db.Open()
-        Try
-            db.ExecuteNonQuery(command)
-        Finally
-            db.Close()
-        End Try
-    End Sub
 
     Private Shared Sub SetOption(ByVal name As String, ByVal value As String)
         Dim db As New DBConn

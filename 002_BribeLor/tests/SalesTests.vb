@@ -16,41 +16,8 @@ Public Class SalesTests
         Next
     End Sub
 
-    ' The main window as the start shows it.
-    Private Shared Function Start() As MDIMain
-        Dim main = Global.BribeLor.My.MyProject.Forms.MDIMain
-        CloseDialogs(Sub() main.Show())
-        Return main
-    End Function
-
-    Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal text As String) As T
-        For Each c As Control In parent.Controls
-            If TypeOf c Is T AndAlso c.Text = text Then Return DirectCast(c, T)
-            Dim inner = Find(Of T)(c, text)
-            If inner IsNot Nothing Then Return inner
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Function Shown(Of T As Form)(ByVal frm As T) As T
-        Assert.Empty(CloseDialogs(Sub() frm.Show()))
-        Return frm
-    End Function
-
     Private Shared Sub Pick(ByVal lookup As DevExpress.XtraEditors.BaseEdit, ByVal value As Object)
         Assert.Empty(CloseDialogs(Sub() lookup.EditValue = value))
-    End Sub
-
-    ' Clicks as a user does; a message box or dialog the click opens fails the test with its text.
-    Private Shared Sub Click(ByVal button As Button)
-        Assert.Empty(CloseDialogs(Sub() button.PerformClick()))
-    End Sub
-
-    Private Shared Sub Execute(ByVal query As String)
-        Dim db As New DBConn
-        db.Open()
-        db.ExecuteNonQuery(query)
-        db.Close()
     End Sub
 
     Private Shared Function AddCustomer(ByVal name As String) As Long
@@ -69,6 +36,7 @@ Public Class SalesTests
         frm.Close()
         Dim code = CLng(Scalar("Select Code From ProductsManager Where Name='" & name & "'"))
         Execute("Update ProductsManager Set CurrentStockLoose=" & stock & ", CurrentValue=" & stock * cost & " Where Code=" & code)
+        Execute(BribeLor.cmd.GetCommand_StockByLocation_Insert(1, code, "", stock, CDec(stock * cost)).CommandText)
         Return code
     End Function
 
@@ -108,9 +76,8 @@ Public Class SalesTests
         Assert.Equal(GetCustomersHeaderAccount(), Scalar("Select ParentAccountCode From ChartOfAccounts Where AccountCode='" & account & "'"))
     End Sub
 
-    ' Add_ChartOfAccounts writes on its own connection while the product insert's transaction is
-    ' open; SQL Server Compact locks rows, the SQLite stand-in the whole file ("database file is locked").
-    <Fact(Skip:="waits on the SqlServerCe stand-in: a second connection cannot write during a transaction")>
+    ' Add_ChartOfAccounts writes on its own connection while the product insert's transaction is open.
+    <Fact>
     Public Sub AddingProductMakesItsLedgerAccounts()
         Execute("Update Options Set Value='1' Where Name='AutomaticInventoryLedgers'")
         BribeLor.Utility.GlobalOptions.LoadOptions()
@@ -202,6 +169,7 @@ Public Class SalesTests
         Assert.Equal(2, CInt(Scalar("Select Count(*) From SalesDetail Where SaleID=" & id)))
         Assert.Equal(47.0, Stock(rice))
         Assert.Equal(18.0, Stock(oil))
+        Assert.Equal(47, CInt(Scalar("Select Stock From StockByLocation Where LocationCode=1 And ProductCode=" & rice)))
         Assert.Equal(2, CInt(Scalar("Select Count(*) From InventoryLedger Where SourceID=" & id)))
         Dim journal = Table("Select Sum(DebitAmount) D, Sum(CreditAmount) C, Count(*) N From Journal").Rows(0)
         Assert.True(CInt(journal("N")) >= 10)
@@ -250,7 +218,7 @@ Public Class SalesTests
         Assert.Equal(30.0, Stock(salt))
 
         ' The sale opens as a tab of the main window.
-        Dim main = Start()
+        Dim main = StartMain()
         Dim view = Shown(New NewSaleOrderPharma With {.bViewMode = True, .InvoiceID = 1})
         Assert.Equal(1, view.dgvNewSaleOrder.Rows.Count)
         Click(view.btnConvertToSale)
@@ -283,6 +251,7 @@ Public Class SalesTests
         frm.Close()
 
         Assert.Equal(37.0, Stock(sugar))
+        Assert.Equal(37, CInt(Scalar("Select Stock From StockByLocation Where LocationCode=1 And ProductCode=" & sugar)))
         Assert.Equal(180.0, CDbl(Scalar("Select TotalAmount From SaleReturn Where CustomerCode=" & customer)))
         Assert.Equal(1, CInt(Scalar("Select Count(*) From SaleReturnDetail")))
         Dim journal = Table("Select Sum(DebitAmount) D, Sum(CreditAmount) C From Journal").Rows(0)
@@ -335,13 +304,13 @@ Public Class SalesTests
 
     <Fact>
     Public Sub EachSalesScreenOpensFromItsRibbonButton()
-        Dim main = Start()
+        Dim main = StartMain()
         For Each item In {"Sales/New Sale", "Sales/New Sale Order", "Sales/Sales Register", "Sales/Sale Return", "Sales/Customer Receipt", "Sales/Customers", "Inventory/Products"}
             Dim parts = item.Split("/"c)
-            Dim tab = Find(Of TabPage)(main, parts(0))
+            Dim tab = FindControl(Of TabPage)(main, parts(0))
             DirectCast(tab.Parent, TabControl).SelectedTab = tab
             Dim before = main.TabbedView1.Documents.Count
-            Dim seen = CloseDialogs(Sub() Find(Of Button)(tab, parts(1)).PerformClick())
+            Dim seen = CloseDialogs(Sub() FindControl(Of Button)(tab, parts(1)).PerformClick())
             Assert.True(seen.Count = 0, item & ": " & String.Join(" | ", seen))
             Assert.Equal(before + 1, main.TabbedView1.Documents.Count)
         Next

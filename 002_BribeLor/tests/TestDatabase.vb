@@ -115,4 +115,24 @@ Public Module TestDatabase
         ClickRibbon(main, page, caption)
         Return main.MdiChildren.OfType(Of T)().Single()
     End Function
+
+    Public Function Shown(Of T As Form)(ByVal frm As T) As T
+        Assert.Empty(CloseDialogs(Sub() frm.Show()))
+        Return frm
+    End Function
+
+    ' Clicks as a user does; a message box or dialog the click opens fails the test with its text.
+    Public Sub Click(ByVal button As Button)
+        Assert.Empty(CloseDialogs(Sub() button.PerformClick()))
+    End Sub
+
+    ' Runs each command (SQL text or a cmd builder's SqlCommand) on one connection.
+    Public Sub Execute(ByVal ParamArray commands As Object())
+        Dim db As New DBConn
+        db.Open()
+        For Each c In commands
+            If TypeOf c Is String Then db.ExecuteNonQuery(CStr(c)) Else db.ExecuteNonQuery(c, True)
+        Next
+        db.Close()
+    End Sub
 End Module

@@ -68,7 +68,8 @@ Namespace System.Data.SqlServerCe
             Next
             Connection.ForgetColumns()
             tr = New TSql(AddressOf Connection.ColumnType, types)
-            Dim c As New SqliteCommand(tr.Translate(CommandText), Connection.Db)
+            Dim sql = tr.Translate(CommandText)
+            Dim c As New SqliteCommand(sql, If(tr.IsDml, Connection.WriteDb(), Connection.Db))
             c.CommandTimeout = SqlCeConnection.LockTimeout
             For Each p In Parameters
                 c.Parameters.Add(New SqliteParameter(p.Name, TSqlValues.Bind(p.Value)))

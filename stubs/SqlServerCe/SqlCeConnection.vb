@@ -11,6 +11,11 @@ Namespace System.Data.SqlServerCe
         Friend Const LockTimeout As Integer = 2
 
         Private Shared ReadOnly Catalogs As New Dictionary(Of String, KeyValuePair(Of Long, Dictionary(Of String, String)))
+        ' SQLite lets one connection write a file at a time. SQL CE locks only what a transaction
+        ' touches, so a write on another connection of the same thread, while this file's
+        ' transaction is open, runs on the transaction's connection instead of waiting for it.
+        Private Shared ReadOnly Writers As New Dictionary(Of String, SqlCeConnection)
+        Private mWriterThread As Integer
         Private mColumns As Dictionary(Of String, String)
 
         Friend Db As SqliteConnection
@@ -41,15 +46,39 @@ Namespace System.Data.SqlServerCe
 
         Public Sub Close()
             If Db Is Nothing Then Return
+            EndWrite()
             Db.Dispose()
             Db = Nothing
             Transaction = Nothing
+        End Sub
+
+        ' The connection a write of this one runs on: its own, or the one holding this file's open
+        ' transaction on the same thread.
+        Friend Function WriteDb() As SqliteConnection
+            If Transaction Is Nothing Then
+                SyncLock Writers
+                    Dim w As SqlCeConnection = Nothing
+                    If Writers.TryGetValue(FilePath, w) AndAlso w.mWriterThread = Threading.Thread.CurrentThread.ManagedThreadId Then Return w.Db
+                End SyncLock
+            End If
+            Return Db
+        End Function
+
+        Friend Sub EndWrite()
+            SyncLock Writers
+                Dim w As SqlCeConnection = Nothing
+                If Writers.TryGetValue(FilePath, w) AndAlso w Is Me Then Writers.Remove(FilePath)
+            End SyncLock
         End Sub
 
         Public Function BeginTransaction(ByVal isolationLevel As IsolationLevel) As SqlCeTransaction
             If Db Is Nothing Then Throw New InvalidOperationException("The connection is not open.")
             Exec("BEGIN")
             Transaction = New SqlCeTransaction(Me)
+            mWriterThread = Threading.Thread.CurrentThread.ManagedThreadId
+            SyncLock Writers
+                Writers(FilePath) = Me
+            End SyncLock
             Return Transaction
         End Function
 
@@ -127,6 +156,7 @@ Namespace System.Data.SqlServerCe
                 Throw New InvalidOperationException("This SqlCeTransaction has completed; it is no longer usable.")
             End If
             mConnection.Exec(sql)
+            mConnection.EndWrite()
             mConnection.Transaction = Nothing
             mConnection = Nothing
         End Sub
