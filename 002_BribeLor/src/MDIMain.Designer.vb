@@ -284,6 +284,7 @@ Partial Class MDIMain
         Me.Controls.Add(Me.ribbonStatusBar)
         Me.Controls.Add(Me.ribbonControl)
         Me.ClientSize = New System.Drawing.Size(1264, 760)
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.Name = "MDIMain"
         Me.Text = "BribeLor"
         Me.ResumeLayout(False)
