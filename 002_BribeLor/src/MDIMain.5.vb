@@ -123,21 +123,7 @@ Partial Public Class MDIMain
 
     Private Sub BarButtonItem43_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem43.ItemClick
 
-        Dim item As New DevexGridReport2
-
-        Dim sQuery As String = ""
-
-        ' Negative loose stock is clamped to 0 before the comparison, so CurrentStockLoose -3 with
-        ' a minimum of 10 gives Stock 0 and the product is listed. Only products found in at least
-        ' one purchase bill are included, and distinct keeps one row per product. Rows whose
-        ' MinimumStockLevelPack is -1 are excluded.
-        sQuery = "Select Code as [Product Code], Name as [Product Name], Company, Stock AS [Current Stock] from (select *, Case When CurrentStockLoose <= 0 then 0 else CurrentStockLoose end as Stock from ProductsManager ) P Inner Join (Select distinct ProductCode From PurchaseBillDetail) PB on PB.ProductCode=P.Code Where IsActive=1 And Stock < MinimumStockLevelPack and MinimumStockLevelPack <> -1"
-
-        ' Sorts on the raw value, so products with negative stock come before those at zero.
-        sQuery = sQuery & " Order By CurrentStockLoose asc "
-        item.Query = sQuery
-        item.SummaryColumnsCommaList = ""
-        item.Title = "Low Stock Report"
+        Dim item As New LowStockReport
 
         AddFormToTabbedView(item, item.Title, False, False)
 
@@ -145,19 +131,7 @@ Partial Public Class MDIMain
 
     Private Sub BarButtonItem44_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem44.ItemClick
 
-        Dim item As New DevexGridReport2
-
-        Dim sQuery As String = ""
-        Dim sExpiryDays As String = CStr(GlobalOptions.ExpiryDays)
-
-        ' getdate()+N adds N days, so an ExpiryDays of 30 lists batches that expire before thirty
-        ' days from now, including batches already expired. Only rows with stock > 0 are returned.
-        ' Style 106 gives "dd mon yyyy", and the spaces become dashes.
-        sQuery = sQuery & "select ProductCode, Name, Company, BatchNo, Case When Stock <= 0 then 0 else CurrentStockLoose end as [Current Stock], replace(convert(nvarchar(50), ExpiryDate, 106),' ', '-') as ExpiryDate from ExpiryManager X Inner Join ProductsManager P ON P.Code=X.ProductCode Where ExpiryDate < (getdate()+" & sExpiryDays & ") and stock > 0 "
-        sQuery = sQuery & " order by ExpiryDate, [Current Stock] "
-        item.Query = sQuery
-        item.SummaryColumnsCommaList = ""
-        item.Title = "Expiry Report"
+        Dim item As New ExpiryReport
 
         AddFormToTabbedView(item, item.Title, False, False)
 
