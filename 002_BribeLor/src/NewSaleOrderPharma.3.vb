@@ -304,8 +304,7 @@ Partial Public Class NewSaleOrderPharma
             ' per-unit discount in cell 11, with a blank discount read as 0. For example, 50 × 3 −
             ' 3 × 5 = 135, which is written to cell 12.
             dSubTotal = (CDbl(dgvNewSaleOrder.Rows(e.RowIndex).Cells(6).Value) * CDbl(dgvNewSaleOrder.Rows(e.RowIndex).Cells(7).Value)) - (CDbl(dgvNewSaleOrder.Rows(e.RowIndex).Cells(7).Value) * CDbl(IIf(dgvNewSaleOrder.Rows(e.RowIndex).Cells(11).Value.ToString() = String.Empty, 0, dgvNewSaleOrder.Rows(e.RowIndex).Cells(11).Value)))
-            ' Mono raises CellValueChanged on every write, so an unchanged total is not written again.
-            If Not Equals(dgvNewSaleOrder.Rows(e.RowIndex).Cells(12).Value, dSubTotal) Then dgvNewSaleOrder.Rows(e.RowIndex).Cells(12).Value = dSubTotal
+            SetCellValue(dgvNewSaleOrder.Rows(e.RowIndex).Cells(12), dSubTotal)
 
             If bViewMode Then
                 'Recalculate Discount

@@ -38,8 +38,7 @@ Partial Public Class NewSalePharma
             TransactionValue = CDbl(dgvNewSale.Rows(e.RowIndex).Cells(6).Value) * CDbl(dgvNewSale.Rows(e.RowIndex).Cells(7).Value) - (CDbl(dgvNewSale.Rows(e.RowIndex).Cells(7).Value) * _
                                CDbl(IIf(dgvNewSale.Rows(e.RowIndex).Cells(11).Value.ToString = String.Empty, 0, dgvNewSale.Rows(e.RowIndex).Cells(11).Value)))
 
-            ' Mono raises CellValueChanged on every write, so an unchanged total is not written again.
-            If Not Equals(dgvNewSale.Rows(e.RowIndex).Cells(12).Value, TransactionValue) Then dgvNewSale.Rows(e.RowIndex).Cells(12).Value = TransactionValue
+            SetCellValue(dgvNewSale.Rows(e.RowIndex).Cells(12), TransactionValue)
             'Calculate Discount Percentage Again
             If bViewMode Then
                 If CDbl(txtDiscountRs.Text) > 0 Then

@@ -239,12 +239,6 @@ Partial Public Class PurchaseBill
    
     End Sub
 
-    ' Mono raises CellValueChanged for an equal value too; setting only a changed value keeps the handler from
-    ' calling itself without end.
-    Private Sub SetCellValue(ByVal cell As DataGridViewCell, ByVal value As Object)
-        If Not Object.Equals(cell.Value, value) Then cell.Value = value
-    End Sub
-
     Private Sub txtBarcode_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtBarcode.TextChanged
 
     End Sub

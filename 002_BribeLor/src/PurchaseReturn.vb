@@ -1019,11 +1019,6 @@ AttributeValidationSkip:
 
     End Sub
 
-    ' Mono raises CellValueChanged for an equal value too; setting only a changed value keeps the handler from
-    ' calling itself without end.
-    Private Sub SetCellValue(ByVal cell As DataGridViewCell, ByVal value As Object)
-        If Not Object.Equals(cell.Value, value) Then cell.Value = value
-    End Sub
 
     Private Sub cmbType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbType.SelectedIndexChanged
         If txtProductCode.Text.Trim <> String.Empty Then

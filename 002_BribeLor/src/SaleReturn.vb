@@ -1064,9 +1064,8 @@ Public Class SaleReturn
         Try
             Dim iQuantity As Double = CDbl(dgvSR.Rows(e.RowIndex).Cells("Quantity").Value)
             Dim dLineTotal As Double = CDbl(dgvSR.Rows(e.RowIndex).Cells(6).Value) * iQuantity
-            ' Mono raises CellValueChanged on every write, so unchanged values are not written again.
-            If Not Equals(dgvSR.Rows(e.RowIndex).Cells(7).Value, iQuantity) Then dgvSR.Rows(e.RowIndex).Cells(7).Value = iQuantity
-            If Not Equals(dgvSR.Rows(e.RowIndex).Cells(9).Value, dLineTotal) Then dgvSR.Rows(e.RowIndex).Cells(9).Value = dLineTotal
+            SetCellValue(dgvSR.Rows(e.RowIndex).Cells(7), iQuantity)
+            SetCellValue(dgvSR.Rows(e.RowIndex).Cells(9), dLineTotal)
             UpdateTotals()
         Catch ex As Exception
 

@@ -477,6 +477,11 @@ Partial Module mdlGeneral
         Next
 
     End Sub
+    ' Mono raises CellValueChanged for an equal value too; setting only a changed value keeps a
+    ' CellValueChanged handler that writes its own row from calling itself without end.
+    Public Sub SetCellValue(ByVal cell As DataGridViewCell, ByVal value As Object)
+        If Not Object.Equals(cell.Value, value) Then cell.Value = value
+    End Sub
     Public Sub ResizeVerticalGrid(ByRef Grid As VGridControl)
         Grid.RowHeaderWidth = Grid.Width / 2
         Grid.RecordWidth = Grid.Width / 2
