@@ -151,14 +151,6 @@ Namespace DevExpress.XtraGrid.Views.Base
 
     Public Class FocusedColumnChangedEventArgs
         Inherits EventArgs
-
-        Public Sub New(prevFocusedColumn As GridColumn, focusedColumn As GridColumn)
-            Me.PrevFocusedColumn = prevFocusedColumn
-            Me.FocusedColumn = focusedColumn
-        End Sub
-
-        Public ReadOnly Property FocusedColumn As GridColumn
-        Public ReadOnly Property PrevFocusedColumn As GridColumn
     End Class
 
     Public Delegate Sub FocusedColumnChangedEventHandler(sender As Object, e As FocusedColumnChangedEventArgs)
@@ -166,13 +158,11 @@ Namespace DevExpress.XtraGrid.Views.Base
     Public Class FocusedRowChangedEventArgs
         Inherits EventArgs
 
-        Public Sub New(prevFocusedRowHandle As Integer, focusedRowHandle As Integer)
-            Me.PrevFocusedRowHandle = prevFocusedRowHandle
+        Public Sub New(focusedRowHandle As Integer)
             Me.FocusedRowHandle = focusedRowHandle
         End Sub
 
         Public ReadOnly Property FocusedRowHandle As Integer
-        Public ReadOnly Property PrevFocusedRowHandle As Integer
     End Class
 
     Public Delegate Sub FocusedRowChangedEventHandler(sender As Object, e As FocusedRowChangedEventArgs)
@@ -355,7 +345,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Public ReadOnly Items As New DataTable()
         End Class
 
-        Private Const InvalidRow As Integer = Integer.MinValue, NewItemRow As Integer = Integer.MinValue + 1
+        Private Const InvalidRow As Integer = GridControl.InvalidRowHandle, NewItemRow As Integer = InvalidRow + 1
         Private _grid As GridControl            ' the control the view is shown in (Nothing when not shown)
         Private _source As DataView             ' the rows of the data source
         Private _rows As DataView               ' the same rows in the order shown
@@ -604,33 +594,25 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 Dim text As String = Nothing
                 Return If(LookupOf(lookup).Texts.TryGetValue(Convert.ToString(value), text), text, Convert.ToString(value))
             End If
-            Dim format As String = column.DisplayFormat.FormatString
-            If column.DisplayFormat.FormatType <> FormatType.None AndAlso format <> "" Then
-                If format.Contains("{") Then Return String.Format(format, value)
-                If TypeOf value Is IFormattable Then Return CType(value, IFormattable).ToString(format, Nothing)
-            End If
-            Return Convert.ToString(value)
+            If column.DisplayFormat.FormatType = FormatType.None Then Return Convert.ToString(value)
+            Return ListData.Format(value, column.DisplayFormat)
         End Function
 
         ' The value/text pairs of a lookup column's editor, read again when its list changes.
         Private Function LookupOf(item As RepositoryItemLookUpEditBase) As LookupList
-            Dim view As DataView = ToDataView(item.DataSource)
+            Dim rows As IList = item.GetListRows()
             Dim list As LookupList = Nothing
-            If _lookups.TryGetValue(item, list) AndAlso list.Source Is item.DataSource AndAlso list.Count = If(view?.Count, 0) Then Return list
-            list = New LookupList With {.Source = item.DataSource, .Count = If(view?.Count, 0)}
+            If _lookups.TryGetValue(item, list) AndAlso list.Source Is item.DataSource AndAlso list.Count = rows.Count Then Return list
+            list = New LookupList With {.Source = item.DataSource, .Count = rows.Count}
             list.Items.Columns.Add("Value")
             list.Items.Columns.Add("Text")
-            Dim valueField As String = If(item.ValueMember <> "", item.ValueMember, item.DisplayMember)
-            Dim textField As String = If(item.DisplayMember <> "", item.DisplayMember, valueField)
-            If view IsNot Nothing AndAlso view.Table.Columns.Contains(valueField) AndAlso view.Table.Columns.Contains(textField) Then
-                For Each r As DataRowView In view
-                    Dim key As String = Convert.ToString(r(valueField))
-                    If Not list.Texts.ContainsKey(key) Then
-                        list.Texts.Add(key, Convert.ToString(r(textField)))
-                        list.Items.Rows.Add(key, list.Texts(key))
-                    End If
-                Next
-            End If
+            For Each r As Object In rows
+                Dim key As String = Convert.ToString(item.GetKeyValue(r))
+                If Not list.Texts.ContainsKey(key) Then
+                    list.Texts.Add(key, item.GetRowDisplayText(r))
+                    list.Items.Rows.Add(key, list.Texts(key))
+                End If
+            Next
             _lookups(item) = list
             Return list
         End Function
@@ -649,7 +631,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             _quiet = True
             Try
                 For Each field As DataColumn In _source.Table.Columns
-                    Columns.Add(New GridColumn With {.FieldName = field.ColumnName, .Caption = field.Caption, .Name = "col" & field.ColumnName, .VisibleIndex = Columns.Count})
+                    Columns.Add(New GridColumn With {.FieldName = field.ColumnName, .Caption = field.Caption, .VisibleIndex = Columns.Count})
                 Next
             Finally
                 _quiet = False
@@ -771,16 +753,14 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
         Private Sub SetFocusedRow(value As Integer)
             If value = _focusedRow Then Return
-            Dim previous As Integer = _focusedRow
             _focusedRow = value
-            RaiseEvent FocusedRowChanged(Me, New FocusedRowChangedEventArgs(previous, value))
+            RaiseEvent FocusedRowChanged(Me, New FocusedRowChangedEventArgs(value))
         End Sub
 
         Private Sub SetFocusedColumn(value As GridColumn)
             If value Is _focusedColumn Then Return
-            Dim previous As GridColumn = _focusedColumn
             _focusedColumn = value
-            RaiseEvent FocusedColumnChanged(Me, New FocusedColumnChangedEventArgs(previous, value))
+            RaiseEvent FocusedColumnChanged(Me, New FocusedColumnChangedEventArgs())
         End Sub
 
         ' With MultiSelect the rows the user or code selected; without it the focused row.
@@ -942,8 +922,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 Case HorzAlignment.Far : e.CellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             End Select
             For Each condition As StyleFormatCondition In FormatConditions
-                If (condition.Column Is column OrElse condition.ApplyToRow) AndAlso condition.Appearance.BackColor <> Color.Empty AndAlso
-                   condition.Matches(If(condition.Column Is Nothing, Nothing, CellValue(e.RowIndex, condition.Column.FieldName))) Then
+                If condition.Column Is column AndAlso condition.Appearance.BackColor <> Color.Empty AndAlso condition.Matches(CellValue(e.RowIndex, column.FieldName)) Then
                     e.CellStyle.BackColor = condition.Appearance.BackColor
                 End If
             Next

@@ -37,7 +37,6 @@ Namespace DevExpress.XtraGrid
         Implements ISupportInitialize
 
         Public Const InvalidRowHandle As Integer = Integer.MinValue
-        Public Const NewItemRowHandle As Integer = Integer.MinValue + 1
 
         Friend ReadOnly Sheet As New GridSheet With {.Dock = DockStyle.Fill, .AutoGenerateColumns = False, .AllowUserToDeleteRows = False,
             .BackgroundColor = SystemColors.Window, .BorderStyle = BorderStyle.FixedSingle, .EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2}
@@ -91,54 +90,39 @@ Namespace DevExpress.XtraGrid
 
         Friend UserInput As Boolean
 
-        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+        ' Runs a handler of the user's mouse or keys with UserInput set.
+        Private Sub AsUserInput(handler As Action)
             Dim was As Boolean = UserInput
             UserInput = True
             Try
-                MyBase.OnMouseDown(e)
+                handler()
             Finally
                 UserInput = was
             End Try
+        End Sub
+
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            AsUserInput(Sub() MyBase.OnMouseDown(e))
         End Sub
 
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
-            Dim was As Boolean = UserInput
-            UserInput = True
-            Try
-                MyBase.OnMouseMove(e)
-            Finally
-                UserInput = was
-            End Try
+            AsUserInput(Sub() MyBase.OnMouseMove(e))
         End Sub
 
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
-            Dim was As Boolean = UserInput
-            UserInput = True
-            Try
-                MyBase.OnKeyDown(e)
-            Finally
-                UserInput = was
-            End Try
+            AsUserInput(Sub() MyBase.OnKeyDown(e))
         End Sub
 
         Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
-            Dim was As Boolean = UserInput
-            UserInput = True
-            Try
-                Return MyBase.ProcessDialogKey(keyData)
-            Finally
-                UserInput = was
-            End Try
+            Dim handled As Boolean
+            AsUserInput(Sub() handled = MyBase.ProcessDialogKey(keyData))
+            Return handled
         End Function
 
         Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
-            Dim was As Boolean = UserInput
-            UserInput = True
-            Try
-                Return MyBase.ProcessDataGridViewKey(e)
-            Finally
-                UserInput = was
-            End Try
+            Dim handled As Boolean
+            AsUserInput(Sub() handled = MyBase.ProcessDataGridViewKey(e))
+            Return handled
         End Function
     End Class
 
@@ -194,7 +178,6 @@ Namespace DevExpress.XtraGrid
 
     Public Class StyleFormatCondition
         Public ReadOnly Property Appearance As New AppearanceObject()
-        Public Property ApplyToRow As Boolean
         Public Property Column As GridColumn
         Public Property Condition As FormatConditionEnum
         Public Property Value1 As Object
@@ -404,18 +387,8 @@ Namespace DevExpress.XtraGrid.Columns
             End Set
         End Property
 
-        Public Property Name As String = ""
         Public ReadOnly Property OptionsColumn As New OptionsColumn()
         Public ReadOnly Property OptionsFilter As New OptionsColumnFilter()
-
-        Public Property SortIndex As Integer
-            Get
-                Return SortIndexValue
-            End Get
-            Set(value As Integer)
-                If _view Is Nothing Then SortIndexValue = value Else _view.PlaceSort(Me, value, If(value < 0, ColumnSortOrder.None, If(SortOrderValue = ColumnSortOrder.None, ColumnSortOrder.Ascending, SortOrderValue)))
-            End Set
-        End Property
 
         Public Property SortOrder As ColumnSortOrder
             Get

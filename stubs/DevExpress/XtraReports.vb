@@ -418,7 +418,6 @@ Namespace DevExpress.XtraReports.UI
         Private mPage As String
         Private mCurrent As New Dictionary(Of DataTable, DataRow)
         Private mShown As New HashSet(Of DataTable)
-        Private mRows As New List(Of DataRow)
         Private mGroupRows As New List(Of DataRow)
 
         ''' <summary>The page the last CreateDocument of any report laid out: its name, its bands' texts and its rows.</summary>
@@ -518,31 +517,31 @@ Namespace DevExpress.XtraReports.UI
             For Each t In tables.Where(Function(x) x.Rows.Count > 0)
                 mCurrent(t) = t.Rows(0)
             Next
-            mRows = New List(Of DataRow)
+            Dim rows As New List(Of DataRow)
             If detail IsNot Nothing Then
                 Dim view As New DataView(detail)
                 view.Sort = String.Join(",", groups.SelectMany(Function(g) g.GroupFields).Where(Function(f) detail.Columns.Contains(f.FieldName)).Select(Function(f) "[" & f.FieldName & "]" & If(f.SortOrder = XRColumnSortOrder.Descending, " DESC", "")))
-                mRows = view.Cast(Of DataRowView).Select(Function(v) v.Row).ToList()
+                rows = view.Cast(Of DataRowView).Select(Function(v) v.Row).ToList()
             End If
-            mGroupRows = mRows
+            mGroupRows = rows
             WriteBands(page, BandKind.TopMargin, BandKind.ReportHeader, BandKind.PageHeader)
             If detail Is Nothing Then
                 WriteBands(page, BandKind.Detail)
             Else
                 Dim previous As DataRow = Nothing
-                For Each row In mRows
+                For Each row In rows
                     mCurrent(detail) = row
                     For level = 0 To groups.Count - 1
                         Dim current = row, depth = level
                         If previous Is Nothing OrElse Not SameGroup(previous, current, groups, depth) Then
-                            mGroupRows = mRows.Where(Function(r) SameGroup(r, current, groups, depth)).ToList()
+                            mGroupRows = rows.Where(Function(r) SameGroup(r, current, groups, depth)).ToList()
                             WriteControls(page, groups(depth).Controls)
                         End If
                     Next
                     WriteBands(page, BandKind.Detail)
                     previous = row
                 Next
-                mGroupRows = mRows
+                mGroupRows = rows
             End If
             WriteBands(page, BandKind.GroupFooter, BandKind.ReportFooter, BandKind.PageFooter, BandKind.BottomMargin)
             For Each t In listed.Where(Function(x) Not mShown.Contains(x))
@@ -591,8 +590,9 @@ Namespace DevExpress.XtraReports.UI
                     If source IsNot Nothing Then page.Append(source.LayOut(False))
                 ElseIf c.Controls.Count > 0 Then
                     WriteControls(page, c.Controls)
-                ElseIf ControlText(c) <> "" Then
-                    line.Add(ControlText(c))
+                Else
+                    Dim text = ControlText(c)
+                    If text <> "" Then line.Add(text)
                 End If
             Next
             If line.Count > 0 Then page.Append(String.Join("  ", line)).Append(vbCrLf)
@@ -633,7 +633,6 @@ Namespace DevExpress.XtraReports.UI
         Private Shared Function TablesOf(source As Object) As List(Of DataTable)
             If TypeOf source Is DataSet Then Return DirectCast(source, DataSet).Tables.Cast(Of DataTable).ToList()
             If TypeOf source Is DataTable Then Return New List(Of DataTable) From {DirectCast(source, DataTable)}
-            If TypeOf source Is DataView Then Return New List(Of DataTable) From {DirectCast(source, DataView).ToTable()}
             Return New List(Of DataTable)
         End Function
 
