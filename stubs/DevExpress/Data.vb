@@ -13,7 +13,6 @@ Namespace DevExpress.Data
         Max
         Count
         Average
-        Custom
         None
     End Enum
 

@@ -11,9 +11,6 @@ Namespace DevExpress.XtraBars.Docking2010
         Private mMdiParent As Form
         Private mView As BaseView
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(container As IContainer)
             container.Add(Me)
         End Sub
@@ -72,14 +69,10 @@ Namespace DevExpress.XtraBars.Docking2010.Views
         End Sub
     End Class
 
-    Public Class BaseDocumentCollection
-        Inherits Collection(Of BaseDocument)
-    End Class
-
     Public Class BaseView
         Inherits Component
 
-        Public ReadOnly Property Documents As New BaseDocumentCollection()
+        Public ReadOnly Property Documents As New Collection(Of BaseDocument)()
 
         Friend Overridable Sub Attach(parent As Form)
         End Sub
@@ -96,18 +89,18 @@ End Namespace
 Namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
 
     Public Class TabbedViewController
+        Private ReadOnly mView As TabbedView
+
         Public Sub New(view As TabbedView)
-            Me.View = view
+            mView = view
         End Sub
 
-        Public ReadOnly Property View As TabbedView
-
         Public Sub Activate(document As BaseDocument)
-            View.Select(document)
+            mView.Select(document)
         End Sub
 
         Public Function AddDocument(form As Form) As BaseDocument
-            Return View.Add(form)
+            Return mView.Add(form)
         End Function
     End Class
 

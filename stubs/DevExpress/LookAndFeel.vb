@@ -10,10 +10,7 @@ Namespace DevExpress.LookAndFeel
             End Get
         End Property
 
-        Public Property SkinName As String
-
         Public Sub SetSkinStyle(skinName As String)
-            Me.SkinName = skinName
         End Sub
     End Class
 

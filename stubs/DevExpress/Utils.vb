@@ -25,9 +25,7 @@ Namespace DevExpress.Utils
 
     Public Enum VertAlignment
         [Default]
-        Top
         Center
-        Bottom
     End Enum
 
     Public Class AppearanceOptions
@@ -66,14 +64,10 @@ Namespace DevExpress.Utils
         Public Property FormatType As FormatType
     End Class
 
-    Public Class ImageCollectionImages
-        Inherits Collection(Of Image)
-    End Class
-
     Public Class ImageCollection
         Inherits Component
 
-        Public ReadOnly Property Images As New ImageCollectionImages()
+        Public ReadOnly Property Images As New Collection(Of Image)()
 
         Public Sub AddImage(image As Image)
             Images.Add(image)
@@ -82,10 +76,7 @@ Namespace DevExpress.Utils
 
     Public Class KeyShortcut
         Public Sub New(key As Shortcut)
-            Me.Key = key
         End Sub
-
-        Public ReadOnly Property Key As Shortcut
     End Class
 
     Public Structure PointFloat

@@ -8,18 +8,10 @@ Namespace DevExpress.XtraBars
     Public Enum BarItemVisibility
         Always
         Never
-        OnlyInCustomizing
-        OnlyInRuntime
     End Enum
 
     Public Class ItemClickEventArgs
         Inherits EventArgs
-
-        Public Sub New(item As BarItem)
-            Me.Item = item
-        End Sub
-
-        Public ReadOnly Property Item As BarItem
     End Class
 
     Public Delegate Sub ItemClickEventHandler(sender As Object, e As ItemClickEventArgs)
@@ -81,7 +73,7 @@ Namespace DevExpress.XtraBars
 
         Protected Overridable Function CreateControl() As Control
             Dim b As New Button With {.FlatStyle = FlatStyle.Flat, .Margin = New Padding(1)}
-            AddHandler b.Click, Sub() OnItemClick(New ItemClickEventArgs(Me))
+            AddHandler b.Click, Sub() OnItemClick(New ItemClickEventArgs())
             Return b
         End Function
 
@@ -231,8 +223,6 @@ Namespace DevExpress.XtraBars.Ribbon
 
     Public Enum RibbonQuickAccessToolbarLocation
         [Default]
-        Above
-        Below
         Hidden
     End Enum
 

@@ -7,40 +7,24 @@ Namespace DevExpress.XtraEditors.Controls
     Public Enum BorderStyles
         [Default]
         NoBorder
-        Simple
     End Enum
 
     Public Enum ButtonPredefines
-        Glyph
-        Close
-        Right
-        Left
-        Up
-        Down
         Ellipsis
         Combo
-        Minus
         Plus
-        OK
-        Delete
-        Undo
         Redo
-        Search
-        Clear
     End Enum
 
     Public Enum PictureSizeMode
         Clip
         Stretch
-        Zoom
         Squeeze
     End Enum
 
     Public Enum PictureStoreMode
         [Default]
-        [Object]
         ByteArray
-        Image
     End Enum
 
     Public Enum TextEditStyles
@@ -62,21 +46,7 @@ Namespace DevExpress.XtraEditors.Controls
     End Class
 
     Public Class EditorButtonCollection
-        Inherits Collection(Of EditorButton)
-
-        Friend Event Changed As EventHandler
-
-        Protected Overrides Sub InsertItem(index As Integer, item As EditorButton)
-            MyBase.InsertItem(index, item) : RaiseEvent Changed(Me, EventArgs.Empty)
-        End Sub
-
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index) : RaiseEvent Changed(Me, EventArgs.Empty)
-        End Sub
-
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems() : RaiseEvent Changed(Me, EventArgs.Empty)
-        End Sub
+        Inherits ObservableCollection(Of EditorButton)
 
         Public Sub AddRange(buttons As EditorButton())
             For Each b As EditorButton In buttons
@@ -98,25 +68,7 @@ Namespace DevExpress.XtraEditors.Controls
     Public Delegate Sub ButtonPressedEventHandler(sender As Object, e As ButtonPressedEventArgs)
 
     Public Class ComboBoxItemCollection
-        Inherits Collection(Of Object)
-
-        Friend Event Changed As EventHandler
-
-        Protected Overrides Sub InsertItem(index As Integer, item As Object)
-            MyBase.InsertItem(index, item) : RaiseEvent Changed(Me, EventArgs.Empty)
-        End Sub
-
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index) : RaiseEvent Changed(Me, EventArgs.Empty)
-        End Sub
-
-        Protected Overrides Sub SetItem(index As Integer, item As Object)
-            MyBase.SetItem(index, item) : RaiseEvent Changed(Me, EventArgs.Empty)
-        End Sub
-
-        Protected Overrides Sub ClearItems()
-            MyBase.ClearItems() : RaiseEvent Changed(Me, EventArgs.Empty)
-        End Sub
+        Inherits ObservableCollection(Of Object)
 
         Public Sub AddRange(items As Object())
             For Each o As Object In items
@@ -126,9 +78,6 @@ Namespace DevExpress.XtraEditors.Controls
     End Class
 
     Public Class LookUpColumnInfo
-        Public Sub New()
-        End Sub
-
         Public Sub New(fieldName As String, width As Integer, caption As String)
             Me.FieldName = fieldName
             Me.Width = width
@@ -139,10 +88,6 @@ Namespace DevExpress.XtraEditors.Controls
         Public Property Caption As String = ""
         Public Property FieldName As String = ""
         Public Property Width As Integer
-    End Class
-
-    Public Class LookUpColumnInfoCollection
-        Inherits Collection(Of LookUpColumnInfo)
     End Class
 
 End Namespace

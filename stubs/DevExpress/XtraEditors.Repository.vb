@@ -14,13 +14,7 @@ Namespace DevExpress.XtraEditors.Mask
 
     Public Enum MaskType
         None
-        DateTime
-        DateTimeAdvancingCaret
-        Numeric
-        RegEx
         Regular
-        Simple
-        Custom
     End Enum
 
     Public Class MaskProperties
@@ -184,10 +178,6 @@ Namespace DevExpress.XtraEditors.Repository
         Public Property TextEditStyle As TextEditStyles
     End Class
 
-    Public Class RepositoryItemTimeEdit
-        Inherits RepositoryItemButtonEdit
-    End Class
-
     Public Class RepositoryItemSpinEdit
         Inherits RepositoryItemButtonEdit
 
@@ -228,7 +218,7 @@ Namespace DevExpress.XtraEditors.Repository
     Public Class RepositoryItemDateEdit
         Inherits RepositoryItemPopupBase
 
-        Public ReadOnly Property VistaTimeProperties As New RepositoryItemTimeEdit()
+        Public ReadOnly Property VistaTimeProperties As New RepositoryItemButtonEdit()
 
         Protected Overrides Function NewEditor() As BaseEdit
             Return New DateEdit()
@@ -333,7 +323,7 @@ Namespace DevExpress.XtraEditors.Repository
         Inherits RepositoryItemLookUpEditBase
 
         Public ReadOnly Property AppearanceDropDownHeader As New AppearanceObject()
-        Public ReadOnly Property Columns As New LookUpColumnInfoCollection()
+        Public ReadOnly Property Columns As New Collection(Of LookUpColumnInfo)()
         Public Property DropDownRows As Integer = 7
         Public Property PopupWidth As Integer
 

@@ -3,6 +3,7 @@
 ' PictureBox, CheckBox) with its settings in a typed Properties. EditValue is the value; EditValueChanged fires when code
 ' or the user changes it. Lookups list their rows in a ComboBox they fill themselves; editor buttons other than the
 ' drop-down sit at the right and raise ButtonClick (PerformClick(button) does the same from code).
+Imports System.Collections.Specialized
 Imports DevExpress.Utils
 Imports DevExpress.XtraEditors.Controls
 Imports DevExpress.XtraEditors.Repository
@@ -18,14 +19,6 @@ Namespace DevExpress.XtraEditors
             Return MessageBox.Show(text)
         End Function
 
-        Public Shared Function Show(text As String, caption As String) As DialogResult
-            Return MessageBox.Show(text, caption)
-        End Function
-
-        Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons) As DialogResult
-            Return MessageBox.Show(text, caption, buttons)
-        End Function
-
         Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
             Return MessageBox.Show(text, caption, buttons, icon)
         End Function
@@ -34,14 +27,6 @@ Namespace DevExpress.XtraEditors
     Public Enum ImageLocation
         [Default]
         TopCenter
-        TopLeft
-        TopRight
-        MiddleCenter
-        MiddleLeft
-        MiddleRight
-        BottomCenter
-        BottomLeft
-        BottomRight
     End Enum
 
     Public Class SimpleButton
@@ -396,15 +381,15 @@ Namespace DevExpress.XtraEditors
         Protected Overrides Sub ApplyProperties()
             MyBase.ApplyProperties()
             If _watched IsNot Properties.Buttons Then
-                If _watched IsNot Nothing Then RemoveHandler _watched.Changed, AddressOf ShowButtons
+                If _watched IsNot Nothing Then RemoveHandler _watched.CollectionChanged, AddressOf ShowButtons
                 _watched = Properties.Buttons
-                AddHandler _watched.Changed, AddressOf ShowButtons
+                AddHandler _watched.CollectionChanged, AddressOf ShowButtons
             End If
-            ShowButtons(Nothing, EventArgs.Empty)
+            ShowButtons(Nothing, Nothing)
         End Sub
 
         ' One small button per editor button; the drop-down (Combo) button is the inner control's own arrow.
-        Private Sub ShowButtons(sender As Object, e As EventArgs)
+        Private Sub ShowButtons(sender As Object, e As NotifyCollectionChangedEventArgs)
             For Each old In _buttonBar.Controls.Cast(Of Control).ToList()
                 old.Dispose()
             Next
@@ -422,11 +407,8 @@ Namespace DevExpress.XtraEditors
         Private Shared Function ButtonText(eb As EditorButton) As String
             Select Case eb.Kind
                 Case ButtonPredefines.Plus : Return "+"
-                Case ButtonPredefines.Minus : Return "-"
                 Case ButtonPredefines.Redo : Return ChrW(&H21BB)
-                Case ButtonPredefines.Ellipsis : Return "..."
-                Case ButtonPredefines.Delete, ButtonPredefines.Close, ButtonPredefines.Clear : Return "x"
-                Case Else : Return If(eb.Caption <> "", eb.Caption.Substring(0, 1), "?")
+                Case Else : Return "..."
             End Select
         End Function
 
@@ -441,13 +423,9 @@ Namespace DevExpress.XtraEditors
         End Sub
     End Class
 
-    Public Class PopupBaseEdit
-        Inherits ButtonEdit
-    End Class
-
     ' A date picker; EditValue is a Date (Nothing shows an empty box).
     Public Class DateEdit
-        Inherits PopupBaseEdit
+        Inherits ButtonEdit
 
         Public Sub New()
             AddHandler Picker.ValueChanged, AddressOf PickerValueChanged
@@ -509,7 +487,7 @@ Namespace DevExpress.XtraEditors
 
     ' A combo box of Properties.Items; EditValue is the chosen item (or the typed text when the text editor is on).
     Public Class ComboBoxEdit
-        Inherits PopupBaseEdit
+        Inherits ButtonEdit
 
         Private _watched As ComboBoxItemCollection
         Private _itemsDirty As Boolean
@@ -540,9 +518,9 @@ Namespace DevExpress.XtraEditors
         Protected Overrides Sub ApplyProperties()
             MyBase.ApplyProperties()
             If _watched IsNot Properties.Items Then
-                If _watched IsNot Nothing Then RemoveHandler _watched.Changed, AddressOf ItemsChanged
+                If _watched IsNot Nothing Then RemoveHandler _watched.CollectionChanged, AddressOf ItemsChanged
                 _watched = Properties.Items
-                AddHandler _watched.Changed, AddressOf ItemsChanged
+                AddHandler _watched.CollectionChanged, AddressOf ItemsChanged
                 _itemsDirty = True
             End If
             Combo.DropDownStyle = If(Properties.TextEditStyle = TextEditStyles.Standard, ComboBoxStyle.DropDown, ComboBoxStyle.DropDownList)
@@ -550,7 +528,7 @@ Namespace DevExpress.XtraEditors
             ShowEditValue()
         End Sub
 
-        Private Sub ItemsChanged(sender As Object, e As EventArgs)
+        Private Sub ItemsChanged(sender As Object, e As NotifyCollectionChangedEventArgs)
             _itemsDirty = True
         End Sub
 
@@ -623,7 +601,7 @@ Namespace DevExpress.XtraEditors
     ' The lookups: the rows of Properties.DataSource (in list order, filters applied) are the choices; EditValue is the
     ' chosen row's ValueMember, the box shows its DisplayMember and the list shows the popup columns.
     Public Class LookUpEditBase
-        Inherits PopupBaseEdit
+        Inherits ButtonEdit
 
         Private _choicesDirty As Boolean = True
 
@@ -723,21 +701,6 @@ Namespace DevExpress.XtraEditors
             e.DrawFocusRectangle()
         End Sub
 
-        ' The position of the chosen row in the list (-1 for none); setting it chooses that row.
-        Protected Property RowIndex As Integer
-            Get
-                Dim rows = LookupProperties.GetListRows()
-                For i = 0 To rows.Count - 1
-                    If ListData.SameValue(LookupProperties.GetKeyValue(rows(i)), EditValue) Then Return i
-                Next
-                Return -1
-            End Get
-            Set(value As Integer)
-                Dim rows = LookupProperties.GetListRows()
-                EditValue = If(value >= 0 AndAlso value < rows.Count, LookupProperties.GetKeyValue(rows(value)), Nothing)
-            End Set
-        End Property
-
         Public Overrides Property Text As String
             Get
                 Return If(InnerControl Is Nothing, MyBase.Text, LookupProperties.GetDisplayText(EditValue))
@@ -765,22 +728,24 @@ Namespace DevExpress.XtraEditors
             Return New RepositoryItemLookUpEdit()
         End Function
 
+        ' The position of the chosen row in the list (-1 for none); setting it chooses that row.
         Public Property ItemIndex As Integer
             Get
-                Return RowIndex
+                Dim rows = Properties.GetListRows()
+                For i = 0 To rows.Count - 1
+                    If ListData.SameValue(Properties.GetKeyValue(rows(i)), EditValue) Then Return i
+                Next
+                Return -1
             End Get
             Set(value As Integer)
-                RowIndex = value
+                Dim rows = Properties.GetListRows()
+                EditValue = If(value >= 0 AndAlso value < rows.Count, Properties.GetKeyValue(rows(value)), Nothing)
             End Set
         End Property
     End Class
 
-    Public Class GridLookUpEditBase
-        Inherits LookUpEditBase
-    End Class
-
     Public Class GridLookUpEdit
-        Inherits GridLookUpEditBase
+        Inherits LookUpEditBase
 
         Public Shadows ReadOnly Property Properties As RepositoryItemGridLookUpEdit
             Get
@@ -794,7 +759,7 @@ Namespace DevExpress.XtraEditors
     End Class
 
     Public Class SearchLookUpEdit
-        Inherits GridLookUpEditBase
+        Inherits LookUpEditBase
 
         Public Shadows ReadOnly Property Properties As RepositoryItemSearchLookUpEdit
             Get

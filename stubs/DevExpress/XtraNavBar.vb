@@ -7,39 +7,27 @@ Namespace DevExpress.XtraNavBar
         Inherits Component
 
         Public Sub New(caption As String)
-            Me.Caption = caption
         End Sub
 
-        Public Property Caption As String
         Public Property Enabled As Boolean = True
         Public Property SmallImageIndex As Integer = -1
-    End Class
-
-    Public Class NavBarItemLinkCollection
-        Inherits Collection(Of NavBarItem)
     End Class
 
     Public Class NavBarGroup
         Inherits Component
 
         Public Sub New(caption As String)
-            Me.Caption = caption
         End Sub
 
-        Public Property Caption As String
         Public Property Expanded As Boolean
-        Public ReadOnly Property ItemLinks As New NavBarItemLinkCollection()
+        Public ReadOnly Property ItemLinks As New Collection(Of NavBarItem)()
         Public Property SmallImage As Image
-    End Class
-
-    Public Class NavBarGroupCollection
-        Inherits Collection(Of NavBarGroup)
     End Class
 
     Public Class NavBarControl
         Inherits Panel
 
-        Public ReadOnly Property Groups As New NavBarGroupCollection()
+        Public ReadOnly Property Groups As New Collection(Of NavBarGroup)()
         Public Property SmallImages As ImageList
 
         Public Sub BeginUpdate()

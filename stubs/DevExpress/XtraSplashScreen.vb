@@ -33,22 +33,21 @@ Namespace DevExpress.XtraSplashScreen
     Public Class SplashScreenManager
         Inherits Component
 
+        Private ReadOnly _parentForm As Form
+        Private ReadOnly _waitFormType As Type
         Private _form As Form
 
         Public Sub New(parentForm As Form, waitFormType As Type, useFadeIn As Boolean, useFadeOut As Boolean)
-            Me.ParentForm = parentForm
-            Me.WaitFormType = waitFormType
+            _parentForm = parentForm
+            _waitFormType = waitFormType
         End Sub
-
-        Public ReadOnly Property ParentForm As Form
-        Public ReadOnly Property WaitFormType As Type
 
         Public Sub ShowWaitForm()
             If _form IsNot Nothing Then Return
-            _form = CType(Activator.CreateInstance(WaitFormType), Form)
-            If ParentForm IsNot Nothing Then
+            _form = CType(Activator.CreateInstance(_waitFormType), Form)
+            If _parentForm IsNot Nothing Then
                 _form.StartPosition = FormStartPosition.Manual
-                _form.Location = New Point(ParentForm.Left + (ParentForm.Width - _form.Width) \ 2, ParentForm.Top + (ParentForm.Height - _form.Height) \ 2)
+                _form.Location = New Point(_parentForm.Left + (_parentForm.Width - _form.Width) \ 2, _parentForm.Top + (_parentForm.Height - _form.Height) \ 2)
             End If
             _form.Show()
             _form.Update()

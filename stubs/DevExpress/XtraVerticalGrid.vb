@@ -71,18 +71,6 @@ Namespace DevExpress.XtraVerticalGrid.Rows
             Grid?.RowsChanged()
         End Sub
 
-        Protected Overrides Sub SetItem(index As Integer, item As BaseRow)
-            MyBase.SetItem(index, item)
-            item.ParentRow = _ownerRow
-            item.Attach(Grid)
-            Grid?.RowsChanged()
-        End Sub
-
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index)
-            Grid?.RowsChanged()
-        End Sub
-
         Protected Overrides Sub ClearItems()
             MyBase.ClearItems()
             Grid?.RowsChanged()
@@ -91,9 +79,6 @@ Namespace DevExpress.XtraVerticalGrid.Rows
 
     Public Class CategoryRow
         Inherits BaseRow
-
-        Public Sub New()
-        End Sub
 
         Public Sub New(caption As String)
             Me.Caption = caption

@@ -77,18 +77,12 @@ Namespace DevExpress.XtraWizard
     End Class
 
     Public Class WizardPageCollection
-        Inherits Collection(Of BaseWizardPage)
-
-        Friend Event Changed As EventHandler
+        Inherits ObservableCollection(Of BaseWizardPage)
 
         Public Sub AddRange(pages As BaseWizardPage())
             For Each p As BaseWizardPage In pages
                 Add(p)
             Next
-        End Sub
-
-        Protected Overrides Sub InsertItem(index As Integer, item As BaseWizardPage)
-            MyBase.InsertItem(index, item) : RaiseEvent Changed(Me, EventArgs.Empty)
         End Sub
     End Class
 
@@ -111,7 +105,7 @@ Namespace DevExpress.XtraWizard
             AddHandler _back.Click, Sub(s, e) SelectedPageIndex -= 1
             AddHandler _next.Click, AddressOf NextClicked
             AddHandler _cancel.Click, Sub(s, e) FindForm()?.Close()
-            AddHandler Pages.Changed, Sub(s, e) ShowPage()
+            AddHandler Pages.CollectionChanged, Sub(s, e) ShowPage()
         End Sub
 
         Public Property Image As Image
@@ -127,12 +121,6 @@ Namespace DevExpress.XtraWizard
             End Set
         End Property
 
-        Public ReadOnly Property SelectedPage As BaseWizardPage
-            Get
-                Return If(Pages.Count > 0, Pages(_selectedIndex), Nothing)
-            End Get
-        End Property
-
         Private Sub PlaceButtons()
             Dim x = _buttons.Width - 8
             For Each b In New Button() {_cancel, _next, _back}
@@ -142,7 +130,7 @@ Namespace DevExpress.XtraWizard
         End Sub
 
         Private Sub ShowPage()
-            Dim current = SelectedPage
+            Dim current = If(Pages.Count > 0, Pages(_selectedIndex), Nothing)
             For Each p As BaseWizardPage In Pages
                 p.Dock = DockStyle.Fill
                 p.Visible = p Is current
