@@ -10,9 +10,6 @@ Namespace System.Data.SqlServerCe
         Public Property ParameterName As String
         Public Property Value As Object
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(ByVal parameterName As String, ByVal value As Object)
             Me.ParameterName = parameterName
             Me.Value = value

@@ -123,11 +123,7 @@ Namespace System.Data.SqlServerCe
                         Dim name = r.GetString(0), t = TSql.Norm(r.GetValue(1).ToString())
                         d(r.GetString(2) & "." & name) = t
                         Dim old As String = Nothing
-                        If Not d.TryGetValue(name, old) Then
-                            d(name) = t
-                        ElseIf old <> t Then
-                            d(name) = If(TSql.Kind(old) = TSql.Kind(t), TSql.Prec({old, t}), "?")
-                        End If
+                        If Not d.TryGetValue(name, old) OrElse old <> t Then d(name) = TSql.Merge(old, t)
                     End While
                 End Using
             End Using

@@ -142,9 +142,7 @@ Namespace System.Data.SqlServerCe
                 levels = New SortedList(Of Integer, String)
                 mNewAliasTypes(name) = levels
             End If
-            If levels.TryGetValue(mLevel, old) AndAlso old <> type Then
-                type = If(old Is Nothing, type, If(type Is Nothing, old, If(Kind(old) = Kind(type), Prec({old, type}), "?")))
-            End If
+            If levels.TryGetValue(mLevel, old) AndAlso old <> type Then type = Merge(old, type)
             levels(mLevel) = type
         End Sub
 
@@ -537,6 +535,12 @@ Namespace System.Data.SqlServerCe
             If t.Contains("money") Then Return 4
             Dim a = Args(t)
             Return If(IsDecimal(t) AndAlso a.Length > 1, a(1), 0)
+        End Function
+
+        ' Two types given to one name: the one of higher precedence when they are of a kind, else "?".
+        Friend Shared Function Merge(ByVal a As String, ByVal b As String) As String
+            If a Is Nothing OrElse b Is Nothing Then Return If(a, b)
+            Return If(Kind(a) = Kind(b), Prec({a, b}), "?")
         End Function
 
         ' The type of highest precedence, as SQL Server picks for CASE, COALESCE and mixed operands.
