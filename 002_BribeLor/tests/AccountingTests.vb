@@ -6,13 +6,10 @@ Public Class AccountingTests
 
     Public Sub New()
         UseFreshDatabase()
-        FillLinkedAccountsDataSet()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In Application.OpenForms.OfType(Of MDIMain)().ToList()
-            f.Close()
-        Next
+        CloseMain()
     End Sub
 
     Private Shared Function Balance(ByVal account As String) As Double
@@ -57,7 +54,7 @@ Public Class AccountingTests
 
         Assert.Equal(250.0, Balance("005-005"))
         Assert.Equal(-250.0, Balance("001-001"))
-        Assert.Equal("005-005 250 0, 001-001 0 250", Lines(Sources.Journal_Voucher))
+        Assert.Equal("005-005 250 0, 001-001 0 250", JournalLines(Sources.Journal_Voucher))
         Assert.Equal(voucher, CLng(Scalar("Select Max(TransactionID) From Journal")))
         Assert.Equal("C-17", Scalar("Select ChequeNo From PaymentMethodDetail Where Type='Voucher' And PaymentMethod='Cheque'"))
     End Sub
@@ -183,10 +180,7 @@ Public Class AccountingTests
         frm.Close()
 
         Assert.True(CBool(Scalar("Select PDCtoCDC From PaymentMethodDetail Where ID=1")))
-        Dim lines = Table("Select AccountCode, DebitAmount, CreditAmount From Journal Where Source='" & GetSourceName(Sources.Close_PDC_Payable) & "' Order By EntryID")
-        Assert.Equal(2, lines.Rows.Count)
-        Assert.Equal("002-002 700 0", String.Join(" ", lines.Rows(0).ItemArray))
-        Assert.Equal("001-001 0 700", String.Join(" ", lines.Rows(1).ItemArray))
+        Assert.Equal("002-002 700 0, 001-001 0 700", JournalLines(Sources.Close_PDC_Payable))
     End Sub
 
     <Fact>
@@ -201,7 +195,7 @@ Public Class AccountingTests
         Assert.Equal(0, CInt(Scalar("Select Count(*) From Payments")) + CInt(Scalar("Select Count(*) From PaymentsDetail")))
         Assert.Equal(0.0, CDbl(Scalar("Select AppliedAmount From PurchaseBill Where POID=1")))
         Assert.Equal(0.0, CDbl(Scalar("Select Balance From Suppliers Where Code=1")))
-        Assert.Equal("002-002 700 0, 002-001 0 700", Lines(Sources.Payment_Reversal))
+        Assert.Equal("002-002 700 0, 002-001 0 700", JournalLines(Sources.Payment_Reversal))
     End Sub
 
     <Fact>
@@ -262,10 +256,6 @@ Public Class AccountingTests
         Assert.Equal(200.0, CDbl(Scalar("Select Sum(DebitAmount+CreditAmount) From Journal Where Source='" & GetSourceName(Sources.Stock_Transfer) & "'")))
     End Sub
 
-    Private Shared Function Lines(ByVal source As Sources) As String
-        Return String.Join(", ", Table("Select AccountCode, DebitAmount, CreditAmount From Journal Where Source='" & GetSourceName(source) & "' Order By EntryID").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(" ", r.ItemArray)))
-    End Function
-
     <Fact>
     Public Sub DailyAndMonthlyExpensesPostTheirJournalLines()
         Execute("Insert Into DailyExpenseTypes(Category) Values('Tea')")
@@ -298,8 +288,8 @@ Public Class AccountingTests
 
         Assert.Equal("Rent 1200", String.Join(" ", Table("Select Expense, Amount From MonthlyExpenses").Rows(0).ItemArray.Select(Function(v) If(TypeOf v Is String, v, CDbl(v)))))
         Assert.Equal("Tea 150", String.Join(" ", Table("Select Expense, Amount From DailyExpenses").Rows(0).ItemArray.Select(Function(v) If(TypeOf v Is String, v, CDbl(v)))))
-        Assert.Equal("001-001 0 1200, 005-005 1200 0", Lines(Sources.Monthly_Expenses))
-        Assert.Equal("001-001 0 150, 005-005 150 0", Lines(Sources.Daily_Expenses))
+        Assert.Equal("001-001 0 1200, 005-005 1200 0", JournalLines(Sources.Monthly_Expenses))
+        Assert.Equal("001-001 0 150, 005-005 150 0", JournalLines(Sources.Daily_Expenses))
         Assert.Equal(-1350.0, Balance("001-001"))
         Assert.Equal(1350.0, Balance("005-005"))
     End Sub
@@ -324,7 +314,7 @@ Public Class AccountingTests
         frm.Close()
 
         Assert.Equal("3 Salary 900 May 005-005 001-001", String.Join(" ", Table("Select EmployeeCode, PaymentType, PaymentAmount, Remarks, DebitedAccountCode, CreditedAccountCode From EmployeePayments").Rows(0).ItemArray.Select(Function(v) If(TypeOf v Is Decimal, CDbl(v), v))))
-        Assert.Equal("001-001 0 900, 005-005 900 0", Lines(Sources.Employee_Payments))
+        Assert.Equal("001-001 0 900, 005-005 900 0", JournalLines(Sources.Employee_Payments))
         Assert.Equal(900.0, Balance("005-005"))
     End Sub
 
@@ -455,12 +445,7 @@ Public Class AccountingTests
         AddPDC(True)
         Dim frm = Shown(New ViewPDCs With {.Title = "PDC Payables"})
         Dim file = Path.Combine(Path.GetDirectoryName(CompactDatabasePath), "pdc.xls")
-        ' The save dialog: its file name box, then Save.
-        CloseDialogs(Sub() frm.Button1.PerformClick(), DialogResult.Cancel,
-                     Sub(f)
-                         f.Controls.OfType(Of ComboBox)().Single(Function(c) c.Text = "").Text = file
-                         f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Save").PerformClick()
-                     End Sub)
+        SaveAs(frm.Button1, file)
         Assert.Contains("Export Done!", Toasts())
         frm.Close()
         Assert.Contains("Zafar Mills", IO.File.ReadAllText(file))
@@ -468,16 +453,6 @@ Public Class AccountingTests
 
     <Fact>
     Public Sub EachScreenOpensFromItsRibbonButton()
-        Dim main = Global.BribeLor.My.MyProject.Forms.MDIMain
-        CloseDialogs(Sub() main.Show())
-        For Each item In {"Accounting/Journal Voucher", "Accounting/Opening Balances", "Accounting/PDC Payables", "Accounting/PDC Receivables", "Inventory/Transfer Stock", "Inventory/Item Attributes", "Employees/Expense Manager", "Employees/Employee Payment", "Options/Options"}
-            Dim parts = item.Split("/"c)
-            Dim tab = FindControl(Of TabPage)(main, parts(0))
-            DirectCast(tab.Parent, TabControl).SelectedTab = tab
-            Dim before = main.TabbedView1.Documents.Count
-            Dim shown = CloseDialogs(Sub() FindControl(Of Button)(tab, parts(1)).PerformClick())
-            Assert.True(shown.Count = 0, item & ": " & String.Join(" | ", shown))
-            Assert.Equal(before + 1, main.TabbedView1.Documents.Count)
-        Next
+        AssertEachOpensATab("Accounting/Journal Voucher", "Accounting/Opening Balances", "Accounting/PDC Payables", "Accounting/PDC Receivables", "Inventory/Transfer Stock", "Inventory/Item Attributes", "Employees/Expense Manager", "Employees/Employee Payment", "Options/Options")
     End Sub
 End Class

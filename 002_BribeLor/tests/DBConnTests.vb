@@ -4,20 +4,18 @@
 Public Class DBConnTests
     Implements IDisposable
 
-    Private ReadOnly mFolder As String = Path.Combine(Path.GetTempPath(), "BribeLorTests" & Guid.NewGuid().ToString("N"))
     Private ReadOnly mOldPath As String = CompactDatabasePath
     Private ReadOnly mOldConnection As String = ConnectionString_Compact
 
     Public Sub New()
-        Directory.CreateDirectory(mFolder)
-        CompactDatabasePath = Path.Combine(mFolder, "BribeLor.sdf")
-        ConnectionString_Compact = "Data Source=" + CompactDatabasePath
+        UseNewDatabasePath()
+        CreateCompactDatabaseFolder()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(Path.GetDirectoryName(CompactDatabasePath), True)
         CompactDatabasePath = mOldPath
         ConnectionString_Compact = mOldConnection
-        Directory.Delete(mFolder, True)
     End Sub
 
     Private Shared Sub Check(Of T)(ByVal expected As T, ByVal actual As Object)

@@ -10,14 +10,10 @@ Public Class GridReportsTests
 
     Public Sub New()
         UseFreshDatabase()
-        ' As choosing the company in the main window does.
-        FillLinkedAccountsDataSet()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In Application.OpenForms.OfType(Of MDIMain)().ToList()
-            f.Close()
-        Next
+        CloseMain()
     End Sub
 
     ' One journal line, posted as the sale and receipt screens post theirs.
@@ -28,10 +24,7 @@ Public Class GridReportsTests
     End Sub
 
     Private Shared Sub AddCustomer(ByVal code As String, ByVal name As String, ByVal balance As Double, ByVal withLedger As Boolean)
-        Dim db As New DBConn
-        db.Open()
-        db.ExecuteNonQuery(cmd.GetCommand_Customers_Insert(code, name, "", "", "", "", "", "", "", "", "", "", "", balance, 1, Now, g_SelectedCompanyCode, "", Nothing), True)
-        db.Close()
+        Execute(cmd.GetCommand_Customers_Insert(code, name, "", "", "", "", "", "", "", "", "", "", "", balance, 1, Now, g_SelectedCompanyCode, "", Nothing))
         If withLedger Then
             Dim account As String = New CustomersManager().AddCustomerLedgerAccount(name)
             ExecuteNonQuery("Update Customers Set ReceivableAccountCode='" & account & "' Where Code='" & code & "'")
@@ -166,13 +159,7 @@ Public Class GridReportsTests
         SampleBooks()
         Dim grid = OpenFromRibbon(Of DevexGridReport2)("Reports", "Sales Master").XtraUserControlDevexGrid1
         Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xls")
-        ' The save dialog takes the file name as a user types it and presses Save.
-        CloseDialogs(Sub() grid.Button1.PerformClick(), DialogResult.OK,
-                     Sub(dialog)
-                         If FindControl(Of ComboBox)(dialog, "") Is Nothing Then Return
-                         FindControl(Of ComboBox)(dialog, "").Text = file
-                         FindControl(Of Button)(dialog, "Save").PerformClick()
-                     End Sub)
+        SaveAs(grid.Button1, file)
         Dim lines = IO.File.ReadAllLines(file)
         IO.File.Delete(file)
         Assert.StartsWith("SaleID" & vbTab & "SaleDate" & vbTab & "Customer", lines(1))
@@ -224,7 +211,7 @@ Public Class GridReportsTests
         Dim ledger = OpenFromRibbon(Of Ledger)("Accounting", "General Ledger")
         Dim view = ledger.XtraUserControlDevexGrid1.GridView
         view.FocusedRowHandle = Rows(view).FindIndex(Function(r) CStr(r("Account")).EndsWith(" Ali"))
-        Assert.Empty(CloseDialogs(Sub() ledger.btnPrintVoucher.PerformClick()))
+        Click(ledger.btnPrintVoucher)
         Dim page = DevExpress.XtraReports.UI.XtraReport.LastPageText
         Assert.Contains("Journal Voucher", page)
         Assert.Contains("Ali", page)

@@ -4,12 +4,11 @@
 Public Class JellyEntityFormSimpleTests
     Implements IDisposable
 
-    Private ReadOnly mMain As MDIMain = Global.BribeLor.My.MyProject.Forms.MDIMain
+    Private ReadOnly mMain As MDIMain
 
-    ' Starts the main window on a fresh database, as the program's start does.
     Public Sub New()
         UseFreshDatabase()
-        CloseDialogs(Sub() mMain.Show())
+        mMain = StartMain()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -23,25 +22,12 @@ Public Class JellyEntityFormSimpleTests
         Return mMain.MdiChildren.OfType(Of JellyEntityFormSimple)().Single()
     End Function
 
-    Private Shared Function FindRow(ByVal form As JellyEntityFormSimple, ByVal column As String) As DevExpress.XtraVerticalGrid.Rows.EditorRow
-        For Each category As DevExpress.XtraVerticalGrid.Rows.CategoryRow In form.VGridControl1.Rows
-            For Each row As DevExpress.XtraVerticalGrid.Rows.EditorRow In category.ChildRows
-                If row.Name = column Then Return row
-            Next
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Sub Enter(ByVal form As JellyEntityFormSimple, ByVal column As String, ByVal value As Object)
-        FindRow(form, column).Properties.Value = value
-    End Sub
-
     <Fact>
     Public Sub NewLocationIsSavedWithItsCompany()
         Dim form = OpenEditor("BarButtonItem56_ItemClick")
         form.btnNew.PerformClick()
         Assert.Equal(2L, GetVerticalGridColumnValue(form.VGridControl1, "Code"))
-        Assert.False(FindRow(form, "IsActive").Visible)
+        Assert.False(EditorRow(form, "IsActive").Visible)
         Enter(form, "Name", "Warehouse")
         Enter(form, "CompanyCode", 1)
         Assert.Equal("Default Company", GetVerticalGridColumnDisplayText(form.VGridControl1, "CompanyCode"))
@@ -56,8 +42,8 @@ Public Class JellyEntityFormSimpleTests
 
     <Fact>
     Public Sub PickedPaymentTermIsEdited()
-        Scalar("Insert Into Terms (Code, Description, DueInDays, IsActive) Values (1, 'Cash', 0, 1)")
-        Scalar("Insert Into Terms (Code, Description, DueInDays, IsActive) Values (2, 'Net 30', 30, 1)")
+        Execute("Insert Into Terms (Code, Description, DueInDays, IsActive) Values (1, 'Cash', 0, 1)",
+                "Insert Into Terms (Code, Description, DueInDays, IsActive) Values (2, 'Net 30', 30, 1)")
         Dim form = OpenEditor("BarButtonItem59_ItemClick")
         form.GridView1.FocusedRowHandle = 1
         Assert.Equal("Net 30", GetVerticalGridColumnValue(form.VGridControl1, "Description"))
@@ -70,7 +56,7 @@ Public Class JellyEntityFormSimpleTests
 
     <Fact>
     Public Sub BankAccountWithoutNumberIsRefused()
-        Scalar("Insert Into Banks (ID, BankName, IsActive) Values (1, 'City Bank', 1)")
+        Execute("Insert Into Banks (ID, BankName, IsActive) Values (1, 'City Bank', 1)")
         Dim form = OpenEditor("BarButtonItem61_ItemClick")
         form.btnNew.PerformClick()
         Enter(form, "BankID", 1)
@@ -87,8 +73,8 @@ Public Class JellyEntityFormSimpleTests
 
     <Fact>
     Public Sub DeletedBankLeavesTheList()
-        Scalar("Insert Into Banks (ID, BankName, IsActive) Values (1, 'City Bank', 1)")
-        Scalar("Insert Into Banks (ID, BankName, IsActive) Values (2, 'Union Bank', 1)")
+        Execute("Insert Into Banks (ID, BankName, IsActive) Values (1, 'City Bank', 1)",
+                "Insert Into Banks (ID, BankName, IsActive) Values (2, 'Union Bank', 1)")
         Dim form = OpenEditor("BarButtonItem60_ItemClick")
         form.GridView1.FocusedRowHandle = 1
         CloseDialogs(Sub() form.btnDelete.PerformClick(), DialogResult.Yes)

@@ -37,11 +37,6 @@ Public Class ListDialogsTests
         Return combo.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToList()
     End Function
 
-    Private Shared Function Shown(Of T As Form)(ByVal frm As T) As T
-        CloseDialogs(Sub() frm.Show())
-        Return frm
-    End Function
-
     <Fact>
     Public Sub CountryIsAddedAndDeletedFromTheCustomersScreen()
         Dim customers = Shown(New CustomersManager)
@@ -75,14 +70,6 @@ Public Class ListDialogsTests
 
         UseListDialog(expenses.Button6, "Fuel", False)
         Assert.Equal(0, Scalar("Select Count(*) From DailyExpenseTypes"))
-    End Sub
-
-    Private Shared Sub Enter(ByVal form As JellyEntityFormSimple, ByVal column As String, ByVal value As Object)
-        For Each category As DevExpress.XtraVerticalGrid.Rows.CategoryRow In form.VGridControl1.Rows
-            For Each row As DevExpress.XtraVerticalGrid.Rows.EditorRow In category.ChildRows
-                If row.Name = column Then row.Properties.Value = value
-            Next
-        Next
     End Sub
 
     <Fact>
@@ -167,7 +154,7 @@ Public Class ListDialogsTests
 
     <Fact>
     Public Sub ViewAccountsShowsOpeningAndClosingBalances()
-        Scalar("Update ChartOfAccounts Set OpeningBalance=100, ClosingBalance=-30 Where CompanyCode=1 And AccountCode='001-001'")
+        Execute("Update ChartOfAccounts Set OpeningBalance=100, ClosingBalance=-30 Where CompanyCode=1 And AccountCode='001-001'")
         Dim frm = OpenFromRibbon(Of ViewAccounts)("Accounting", "View Accounts")
         Dim view = frm.GridView1
         Dim index = Enumerable.Range(0, view.RowCount).Single(Function(i) CStr(view.GetRowCellValue(i, "AccountCode")) = "001-001")

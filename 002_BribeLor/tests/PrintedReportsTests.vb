@@ -5,16 +5,8 @@ Imports DevExpress.XtraReports.UI
 <Collection("Database")>
 Public Class PrintedReportsTests
 
-
     Private Shared Sub SetOption(ByVal name As String, ByVal value As String)
-        Dim db As New DBConn
-        db.Open()
-        Try
-            db.ExecuteNonQuery("Delete From Options Where Name='" & name & "'")
-            db.ExecuteNonQuery("Insert Into Options (Name, Value) Values ('" & name & "', '" & value & "')")
-        Finally
-            db.Close()
-        End Try
+        Execute("Delete From Options Where Name='" & name & "'", "Insert Into Options (Name, Value) Values ('" & name & "', '" & value & "')")
     End Sub
 
     ' The shop's options, customer 1 and products 1 and 2 (prices 100 and 50, 50 in stock).
@@ -53,7 +45,6 @@ Public Class PrintedReportsTests
     <InlineData("A4", "2.5", "XtraReportA4SalesInvoice")>
     Public Sub SaleIsPrintedWithItsLinesTotalsCustomerAndOptions(ByVal pageType As String, ByVal pageSize As String, ByVal report As String)
         UseFreshDatabase()
-        FillLinkedAccountsDataSet()
         PrepareShop()
         SetOption("InvoicePageType", pageType)
         SetOption("InvoicePageSize", pageSize)

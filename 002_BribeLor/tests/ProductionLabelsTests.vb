@@ -11,21 +11,16 @@ Public Class ProductionLabelsTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In Application.OpenForms.OfType(Of MDIMain)().ToList()
-            f.Close()
-        Next
+        CloseMain()
     End Sub
 
     ' A product whose stock and value sit at location 1, as a purchase leaves them.
     Private Shared Sub AddProduct(ByVal code As Long, ByVal name As String, ByVal barcode As String, ByVal sale As Decimal, ByVal stock As Long, ByVal value As Decimal)
-        Dim db As New DBConn
-        db.Open()
-        db.ExecuteNonQuery(cmd.GetCommand_ProductsManager_Insert(code, name, "", "", "1x1", stock, value, 0, 0, sale, sale, "", "", 1, Now, 0, 0, barcode, "kg", 1, "001-007", "", "", 0, 0, 0, 0), True)
+        Execute(cmd.GetCommand_ProductsManager_Insert(code, name, "", "", "1x1", stock, value, 0, 0, sale, sale, "", "", 1, Now, 0, 0, barcode, "kg", 1, "001-007", "", "", 0, 0, 0, 0))
         If stock > 0 Then
-            db.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_Insert(code, "", stock, value, "001-007", "", ""), True)
-            db.ExecuteNonQuery(cmd.GetCommand_StockByLocation_Insert(1, code, "", stock, value), True)
+            Execute(cmd.GetCommand_ItemAttributesCurrentStock_Insert(code, "", stock, value, "001-007", "", ""),
+                    cmd.GetCommand_StockByLocation_Insert(1, code, "", stock, value))
         End If
-        db.Close()
     End Sub
 
     ' A grid line as a user enters it: product, quantity, inventory account; a new row when needed.
@@ -40,7 +35,7 @@ Public Class ProductionLabelsTests
     Private Shared Sub AddLabel(ByVal frm As PrintBarcodes, ByVal code As Long, ByVal copies As String)
         frm.lkpProducts.EditValue = code
         frm.txtCopies.Text = copies
-        Assert.Empty(CloseDialogs(Sub() frm.btnAdd.PerformClick()))
+        Click(frm.btnAdd)
     End Sub
 
     Private Shared Function Lines(ByVal query As String) As String()
@@ -59,7 +54,7 @@ Public Class ProductionLabelsTests
         EnterLine(bom.GridViewInput, 1, 2, 2, "InventoryCreditAccount")
         EnterLine(bom.GridViewOutput, 0, 3, 3, "InventoryDebitAccount")
         EnterLine(bom.GridViewOutput, 1, 4, 1, "InventoryDebitAccount")
-        Assert.Empty(CloseDialogs(Sub() bom.btSave.PerformClick()))
+        Click(bom.btSave)
 
         ' Flour 4 at 10 and sugar 2 at 5 leave; their cost of 50 goes 3 : 1 to the cakes and the bun.
         Assert.Equal({"1 6 60 6 60 6 60", "2 8 40 8 40 8 40", "3 3 37.5 3 37.5 3 37.5", "4 1 12.5 1 12.5 1 12.5"},
@@ -125,12 +120,9 @@ Public Class ProductionLabelsTests
 
     <Fact>
     Public Sub SalesDashboardShowsAPostedSaleInTodayThisMonthAndThisYear()
-        Dim db As New DBConn
-        db.Open()
-        db.ExecuteNonQuery(cmd.GetCommand_Sales_Insert(1, 700, 0, 20, 680, 500, Now, 1, 1, "tester", 0), True)
-        db.ExecuteNonQuery(cmd.GetCommand_NewSalesDetail_Insert(1, 1, "1", "Loose", 700, 1, 0, 700, 500, 200, "", 1, 0), True)
-        db.ExecuteNonQuery(cmd.GetCommand_Sales_Insert(2, 90, 0, 0, 90, 90, Now.AddYears(-1), 1, 1, "tester", 0), True)
-        db.Close()
+        Execute(cmd.GetCommand_Sales_Insert(1, 700, 0, 20, 680, 500, Now, 1, 1, "tester", 0),
+                cmd.GetCommand_NewSalesDetail_Insert(1, 1, "1", "Loose", 700, 1, 0, 700, 500, 200, "", 1, 0),
+                cmd.GetCommand_Sales_Insert(2, 90, 0, 0, 90, 90, Now.AddYears(-1), 1, 1, "tester", 0))
 
         Dim dash = OpenFromRibbon(Of SalesDashboard)("Sales", "Sales Dashboard")
         Dim view = dash.XtraUserControlDevexGrid1.GridView

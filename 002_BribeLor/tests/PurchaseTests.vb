@@ -8,7 +8,6 @@ Public Class PurchaseTests
 
     Public Sub New()
         UseFreshDatabase()
-        FillLinkedAccountsDataSet()
         ' Two products: an expiring one with batches, and a plain one.
         AddProduct(1, "Panadol", "10000000001", 1, 8, 10)
         AddProduct(2, "Soap", "20000000002", 0, 20, 25)
@@ -21,49 +20,35 @@ Public Class PurchaseTests
     End Sub
 
     Private Shared Sub AddProduct(ByVal code As Long, ByVal name As String, ByVal barcode As String, ByVal expires As Int16, ByVal purchase As Decimal, ByVal sale As Decimal)
-        Dim db As New DBConn
-        db.Open()
-        db.ExecuteNonQuery(cmd.GetCommand_ProductsManager_Insert(code, name, "", "", "1x1", 0, 0, purchase, purchase, sale, sale, "", "", 1, Now, 0, expires, barcode, "", 1, "", "", "", 0, 0, 0, 0))
-        db.Close()
+        Execute(cmd.GetCommand_ProductsManager_Insert(code, name, "", "", "1x1", 0, 0, purchase, purchase, sale, sale, "", "", 1, Now, 0, expires, barcode, "", 1, "", "", "", 0, 0, 0, 0))
     End Sub
 
     Private Function Open(Of T As {Form, New})() As T
         Dim f As New T
         mForms.Add(f)
-        Act(AddressOf f.Show)
-        Return f
+        Return Shown(f)
     End Function
-
-    ' A key pressed and released in a box, as the keyboard does it.
-    Private Shared Sub Press(ByVal box As Control, ByVal key As Keys)
-        GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(key)})
-    End Sub
-
-    ' Runs a user's step; a message box or dialog it opens fails the test with its text.
-    Private Shared Sub Act(ByVal action As Action)
-        Assert.Empty(CloseDialogs(action))
-    End Sub
 
     Private Function AddSupplier(ByVal name As String) As Long
         Dim form = Open(Of SuppliersManager)()
         Dim code = CLng(form.txtCode.Text)
         form.txtName.Text = name
-        Act(Sub() form.btnAdd.PerformClick())
+        Click(form.btnAdd)
         Return code
     End Function
 
     ' Panadol picked from the product lookup with a batch, then Soap scanned by its barcode and its quantity changed
     ' in the grid.
     Private Sub EnterTwoLines(ByVal bill As PurchaseBill)
-        Act(Sub() bill.SearchLookUpEditProducts.EditValue = 1L)
+        Pick(bill.SearchLookUpEditProducts, 1L)
         Assert.Equal("8.00", bill.txtPurchasePrice.Text)
         bill.txtQuantity.Text = "10"
         bill.txtBatchNo.Text = "B1"
         bill.dtpExpiryDate.Value = New Date(Today.Year + 2, 3, 5)
-        Act(Sub() bill.btnAdd.PerformClick())
+        Click(bill.btnAdd)
 
         bill.txtBarcode.Text = "20000000002"
-        Act(Sub() Press(bill.txtBarcode, Keys.Enter))
+        Act(Sub() Raise(bill.txtBarcode, "OnKeyUp", New KeyEventArgs(Keys.Enter)))
         Act(Sub() bill.dgvPurchase.Rows(1).Cells("Quantity").Value = "5")
         Assert.Equal(2, bill.dgvPurchase.Rows.Count)
         Assert.Equal("180", bill.txtSubTotal.Text)
@@ -90,7 +75,7 @@ Public Class PurchaseTests
         bill.txtFreight.Text = "10"
         bill.txtDiscountPercentage.Text = "10"
         Assert.Equal("172", bill.txtTotalAmount.Text)
-        Act(Sub() bill.Button2.PerformClick())
+        Click(bill.Button2)
 
         Dim header = Table("Select SupplierCode, SubTotal, Freight, Discount, TotalAmount From PurchaseBill Where POID=1").Rows(0)
         Assert.Equal(supplier, CLng(header("SupplierCode")))
@@ -112,8 +97,7 @@ Public Class PurchaseTests
         Assert.Equal("2", bill.txtPONo.Text)
 
         Dim view As New PurchaseBill With {.bViewMode = True, .PurchaseOrderID = 1}
-        mForms.Add(view)
-        Act(AddressOf view.Show)
+        mForms.Add(Shown(view))
         Assert.Equal("View Purchase Bill", view.Text)
         Assert.Equal(2, view.dgvPurchase.Rows.Count)
         Assert.Equal("172.00", view.txtTotalAmount.Text)
@@ -128,7 +112,7 @@ Public Class PurchaseTests
 
         EnterTwoLines(bill)
         bill.lkpSuppliers.EditValue = Nothing
-        Act(Sub() bill.Button2.PerformClick())
+        Click(bill.Button2)
         Assert.Equal(0, Scalar("Select Count(*) From PurchaseBill"))
         Assert.Equal(0.0, CDbl(Scalar("Select Sum(CurrentStockLoose) From ProductsManager")))
         Assert.Equal(2, bill.dgvPurchase.Rows.Count)
@@ -140,16 +124,16 @@ Public Class PurchaseTests
         Dim bill = Open(Of PurchaseBill)()
         bill.lkpSuppliers.EditValue = supplier
         EnterTwoLines(bill)
-        Act(Sub() bill.Button2.PerformClick())
+        Click(bill.Button2)
 
         Dim ret = Open(Of PurchaseReturn)()
         ret.lkpSuppliers.EditValue = supplier
-        Act(Sub() ret.SearchLookUpEditProducts.EditValue = 2L)
+        Pick(ret.SearchLookUpEditProducts, 2L)
         Assert.Equal("20.00", ret.txtReturnPrice.Text)
         ret.txtQuantity.Text = "2"
-        Act(Sub() ret.btnAdd.PerformClick())
+        Click(ret.btnAdd)
         Assert.Equal("40", ret.txtTotalAmount.Text)
-        Act(Sub() ret.btnSave.PerformClick())
+        Click(ret.btnSave)
 
         Assert.Equal(40D, CDec(Scalar("Select TotalAmount From PurchaseReturn Where PRID=1")))
         Assert.Equal(1, Scalar("Select Count(*) From PurchaseReturnDetail Where PRID=1"))

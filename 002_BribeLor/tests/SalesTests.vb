@@ -6,18 +6,10 @@ Public Class SalesTests
 
     Public Sub New()
         UseFreshDatabase()
-        ' Selecting the company (MDIMain's company box) loads its linked accounts.
-        FillLinkedAccountsDataSet()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In Application.OpenForms.OfType(Of MDIMain)().ToList()
-            f.Close()
-        Next
-    End Sub
-
-    Private Shared Sub Pick(ByVal lookup As DevExpress.XtraEditors.BaseEdit, ByVal value As Object)
-        Assert.Empty(CloseDialogs(Sub() lookup.EditValue = value))
+        CloseMain()
     End Sub
 
     Private Shared Function AddCustomer(ByVal name As String) As Long
@@ -35,15 +27,10 @@ Public Class SalesTests
         Click(frm.btnAdd)
         frm.Close()
         Dim code = CLng(Scalar("Select Code From ProductsManager Where Name='" & name & "'"))
-        Execute("Update ProductsManager Set CurrentStockLoose=" & stock & ", CurrentValue=" & stock * cost & " Where Code=" & code)
-        Execute(BribeLor.cmd.GetCommand_StockByLocation_Insert(1, code, "", stock, CDec(stock * cost)).CommandText)
+        Execute("Update ProductsManager Set CurrentStockLoose=" & stock & ", CurrentValue=" & stock * cost & " Where Code=" & code,
+                BribeLor.cmd.GetCommand_StockByLocation_Insert(1, code, "", stock, CDec(stock * cost)))
         Return code
     End Function
-
-    ' Raises a key or focus event on a box as typing in it does (OnKeyUp, OnLostFocus).
-    Private Shared Sub Raise(ByVal box As Control, ByVal name As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, New Object() {e})
-    End Sub
 
     Private Shared Function Stock(ByVal code As Long) As Double
         Return CDbl(Scalar("Select CurrentStockLoose From ProductsManager Where Code=" & code))
@@ -106,9 +93,9 @@ Public Class SalesTests
 
         Dim sale = Shown(New NewSalePharma)
         sale.txtBarcode.Text = barcode
-        Assert.Empty(CloseDialogs(Sub() Raise(sale.txtBarcode, "OnKeyUp", New KeyEventArgs(Keys.Enter))))
+        Act(Sub() Raise(sale.txtBarcode, "OnKeyUp", New KeyEventArgs(Keys.Enter)))
         sale.txtProductCode.Text = product("Code").ToString()
-        Assert.Empty(CloseDialogs(Sub() Raise(sale.txtProductCode, "OnLostFocus", EventArgs.Empty)))
+        Act(Sub() Raise(sale.txtProductCode, "OnLostFocus", EventArgs.Empty))
         sale.txtQuantity.Text = "2"
         Click(sale.btnAdd)
         ' The scanned line and the typed one are the same product, so they share one row: 3 x (250 - 10).
@@ -304,15 +291,6 @@ Public Class SalesTests
 
     <Fact>
     Public Sub EachSalesScreenOpensFromItsRibbonButton()
-        Dim main = StartMain()
-        For Each item In {"Sales/New Sale", "Sales/New Sale Order", "Sales/Sales Register", "Sales/Sale Return", "Sales/Customer Receipt", "Sales/Customers", "Inventory/Products"}
-            Dim parts = item.Split("/"c)
-            Dim tab = FindControl(Of TabPage)(main, parts(0))
-            DirectCast(tab.Parent, TabControl).SelectedTab = tab
-            Dim before = main.TabbedView1.Documents.Count
-            Dim seen = CloseDialogs(Sub() FindControl(Of Button)(tab, parts(1)).PerformClick())
-            Assert.True(seen.Count = 0, item & ": " & String.Join(" | ", seen))
-            Assert.Equal(before + 1, main.TabbedView1.Documents.Count)
-        Next
+        AssertEachOpensATab("Sales/New Sale", "Sales/New Sale Order", "Sales/Sales Register", "Sales/Sale Return", "Sales/Customer Receipt", "Sales/Customers", "Inventory/Products")
     End Sub
 End Class

@@ -7,9 +7,7 @@ Public Class StartTests
     Private ReadOnly mOldConnection As String = ConnectionString_Compact
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In Application.OpenForms.OfType(Of MDIMain)().ToList()
-            f.Close()
-        Next
+        CloseMain()
         CompactDatabasePath = mOldPath
         ConnectionString_Compact = mOldConnection
     End Sub
@@ -22,8 +20,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub FirstStartCreatesTheDatabaseAndASecondStartReusesIt()
-        CompactDatabasePath = Path.Combine(Path.GetTempPath(), "BribeLorTests", Guid.NewGuid().ToString("N"), "BribeLor.sdf")
-        ConnectionString_Compact = "Data Source=" + CompactDatabasePath
+        UseNewDatabasePath()
         StartMain().Close()
         Assert.True(File.Exists(CompactDatabasePath))
 

@@ -14,23 +14,13 @@ Public Class StartupDialogsTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In Application.OpenForms.OfType(Of MDIMain)().ToList()
-            f.Close()
-        Next
+        CloseMain()
         LoginedUserName = String.Empty
         LoginedName = String.Empty
         LoginedRole = LoginRoles.Administrator
         CompactDatabasePath = mOldPath
         ConnectionString_Compact = mOldConnection
     End Sub
-
-    ' Shows the main window as the start does; every modal window goes to onDialog, then closes.
-    Private Shared Function Start(ByRef shown As List(Of String), Optional ByVal onDialog As Action(Of Form) = Nothing) As MDIMain
-        Dim main = Global.BribeLor.My.MyProject.Forms.MDIMain
-        shown = CloseDialogs(Sub() main.Show(), DialogResult.OK, onDialog)
-        Application.DoEvents()
-        Return main
-    End Function
 
     Private Shared Sub AddUser(ByVal login As String, ByVal password As String, ByVal role As String, ByVal name As String)
         ExecuteNonQuery("Insert Into EmployeeManager (EmployeeCode, Name, Login, Password, Role, IsActive) Values (" & (CInt(Scalar("Select Count(*) From EmployeeManager")) + 1) & ", '" & name & "', '" & login & "', '" & password & "', '" & role & "', 1)")
@@ -69,13 +59,13 @@ Public Class StartupDialogsTests
         ExecuteNonQuery("Update Options Set Value='1' Where Name='LoginScreen'")
         AddUser("ayesha", "secret", "admin", "Ayesha Khan")
         Dim shown As List(Of String) = Nothing
-        Dim main = Start(shown, Sub(f)
-                                    Dim frm = TryCast(f, Login)
-                                    If frm Is Nothing Then Return
-                                    frm.txtUserName.Text = "ayesha"
-                                    frm.txtPassword.Text = "secret"
-                                    frm.btnLogin.PerformClick()
-                                End Sub)
+        Dim main = StartMain(shown, Sub(f)
+                                        Dim frm = TryCast(f, Login)
+                                        If frm Is Nothing Then Return
+                                        frm.txtUserName.Text = "ayesha"
+                                        frm.txtPassword.Text = "secret"
+                                        frm.btnLogin.PerformClick()
+                                    End Sub)
         Assert.Contains(shown, Function(s) s.StartsWith("Login "))
         Assert.Equal("ayesha", LoginedUserName)
         Assert.Equal("Welcome, Ayesha Khan[Administrator]", main.LinkLabelWelcome.Text)
@@ -84,16 +74,16 @@ Public Class StartupDialogsTests
     <Fact>
     Public Sub TheWizardRunsUntilFinishedAndWritesTheOptions()
         Dim shown As List(Of String) = Nothing
-        Start(shown, Sub(f)
-                         Dim wiz = TryCast(f, SettingsWizard)
-                         If wiz Is Nothing Then Return
-                         wiz.txtBusinessTitle.Text = "Green Pharmacy"
-                         wiz.rdPharmacy.Checked = True
-                         wiz.rdLocYes.Checked = True
-                         wiz.rdAccYes.Checked = True
-                         wiz.WizardControl1.SelectedPageIndex = wiz.WizardControl1.Pages.Count - 1
-                         FindControl(Of Button)(wiz.WizardControl1, "Finish").PerformClick()
-                     End Sub).Close()
+        StartMain(shown, Sub(f)
+                             Dim wiz = TryCast(f, SettingsWizard)
+                             If wiz Is Nothing Then Return
+                             wiz.txtBusinessTitle.Text = "Green Pharmacy"
+                             wiz.rdPharmacy.Checked = True
+                             wiz.rdLocYes.Checked = True
+                             wiz.rdAccYes.Checked = True
+                             wiz.WizardControl1.SelectedPageIndex = wiz.WizardControl1.Pages.Count - 1
+                             FindControl(Of Button)(wiz.WizardControl1, "Finish").PerformClick()
+                         End Sub).Close()
         Assert.Contains(shown, Function(s) s.StartsWith("BribeLor Configuration Wizard"))
         Assert.Equal("Green Pharmacy", Scalar("Select Value From Options Where Name='BusinessTitle'"))
         Assert.True(IsWizardCompleted())
@@ -105,7 +95,7 @@ Public Class StartupDialogsTests
         Assert.True(g_bAccountingModule)
         Assert.False(g_bManufacturing)
 
-        Start(shown)
+        StartMain(shown)
         Assert.DoesNotContain(shown, Function(s) s.StartsWith("BribeLor Configuration Wizard"))
     End Sub
 
@@ -114,12 +104,12 @@ Public Class StartupDialogsTests
         ExecuteNonQuery("Update LinkedAccounts Set CodeLinkedAccount=NULL Where ID=21 And CompanyCode=1")
         Assert.Equal(1L, CheckForNULLSystemAccounts())
         Dim shown As List(Of String) = Nothing
-        Dim main = Start(shown, Sub(f)
-                                    Dim frm = TryCast(f, LinkAccounts)
-                                    If frm Is Nothing Then Return
-                                    frm.GridView1.SetRowCellValue(RowOf(frm.GridView1, "NameAccountToLink", "General Expense"), "CodeLinkedAccount", "005-005")
-                                    frm.btnSave.PerformClick()
-                                End Sub)
+        Dim main = StartMain(shown, Sub(f)
+                                        Dim frm = TryCast(f, LinkAccounts)
+                                        If frm Is Nothing Then Return
+                                        frm.GridView1.SetRowCellValue(RowOf(frm.GridView1, "NameAccountToLink", "General Expense"), "CodeLinkedAccount", "005-005")
+                                        frm.btnSave.PerformClick()
+                                    End Sub)
         Assert.Contains(shown, Function(s) s.StartsWith("Link System Accounts"))
         Assert.Equal(0L, CheckForNULLSystemAccounts())
         Assert.Equal("005-005", GetLinkedAccount(21, "General Expense"))
@@ -146,7 +136,7 @@ Public Class StartupDialogsTests
         Assert.Equal(1L, CheckForExpiry())
 
         Dim shown As List(Of String) = Nothing
-        Dim main = Start(shown)
+        Dim main = StartMain(shown)
         Assert.Contains(shown, Function(s) s.Contains("Low Stock Alert!!!"))
         Assert.Contains(shown, Function(s) s.Contains("Expiry Items Alert!!!"))
 
@@ -168,7 +158,7 @@ Public Class StartupDialogsTests
     Public Sub TheTutorialShowsAtStartWhenOnAndAboutShowsThisMachinesKey()
         ExecuteNonQuery("Update Options Set Value='1' Where Name='TutorialShow'")
         Dim shown As List(Of String) = Nothing
-        Dim main = Start(shown)
+        Dim main = StartMain(shown)
         Assert.Equal(1, main.TabbedView1.Documents.Where(Function(d) d.Caption = "Tutorial").Count())
         ClickRibbon(main, "Help", "Tutorial")
         Assert.Equal(1, main.TabbedView1.Documents.Where(Function(d) d.Caption = "Tutorial").Count())

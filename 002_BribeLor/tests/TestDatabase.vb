@@ -9,9 +9,7 @@ Public Module TestDatabase
     ''' seed rows, company 1 selected, options loaded.
     ''' </summary>
     Public Sub UseFreshDatabase()
-        Dim folder = Path.Combine(Path.GetTempPath(), "BribeLorTests", Guid.NewGuid().ToString("N"))
-        CompactDatabasePath = Path.Combine(folder, "BribeLor.sdf")
-        ConnectionString_Compact = "Data Source=" + CompactDatabasePath
+        UseNewDatabasePath()
         CreateCompactDatabaseFolder()
         Assert.True(SynchronizeDatabase())
         LoadSeedData()
@@ -19,6 +17,12 @@ Public Module TestDatabase
         g_SelectedCompany = "1 - Default Company"
         FillLinkedAccountsDataSet()
         BribeLor.Utility.GlobalOptions.LoadOptions()
+    End Sub
+
+    ' Points the program at a database file, not made yet, in a new temporary folder.
+    Public Sub UseNewDatabasePath()
+        CompactDatabasePath = Path.Combine(Path.GetTempPath(), "BribeLorTests", Guid.NewGuid().ToString("N"), "BribeLor.sdf")
+        ConnectionString_Compact = "Data Source=" + CompactDatabasePath
     End Sub
 
     Public Function Scalar(ByVal query As String) As Object
@@ -85,13 +89,23 @@ Public Module TestDatabase
         Next
         Return texts
     End Function
-    ''' <summary>Shows the main window as the start does (Load runs), closing any modal window it opens.</summary>
-    Public Function StartMain() As MDIMain
+
+    ''' <summary>
+    ''' Shows the main window as the start does (Load runs); every modal window it opens goes to onDialog (if given),
+    ''' then closes, and shown gets their texts.
+    ''' </summary>
+    Public Function StartMain(Optional ByRef shown As List(Of String) = Nothing, Optional ByVal onDialog As Action(Of Form) = Nothing) As MDIMain
         Dim main = Global.BribeLor.My.MyProject.Forms.MDIMain
-        CloseDialogs(Sub() main.Show())
+        shown = CloseDialogs(Sub() main.Show(), DialogResult.OK, onDialog)
         Application.DoEvents()
         Return main
     End Function
+
+    Public Sub CloseMain()
+        For Each f In Application.OpenForms.OfType(Of MDIMain)().ToList()
+            f.Close()
+        Next
+    End Sub
 
     Public Function FindControl(Of T As Control)(ByVal parent As Control, ByVal text As String) As T
         For Each c As Control In parent.Controls
@@ -116,15 +130,70 @@ Public Module TestDatabase
         Return main.MdiChildren.OfType(Of T)().Single()
     End Function
 
+    ''' <summary>Clicks each "page/caption" ribbon button of the main window: each opens one tab and no message.</summary>
+    Public Sub AssertEachOpensATab(ByVal ParamArray items As String())
+        Dim main = StartMain()
+        For Each item In items
+            Dim parts = item.Split("/"c)
+            Dim before = main.TabbedView1.Documents.Count
+            Dim seen = CloseDialogs(Sub() ClickRibbon(main, parts(0), parts(1)))
+            Assert.True(seen.Count = 0, item & ": " & String.Join(" | ", seen))
+            Assert.Equal(before + 1, main.TabbedView1.Documents.Count)
+        Next
+    End Sub
+
+    ' Runs a user's step; a message box or dialog it opens fails the test with its text.
+    Public Sub Act(ByVal action As Action)
+        Assert.Empty(CloseDialogs(action))
+    End Sub
+
     Public Function Shown(Of T As Form)(ByVal frm As T) As T
-        Assert.Empty(CloseDialogs(Sub() frm.Show()))
+        Act(AddressOf frm.Show)
         Return frm
     End Function
 
-    ' Clicks as a user does; a message box or dialog the click opens fails the test with its text.
     Public Sub Click(ByVal button As Button)
-        Assert.Empty(CloseDialogs(Sub() button.PerformClick()))
+        Act(AddressOf button.PerformClick)
     End Sub
+
+    Public Sub Pick(ByVal lookup As DevExpress.XtraEditors.BaseEdit, ByVal value As Object)
+        Act(Sub() lookup.EditValue = value)
+    End Sub
+
+    ' Raises a key, focus or mouse event on a control as the user's input does (OnKeyUp, OnLostFocus, OnDoubleClick).
+    Public Sub Raise(ByVal box As Control, ByVal name As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, New Object() {e})
+    End Sub
+
+    ' Clicks a button that asks where to save: the save dialog takes file as a user types it, then Save.
+    Public Sub SaveAs(ByVal button As Button, ByVal file As String)
+        CloseDialogs(Sub() button.PerformClick(), DialogResult.Cancel,
+                     Sub(dialog)
+                         Dim name = FindControl(Of ComboBox)(dialog, "")
+                         If name Is Nothing Then Return
+                         name.Text = file
+                         FindControl(Of Button)(dialog, "Save").PerformClick()
+                     End Sub)
+    End Sub
+
+    ' The row of a record editor's vertical grid that shows column.
+    Public Function EditorRow(ByVal form As JellyEntityFormSimple, ByVal column As String) As DevExpress.XtraVerticalGrid.Rows.EditorRow
+        For Each category As DevExpress.XtraVerticalGrid.Rows.CategoryRow In form.VGridControl1.Rows
+            For Each row As DevExpress.XtraVerticalGrid.Rows.EditorRow In category.ChildRows
+                If row.Name = column Then Return row
+            Next
+        Next
+        Return Nothing
+    End Function
+
+    Public Sub Enter(ByVal form As JellyEntityFormSimple, ByVal column As String, ByVal value As Object)
+        EditorRow(form, column).Properties.Value = value
+    End Sub
+
+    ' A source's journal lines, "account debit credit" in entry order.
+    Friend Function JournalLines(ByVal source As Sources) As String
+        Return String.Join(", ", Table("Select AccountCode, DebitAmount, CreditAmount From Journal Where Source='" & GetSourceName(source) & "' Order By EntryID").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & CDbl(r(1)) & " " & CDbl(r(2))))
+    End Function
 
     ' Runs each command (SQL text or a cmd builder's SqlCommand) on one connection.
     Public Sub Execute(ByVal ParamArray commands As Object())

@@ -6,21 +6,11 @@ Public Class VouchersTests
 
     Public Sub New()
         UseFreshDatabase()
-        Dim db As New DBConn
-        db.Open()
-        db.ExecuteNonQuery(cmd.GetCommand_ProductsManager_Insert(1, "Soap", "", "", "1x1", 0, 0, 20, 20, 25, 25, "", "", 1, Now, 0, 0, "20000000002", "", 1, "", "", "", 0, 0, 0, 0))
-        db.Close()
+        Execute(cmd.GetCommand_ProductsManager_Insert(1, "Soap", "", "", "1x1", 0, 0, 20, 20, 25, 25, "", "", 1, Now, 0, 0, "20000000002", "", 1, "", "", "", 0, 0, 0, 0))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f In Application.OpenForms.OfType(Of MDIMain)().ToList()
-            f.Close()
-        Next
-    End Sub
-
-    ' Runs a user's step; a message box or dialog it opens fails the test with its text.
-    Private Shared Sub Act(ByVal action As Action)
-        Assert.Empty(CloseDialogs(action))
+        CloseMain()
     End Sub
 
     Private Shared Function Open(Of T As Form)(ByVal main As MDIMain, ByVal page As String, ByVal caption As String) As T
@@ -32,7 +22,7 @@ Public Class VouchersTests
         Dim form = Open(Of SuppliersManager)(main, "Purchases", "Suppliers")
         Dim code = CLng(form.txtCode.Text)
         form.txtName.Text = name
-        Act(Sub() form.btnAdd.PerformClick())
+        Click(form.btnAdd)
         form.Close()
         Return code
     End Function
@@ -41,10 +31,10 @@ Public Class VouchersTests
     Private Shared Sub AddBill(ByVal main As MDIMain, ByVal supplier As Long)
         Dim bill = Open(Of PurchaseBill)(main, "Purchases", "Purchase Bill")
         bill.lkpSuppliers.EditValue = supplier
-        Act(Sub() bill.SearchLookUpEditProducts.EditValue = 1L)
+        Pick(bill.SearchLookUpEditProducts, 1L)
         bill.txtQuantity.Text = "5"
-        Act(Sub() bill.btnAdd.PerformClick())
-        Act(Sub() bill.Button2.PerformClick())
+        Click(bill.btnAdd)
+        Click(bill.Button2)
         bill.Close()
     End Sub
 
@@ -52,19 +42,15 @@ Public Class VouchersTests
         Dim form = Open(Of CustomersManager)(main, "Sales", "Customers")
         Dim code = CLng(form.txtCode.Text)
         form.txtName.Text = name
-        Act(Sub() form.btnAdd.PerformClick())
+        Click(form.btnAdd)
         form.Close()
         Return code
     End Function
 
     Private Shared Sub DoubleClick(ByVal list As ListView)
         list.Items(0).Selected = True
-        Act(Sub() GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {EventArgs.Empty}))
+        Act(Sub() Raise(list, "OnDoubleClick", EventArgs.Empty))
     End Sub
-
-    Private Shared Function Lines(ByVal source As Sources) As String
-        Return String.Join(", ", Table("Select AccountCode, DebitAmount, CreditAmount From Journal Where Source='" & GetSourceName(source) & "' Order By EntryID").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & CDbl(r(1)) & " " & CDbl(r(2))))
-    End Function
 
     <Fact>
     Public Sub SupplierPaymentAppliedToBillLowersBalanceAndShowsInHistory()
@@ -74,19 +60,19 @@ Public Class VouchersTests
         Dim account = CStr(Scalar("Select PayableAccountCode From Suppliers Where Code=" & supplier))
 
         Dim pay = Open(Of Payments)(main, "Purchases", "Supplier Payment")
-        Act(Sub() pay.lkpContacts.EditValue = supplier)
+        Pick(pay.lkpContacts, supplier)
         Assert.Equal("100.00", pay.txtBalance.Text)
         Assert.Equal("Net Payables", pay.lblNet.Text)
         Assert.Equal(1, pay.dgvOrders.Rows.Count)
         pay.txtAmount.Text = "60"
-        Act(Sub() pay.Button1.PerformClick())
+        Click(pay.Button1)
         Assert.Equal("60.00", pay.dgvOrders.Rows(0).Cells("Applied Amount").Value)
-        Act(Sub() pay.btnSave.PerformClick())
+        Click(pay.btnSave)
 
         Assert.Equal(-40.0, CDbl(Scalar("Select Balance From Suppliers Where Code=" & supplier)))
         Assert.Equal(60.0, CDbl(Scalar("Select AppliedAmount From PurchaseBill Where POID=1")))
         Assert.Equal("1 1 60", String.Join(" ", Table("Select PVID, POID, AppliedAmount From PaymentsDetail").Rows(0).ItemArray.Select(Function(v) CDbl(v))))
-        Assert.Equal("001-001 0 60, " & account & " 60 0", Lines(Sources.Supplier_Payment_Voucher))
+        Assert.Equal("001-001 0 60, " & account & " 60 0", JournalLines(Sources.Supplier_Payment_Voucher))
         Assert.Equal("40.00", pay.txtBalance.Text)
         Assert.Equal("2", pay.txtPVID.Text)
 
@@ -107,20 +93,20 @@ Public Class VouchersTests
 
         Dim receipt = Open(Of SupplierReceipts)(main, "Purchases", "Supplier Receipt")
         Assert.False(receipt.dgvOrders.Visible)
-        Act(Sub() receipt.lkpContacts.EditValue = supplier)
+        Pick(receipt.lkpContacts, supplier)
         receipt.txtAmount.Text = "30"
-        Act(Sub() receipt.btnSave.PerformClick())
-        Assert.Equal("001-001 30 0, " & payable & " 0 30", Lines(Sources.Supplier_Receipt_Voucher))
+        Click(receipt.btnSave)
+        Assert.Equal("001-001 30 0, " & payable & " 0 30", JournalLines(Sources.Supplier_Receipt_Voucher))
         Assert.Equal(-30.0, CDbl(Scalar("Select Balance From Suppliers Where Code=" & supplier)))
         Assert.Equal("Supplier", Scalar("Select ContactType From Recovery Where RVID=1"))
         ' Money taken from the supplier is owed back to it.
         Assert.Equal("30.00 Net Payables", receipt.txtBalance.Text & " " & receipt.lblNet.Text)
 
         Dim refund = Open(Of CustomerPayments)(main, "Sales", "Customer Payment")
-        Act(Sub() refund.lkpContacts.EditValue = customer)
+        Pick(refund.lkpContacts, customer)
         refund.txtAmount.Text = "15"
-        Act(Sub() refund.btnSave.PerformClick())
-        Assert.Equal("001-001 0 15, " & receivable & " 15 0", Lines(Sources.Customer_Payment_Voucher))
+        Click(refund.btnSave)
+        Assert.Equal("001-001 0 15, " & receivable & " 15 0", JournalLines(Sources.Customer_Payment_Voucher))
         Assert.Equal(15.0, CDbl(Scalar("Select Balance From Customers Where Code=" & customer)))
         Assert.Equal("Customer", Scalar("Select ContactType From Payments Where PVID=1"))
 
@@ -139,21 +125,21 @@ Public Class VouchersTests
         AddBill(main, supplier)
         Dim pay = Open(Of Payments)(main, "Purchases", "Supplier Payment")
         pay.txtAmount.Text = "60"
-        Act(Sub() pay.btnSave.PerformClick())
-        Act(Sub() pay.lkpContacts.EditValue = supplier)
+        Click(pay.btnSave)
+        Pick(pay.lkpContacts, supplier)
         ' No more than the bills' due can be applied.
         pay.txtAmount.Text = "150"
-        Act(Sub() pay.Button1.PerformClick())
+        Click(pay.Button1)
         Assert.Equal("", pay.dgvOrders.Rows(0).Cells("Applied Amount").Value)
         pay.txtAmount.Text = "0"
-        Act(Sub() pay.btnSave.PerformClick())
+        Click(pay.btnSave)
         Assert.Equal(0, Scalar("Select Count(*) From Payments"))
         Assert.Equal(-100.0, CDbl(Scalar("Select Balance From Suppliers Where Code=" & supplier)))
 
         Dim transfer = Open(Of TransferCash)(main, "Accounting", "Cash Transfer")
         transfer.lkpToAccount.EditValue = "001-001"
         transfer.txtAmount.Text = "10"
-        Act(Sub() transfer.btnSave.PerformClick())
+        Click(transfer.btnSave)
         Assert.Equal(0, Scalar("Select Count(*) From Transactions"))
     End Sub
 
@@ -164,14 +150,14 @@ Public Class VouchersTests
         Dim order = Open(Of PurchaseOrder)(main, "Purchases", "Purchase Order")
         Assert.Equal("1", order.txtPONo.Text)
         order.lkpSuppliers.EditValue = supplier
-        Act(Sub() order.SearchLookUpEditProducts.EditValue = 1L)
+        Pick(order.SearchLookUpEditProducts, 1L)
         Assert.Equal("20.00", order.txtPurchasePrice.Text)
         Assert.Equal("25.00", order.txtSalePrice.Text)
         order.txtQuantity.Text = "4"
-        Act(Sub() order.btnAdd.PerformClick())
+        Click(order.btnAdd)
         order.txtFreight.Text = "5"
         Assert.Equal("85.00", order.txtTotalAmount.Text)
-        Act(Sub() order.btnSave.PerformClick())
+        Click(order.btnSave)
 
         Assert.Equal(85.0, CDbl(Scalar("Select TotalAmount From PurchasesOrder Where POID=1")))
         Assert.Equal("1 4 20 25 80", String.Join(" ", Table("Select RowID, Quantity, TradePrice, RetailPrice, Amount From PurchasesOrderDetail Where POID=1").Rows(0).ItemArray.Select(Function(v) CDbl(v))))
@@ -187,17 +173,17 @@ Public Class VouchersTests
         Assert.Equal("View Purchase Order", view.Text)
         Assert.Equal(1, view.dgvPurchase.Rows.Count)
         Assert.Equal("85.00", view.txtTotalAmount.Text)
-        Act(Sub() view.btnConvertToPurchase.PerformClick())
+        Click(view.btnConvertToPurchase)
 
         Dim bill = main.MdiChildren.OfType(Of PurchaseBill)().Single()
         Assert.Equal(1, bill.dgvPurchase.Rows.Count)
-        Act(Sub() bill.Button2.PerformClick())
+        Click(bill.Button2)
         Assert.Equal(85.0, CDbl(Scalar("Select TotalAmount From PurchaseBill Where POID=1")))
         Assert.Equal(4.0, CDbl(Scalar("Select CurrentStockLoose From ProductsManager Where Code=1")))
         Assert.Equal(1, CInt(Scalar("Select Converted From PurchasesOrder Where POID=1")))
 
         ' The register now lists the bill, and the order as converted.
-        Act(Sub() register.btnShow.PerformClick())
+        Click(register.btnShow)
         Assert.Equal("Yes", register.lvOrders.Items(0).SubItems(4).Text)
         register.TabControl1.SelectedTab = register.tpBills
         Assert.Equal(1, register.lvBills.Items.Count)
@@ -212,9 +198,9 @@ Public Class VouchersTests
         Assert.Equal("001-001", transfer.lkpFromAccount.EditValue)
         transfer.lkpToAccount.EditValue = "001-006-001"
         transfer.txtAmount.Text = "250"
-        Act(Sub() transfer.btnSave.PerformClick())
+        Click(transfer.btnSave)
 
-        Assert.Equal("001-001 0 250, 001-006-001 250 0", Lines(Sources.Cash_Transfer))
+        Assert.Equal("001-001 0 250, 001-006-001 250 0", JournalLines(Sources.Cash_Transfer))
         Assert.Equal(-250.0, CDbl(Scalar("Select ClosingBalance From ChartOfAccounts Where AccountCode='001-001'")))
         Assert.Equal(250.0, CDbl(Scalar("Select ClosingBalance From ChartOfAccounts Where AccountCode='001-006-001'")))
         Dim report = Open(Of DevexGridReport2)(main, "Reports", "View Transactions")
@@ -224,16 +210,13 @@ Public Class VouchersTests
 
     <Fact>
     Public Sub FindItemSetsTheSelectedProduct()
-        Dim db As New DBConn
-        db.Open()
-        db.ExecuteNonQuery(cmd.GetCommand_ProductsManager_Insert(2, "Shampoo", "", "", "1x1", 0, 0, 50, 50, 60, 60, "", "", 1, Now, 0, 0, "30000000003", "", 1, "", "", "", 0, 0, 0, 0))
-        db.Close()
+        Execute(cmd.GetCommand_ProductsManager_Insert(2, "Shampoo", "", "", "1x1", 0, 0, 50, 50, 60, 60, "", "", 1, Now, 0, 0, "30000000003", "", 1, "", "", "", 0, 0, 0, 0))
         Dim main = StartMain()
         Dim find = Open(Of FindItem)(main, "Inventory", "Find Item")
         Assert.Equal(2, find.dgvItems.Rows.Count)
         find.txtSearch.Text = "3000"
         Assert.Equal(1, find.dgvItems.Rows.Count)
-        Act(Sub() find.btnSelect.PerformClick())
+        Click(find.btnSelect)
         Assert.Equal("2", SelectedFindItemCode)
         Assert.Equal("Shampoo", SelectedFindItemName)
         Assert.True(find.IsDisposed)
