@@ -38,6 +38,18 @@ Partial Class PurchaseOrder
         Me.Label8 = New System.Windows.Forms.Label()
         Me.txtSalePrice = New System.Windows.Forms.TextBox()
         Me.btnAdd = New System.Windows.Forms.Button()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.txtBatchNo = New System.Windows.Forms.TextBox()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.dtpExpiryDate = New System.Windows.Forms.DateTimePicker()
+        Me.lbType = New System.Windows.Forms.Label()
+        Me.cmbType = New System.Windows.Forms.ComboBox()
+        Me.lbBonus = New System.Windows.Forms.Label()
+        Me.txtBonus = New System.Windows.Forms.TextBox()
+        Me.lbFixedDiscount = New System.Windows.Forms.Label()
+        Me.txtFixedDiscount = New System.Windows.Forms.TextBox()
+        Me.lbExtraDiscount = New System.Windows.Forms.Label()
+        Me.txtExtraDiscount = New System.Windows.Forms.TextBox()
         Me.dgvPurchase = New System.Windows.Forms.DataGridView()
         Me.Label9 = New System.Windows.Forms.Label()
         Me.txtSubTotal = New System.Windows.Forms.TextBox()
@@ -195,13 +207,101 @@ Partial Class PurchaseOrder
         Me.btnAdd.TabIndex = 9
         Me.btnAdd.Text = "Add"
         '
+        'Label13
+        '
+        Me.Label13.AutoSize = True
+        Me.Label13.Location = New System.Drawing.Point(12, 119)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Text = "Batch No."
+        '
+        'txtBatchNo
+        '
+        Me.txtBatchNo.Location = New System.Drawing.Point(12, 135)
+        Me.txtBatchNo.Name = "txtBatchNo"
+        Me.txtBatchNo.Size = New System.Drawing.Size(150, 21)
+        Me.txtBatchNo.TabIndex = 19
+        '
+        'Label14
+        '
+        Me.Label14.AutoSize = True
+        Me.Label14.Location = New System.Drawing.Point(170, 119)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Text = "Expiry Date"
+        '
+        'dtpExpiryDate
+        '
+        Me.dtpExpiryDate.CustomFormat = "dd-MMM-yyyy"
+        Me.dtpExpiryDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.dtpExpiryDate.Location = New System.Drawing.Point(170, 135)
+        Me.dtpExpiryDate.Name = "dtpExpiryDate"
+        Me.dtpExpiryDate.Size = New System.Drawing.Size(130, 21)
+        Me.dtpExpiryDate.TabIndex = 20
+        '
+        'lbType
+        '
+        Me.lbType.AutoSize = True
+        Me.lbType.Location = New System.Drawing.Point(308, 119)
+        Me.lbType.Name = "lbType"
+        Me.lbType.Text = "Type"
+        '
+        'cmbType
+        '
+        Me.cmbType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbType.Items.AddRange(New Object() {"Pack", "Loose"})
+        Me.cmbType.Location = New System.Drawing.Point(308, 135)
+        Me.cmbType.Name = "cmbType"
+        Me.cmbType.Size = New System.Drawing.Size(80, 21)
+        Me.cmbType.TabIndex = 21
+        '
+        'lbBonus
+        '
+        Me.lbBonus.AutoSize = True
+        Me.lbBonus.Location = New System.Drawing.Point(396, 119)
+        Me.lbBonus.Name = "lbBonus"
+        Me.lbBonus.Text = "Bonus"
+        '
+        'txtBonus
+        '
+        Me.txtBonus.Location = New System.Drawing.Point(396, 135)
+        Me.txtBonus.Name = "txtBonus"
+        Me.txtBonus.Size = New System.Drawing.Size(60, 21)
+        Me.txtBonus.TabIndex = 22
+        '
+        'lbFixedDiscount
+        '
+        Me.lbFixedDiscount.AutoSize = True
+        Me.lbFixedDiscount.Location = New System.Drawing.Point(464, 119)
+        Me.lbFixedDiscount.Name = "lbFixedDiscount"
+        Me.lbFixedDiscount.Text = "Discount (%)"
+        '
+        'txtFixedDiscount
+        '
+        Me.txtFixedDiscount.Location = New System.Drawing.Point(464, 135)
+        Me.txtFixedDiscount.Name = "txtFixedDiscount"
+        Me.txtFixedDiscount.Size = New System.Drawing.Size(70, 21)
+        Me.txtFixedDiscount.TabIndex = 23
+        '
+        'lbExtraDiscount
+        '
+        Me.lbExtraDiscount.AutoSize = True
+        Me.lbExtraDiscount.Location = New System.Drawing.Point(542, 119)
+        Me.lbExtraDiscount.Name = "lbExtraDiscount"
+        Me.lbExtraDiscount.Text = "Extra Discount (%)"
+        '
+        'txtExtraDiscount
+        '
+        Me.txtExtraDiscount.Location = New System.Drawing.Point(542, 135)
+        Me.txtExtraDiscount.Name = "txtExtraDiscount"
+        Me.txtExtraDiscount.Size = New System.Drawing.Size(70, 21)
+        Me.txtExtraDiscount.TabIndex = 24
+        '
         'dgvPurchase
         '
         Me.dgvPurchase.AllowUserToAddRows = False
         Me.dgvPurchase.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.dgvPurchase.Location = New System.Drawing.Point(12, 125)
+        Me.dgvPurchase.Location = New System.Drawing.Point(12, 165)
         Me.dgvPurchase.Name = "dgvPurchase"
-        Me.dgvPurchase.Size = New System.Drawing.Size(760, 230)
+        Me.dgvPurchase.Size = New System.Drawing.Size(760, 190)
         Me.dgvPurchase.TabIndex = 10
         '
         'Label9
@@ -312,6 +412,18 @@ Partial Class PurchaseOrder
         Me.Controls.Add(Me.txtSubTotal)
         Me.Controls.Add(Me.Label9)
         Me.Controls.Add(Me.dgvPurchase)
+        Me.Controls.Add(Me.txtExtraDiscount)
+        Me.Controls.Add(Me.lbExtraDiscount)
+        Me.Controls.Add(Me.txtFixedDiscount)
+        Me.Controls.Add(Me.lbFixedDiscount)
+        Me.Controls.Add(Me.txtBonus)
+        Me.Controls.Add(Me.lbBonus)
+        Me.Controls.Add(Me.cmbType)
+        Me.Controls.Add(Me.lbType)
+        Me.Controls.Add(Me.dtpExpiryDate)
+        Me.Controls.Add(Me.Label14)
+        Me.Controls.Add(Me.txtBatchNo)
+        Me.Controls.Add(Me.Label13)
         Me.Controls.Add(Me.btnAdd)
         Me.Controls.Add(Me.txtSalePrice)
         Me.Controls.Add(Me.Label8)
@@ -359,6 +471,18 @@ Partial Class PurchaseOrder
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents txtSalePrice As System.Windows.Forms.TextBox
     Friend WithEvents btnAdd As System.Windows.Forms.Button
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtBatchNo As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents dtpExpiryDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lbType As System.Windows.Forms.Label
+    Friend WithEvents cmbType As System.Windows.Forms.ComboBox
+    Friend WithEvents lbBonus As System.Windows.Forms.Label
+    Friend WithEvents txtBonus As System.Windows.Forms.TextBox
+    Friend WithEvents lbFixedDiscount As System.Windows.Forms.Label
+    Friend WithEvents txtFixedDiscount As System.Windows.Forms.TextBox
+    Friend WithEvents lbExtraDiscount As System.Windows.Forms.Label
+    Friend WithEvents txtExtraDiscount As System.Windows.Forms.TextBox
     Friend WithEvents dgvPurchase As System.Windows.Forms.DataGridView
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents txtSubTotal As System.Windows.Forms.TextBox

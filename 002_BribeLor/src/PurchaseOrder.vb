@@ -12,11 +12,30 @@ Public Class PurchaseOrder
     Private Sub PurchaseOrder_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         dgvPurchase.Columns.Add("ProductCode", "Product Code")
         dgvPurchase.Columns.Add("ProductName", "Name")
+        dgvPurchase.Columns.Add("Type", "Type")
         dgvPurchase.Columns.Add("Quantity", "Quantity")
+        dgvPurchase.Columns.Add("Bonus", "Bonus")
         dgvPurchase.Columns.Add("PurchasePrice", "Purchase Price")
         dgvPurchase.Columns.Add("SalePrice", "Sale Price")
+        dgvPurchase.Columns.Add("FixedDiscount", "Discount (%)")
+        dgvPurchase.Columns.Add("ExtraDiscount", "Extra Discount (%)")
         dgvPurchase.Columns.Add("LineTotal", "Line Total")
+        dgvPurchase.Columns.Add("BatchNo", "Batch No.")
+        dgvPurchase.Columns.Add("ExpiryDate", "Expiry Date")
+        dgvPurchase.Columns("ExpiryDate").DefaultCellStyle.Format = "dd-MMM-yyyy"
         dgvPurchase.Columns("ProductName").Width = 250
+        ' As on the purchase bill: type and discounts are a pharmacy's, bonus a distributor's.
+        Dim bPharmacy As Boolean = BusinessType = BusinessTypes.Pharmacy
+        For Each c As Control In New Control() {lbType, cmbType, lbFixedDiscount, txtFixedDiscount, lbExtraDiscount, txtExtraDiscount}
+            c.Visible = bPharmacy
+        Next
+        For Each name As String In New String() {"Type", "FixedDiscount", "ExtraDiscount"}
+            dgvPurchase.Columns(name).Visible = bPharmacy
+        Next
+        lbBonus.Visible = BusinessType = BusinessTypes.Distribution
+        txtBonus.Visible = BusinessType = BusinessTypes.Distribution
+        dgvPurchase.Columns("Bonus").Visible = BusinessType = BusinessTypes.Distribution
+        cmbType.SelectedIndex = 1
         LookupEdit_AddNewAndRefreshButtons(lkpSuppliers)
         PopulateSuppliers()
         PopulateProducts()
@@ -59,17 +78,22 @@ Public Class PurchaseOrder
         End If
     End Sub
 
-    ''' <summary>A picked product brings its last loose purchase and sale prices.</summary>
-    Private Sub SearchLookUpEditProducts_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SearchLookUpEditProducts.EditValueChanged
+    ''' <summary>
+    ''' A picked product, or a change of type, brings the product's last purchase and sale prices of
+    ''' that type (Loose or Pack). Batch and expiry date are entered for a product that expires.
+    ''' </summary>
+    Private Sub SearchLookUpEditProducts_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SearchLookUpEditProducts.EditValueChanged, cmbType.SelectedIndexChanged
         If SearchLookUpEditProducts.EditValue Is Nothing Then Exit Sub
         Dim DBConn As New DBConn
         Try
             DBConn.AddParameter("@Code", CLng(SearchLookUpEditProducts.EditValue))
-            Dim dt As DataTable = DBConn.ExecuteDataTable("Select LastPurchasePriceLoose, LastSalePriceLoose From ProductsManager Where Code=@Code")
+            Dim dt As DataTable = DBConn.ExecuteDataTable("Select LastPurchasePrice" & cmbType.Text & ", LastSalePrice" & cmbType.Text & " From ProductsManager Where Code=@Code")
             If dt.Rows.Count > 0 Then
                 txtPurchasePrice.Text = CDbl(dt.Rows(0)(0)).ToString("N2")
                 txtSalePrice.Text = CDbl(dt.Rows(0)(1)).ToString("N2")
             End If
+            txtBatchNo.Enabled = Expires(SearchLookUpEditProducts.EditValue)
+            dtpExpiryDate.Enabled = txtBatchNo.Enabled
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
@@ -78,6 +102,7 @@ Public Class PurchaseOrder
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
+        Dim bExpires As Boolean = Expires(SearchLookUpEditProducts.EditValue)
         If SearchLookUpEditProducts.EditValue Is Nothing Then
             ShowMessageToast(Me, "Please select some product", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
         ElseIf Not IsNumericGreaterThanZero(txtQuantity.Text) Then
@@ -85,13 +110,25 @@ Public Class PurchaseOrder
             txtQuantity.Focus()
         ElseIf Not IsNumericGreaterThanZero(txtPurchasePrice.Text) Or Not IsNumericGreaterThanZero(txtSalePrice.Text) Then
             ShowMessageToast(Me, "Please enter Purchase and Sale Price greater than Zero", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
+        ElseIf bExpires And txtBatchNo.Text = "" Then
+            ShowMessageToast(Me, "Please enter Batch No.", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
+            txtBatchNo.Focus()
+        ElseIf bExpires And dtpExpiryDate.Value <= Now.AddDays(1) Then
+            ShowMessageToast(Me, "Please enter Expiry Date", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
+            dtpExpiryDate.Focus()
         Else
-            dgvPurchase.Rows.Add(SearchLookUpEditProducts.EditValue, SearchLookUpEditProducts.Text, CDbl(txtQuantity.Text), CDbl(txtPurchasePrice.Text), CDbl(txtSalePrice.Text), CDbl(txtQuantity.Text) * CDbl(txtPurchasePrice.Text))
+            ' A blank bonus or discount counts as 0; a product that does not expire has no expiry date.
+            dgvPurchase.Rows.Add(SearchLookUpEditProducts.EditValue, SearchLookUpEditProducts.Text, cmbType.Text, CDbl(txtQuantity.Text), Num(txtBonus.Text), CDbl(txtPurchasePrice.Text), CDbl(txtSalePrice.Text), Num(txtFixedDiscount.Text), Num(txtExtraDiscount.Text), _
+                                 CDbl(txtQuantity.Text) * CDbl(txtPurchasePrice.Text), txtBatchNo.Text, IIf(bExpires, dtpExpiryDate.Value.Date, Nothing))
             UpdateTotals()
             SearchLookUpEditProducts.EditValue = Nothing
             txtQuantity.Text = ""
             txtPurchasePrice.Text = ""
             txtSalePrice.Text = ""
+            txtBatchNo.Text = ""
+            txtBonus.Text = ""
+            txtFixedDiscount.Text = ""
+            txtExtraDiscount.Text = ""
         End If
     End Sub
 
@@ -117,7 +154,7 @@ Public Class PurchaseOrder
         Dim DBConn As New DBConn
         Try
             DBConn.AddParameter("@POID", PurchaseOrderID)
-            For Each row As DataRow In DBConn.ExecuteDataTable("Select D.ProductCode, P.Name, D.Quantity, D.TradePrice, D.RetailPrice, D.Amount From PurchasesOrderDetail D " _
+            For Each row As DataRow In DBConn.ExecuteDataTable("Select D.ProductCode, P.Name, D.Type, D.Quantity, D.Bonus, D.TradePrice, D.RetailPrice, D.FixedDiscount, D.ExtraDiscount, D.Amount, D.BatchNo, D.ExpiryDate From PurchasesOrderDetail D " _
                     & "Inner Join ProductsManager P ON P.Code=D.ProductCode Where D.POID=@POID Order By D.RowID").Rows
                 dgvPurchase.Rows.Add(row.ItemArray)
             Next
@@ -172,8 +209,7 @@ Public Class PurchaseOrder
             DBConn.ExecuteNonQuery(cmd.GetCommand_PurchasesOrder_Insert(POID, dtpDate.Value, lkpSuppliers.EditValue, txtSupplierInvNo.Text, CDbl(txtSubTotal.Text), Num(txtFreight.Text), Num(txtDiscountRs.Text), CDbl(txtTotalAmount.Text), 0, g_SelectedCompanyCode, LoginedUserName, 0), True)
             For i As Integer = 0 To dgvPurchase.Rows.Count - 1
                 With dgvPurchase.Rows(i)
-                    ' Lines are ordered loose, with no batch, expiry, discount or bonus; the bill adds those.
-                    DBConn.ExecuteNonQuery(cmd.GetCommand_PurchasesOrderDetail_Insert(POID, i + 1, .Cells("ProductCode").Value, .Cells("Quantity").Value, .Cells("SalePrice").Value, .Cells("PurchasePrice").Value, 0, 0, .Cells("LineTotal").Value, "Loose", "", Nothing, g_SelectedCompanyCode, 0), True)
+                    DBConn.ExecuteNonQuery(cmd.GetCommand_PurchasesOrderDetail_Insert(POID, i + 1, .Cells("ProductCode").Value, .Cells("Quantity").Value, .Cells("SalePrice").Value, .Cells("PurchasePrice").Value, .Cells("FixedDiscount").Value, .Cells("ExtraDiscount").Value, .Cells("LineTotal").Value, .Cells("Type").Value, .Cells("BatchNo").Value, .Cells("ExpiryDate").Value, g_SelectedCompanyCode, .Cells("Bonus").Value), True)
                 End With
             Next
             DBConn.CommitTransaction()
