@@ -145,41 +145,60 @@ Public Class VouchersTests
 
     <Fact>
     Public Sub PurchaseOrderSavedAndConvertedIntoBill()
+        ' Two products that expire: each order line takes a batch and an expiry date.
+        Execute(cmd.GetCommand_ProductsManager_Insert(2, "Amoxil", "", "", "1x1", 0, 0, 35, 35, 45, 45, "", "", 1, Now, 0, 1, "", "", 1, "", "", "", 0, 0, 0, 0),
+                cmd.GetCommand_ProductsManager_Insert(3, "Cough Syrup", "", "", "1x1", 0, 0, 33.5, 33.5, 40, 40, "", "", 1, Now, 0, 1, "", "", 1, "", "", "", 0, 0, 0, 0))
         Dim main = StartMain()
-        Dim supplier = AddSupplier(main, "Acme Traders")
+        Dim supplier = AddSupplier(main, "Alpha")
         Dim order = Open(Of PurchaseOrder)(main, "Purchases", "Purchase Order")
         Assert.Equal("1", order.txtPONo.Text)
         order.lkpSuppliers.EditValue = supplier
-        Pick(order.SearchLookUpEditProducts, 1L)
-        Assert.Equal("20.00", order.txtPurchasePrice.Text)
-        Assert.Equal("25.00", order.txtSalePrice.Text)
-        order.txtQuantity.Text = "4"
+        Pick(order.SearchLookUpEditProducts, 2L)
+        Assert.Equal("35.00", order.txtPurchasePrice.Text)
+        Assert.Equal("45.00", order.txtSalePrice.Text)
+        order.txtQuantity.Text = "40"
+        order.txtBatchNo.Text = "A-1"
+        order.dtpExpiryDate.Value = New Date(Today.Year + 2, 3, 5)
         Click(order.btnAdd)
-        order.txtFreight.Text = "5"
-        Assert.Equal("85.00", order.txtTotalAmount.Text)
+        Pick(order.SearchLookUpEditProducts, 3L)
+        order.txtQuantity.Text = "12"
+        order.txtBatchNo.Text = "C-7"
+        order.dtpExpiryDate.Value = New Date(Today.Year + 1, 11, 30)
+        Click(order.btnAdd)
+        order.txtFreight.Text = "25"
+        Assert.Equal("1,827.00", order.txtTotalAmount.Text)
         Click(order.btnSave)
 
-        Assert.Equal(85.0, CDbl(Scalar("Select TotalAmount From PurchasesOrder Where POID=1")))
-        Assert.Equal("1 4 20 25 80", String.Join(" ", Table("Select RowID, Quantity, TradePrice, RetailPrice, Amount From PurchasesOrderDetail Where POID=1").Rows(0).ItemArray.Select(Function(v) CDbl(v))))
-        Assert.Equal(0.0, CDbl(Scalar("Select CurrentStockLoose From ProductsManager Where Code=1")))
+        Assert.Equal(1827.0, CDbl(Scalar("Select TotalAmount From PurchasesOrder Where POID=1")))
+        Dim lines = Table("Select RowID, ProductCode, Quantity, TradePrice, Amount, Type, BatchNo, ExpiryDate From PurchasesOrderDetail Where POID=1 Order By RowID").Rows
+        Assert.Equal("1 2 40 35 1400 Loose A-1 " & New Date(Today.Year + 2, 3, 5).ToShortDateString, String.Join(" ", lines(0).ItemArray.Take(7)) & " " & CDate(lines(0)("ExpiryDate")).ToShortDateString)
+        Assert.Equal("2 3 12 33.5 402 Loose C-7 " & New Date(Today.Year + 1, 11, 30).ToShortDateString, String.Join(" ", lines(1).ItemArray.Take(7)) & " " & CDate(lines(1)("ExpiryDate")).ToShortDateString)
+        Assert.Equal(0.0, CDbl(Scalar("Select Sum(CurrentStockLoose) From ProductsManager")))
         Assert.Equal(0, Scalar("Select Count(*) From Journal"))
         Assert.Equal("2", order.txtPONo.Text)
 
         Dim register = Open(Of PurchaseRegister)(main, "Purchases", "Purchase Register")
         register.TabControl1.SelectedTab = register.tpOrders
-        Assert.Equal("85.00", register.txtTotalAmount.Text)
+        Assert.Equal("1,827.00", register.txtTotalAmount.Text)
         DoubleClick(register.lvOrders)
         Dim view = main.MdiChildren.OfType(Of PurchaseOrder)().Single(Function(f) f.bViewMode)
         Assert.Equal("View Purchase Order", view.Text)
-        Assert.Equal(1, view.dgvPurchase.Rows.Count)
-        Assert.Equal("85.00", view.txtTotalAmount.Text)
+        Assert.Equal(2, view.dgvPurchase.Rows.Count)
+        Assert.Equal("1,827.00", view.txtTotalAmount.Text)
         Click(view.btnConvertToPurchase)
 
         Dim bill = main.MdiChildren.OfType(Of PurchaseBill)().Single()
-        Assert.Equal(1, bill.dgvPurchase.Rows.Count)
+        Assert.Equal("A-1 " & New Date(Today.Year + 2, 3, 5).ToString("dd-MMM-yyyy"), bill.dgvPurchase.Rows(0).Cells("BatchNo").Value & " " & bill.dgvPurchase.Rows(0).Cells("ExpiryDate").Value)
+        Assert.Equal("C-7 " & New Date(Today.Year + 1, 11, 30).ToString("dd-MMM-yyyy"), bill.dgvPurchase.Rows(1).Cells("BatchNo").Value & " " & bill.dgvPurchase.Rows(1).Cells("ExpiryDate").Value)
         Click(bill.Button2)
-        Assert.Equal(85.0, CDbl(Scalar("Select TotalAmount From PurchaseBill Where POID=1")))
-        Assert.Equal(4.0, CDbl(Scalar("Select CurrentStockLoose From ProductsManager Where Code=1")))
+        Assert.Equal(1827.0, CDbl(Scalar("Select TotalAmount From PurchaseBill Where POID=1")))
+        Assert.Equal("A-1 C-7", String.Join(" ", Table("Select BatchNo From PurchaseBillDetail Where POID=1 Order By RowID").Rows.Cast(Of DataRow)().Select(Function(r) r(0))))
+        Assert.Equal("40 12", String.Join(" ", Table("Select CurrentStockLoose From ProductsManager Where Code In (2, 3) Order By Code").Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0)))))
+        Dim batches = Table("Select ProductCode, BatchNo, Stock, ExpiryDate From ExpiryManager Order By ProductCode").Rows
+        Assert.Equal("2 A-1 40 " & New Date(Today.Year + 2, 3, 5).ToShortDateString, String.Join(" ", batches(0).ItemArray.Take(3)) & " " & CDate(batches(0)("ExpiryDate")).ToShortDateString)
+        Assert.Equal("3 C-7 12 " & New Date(Today.Year + 1, 11, 30).ToShortDateString, String.Join(" ", batches(1).ItemArray.Take(3)) & " " & CDate(batches(1)("ExpiryDate")).ToShortDateString)
+        Dim payable = CStr(Scalar("Select PayableAccountCode From Suppliers Where Code=" & supplier))
+        Assert.Equal(payable & " 0 1802, " & payable & " 0 25, " & GetDefaultFreightPaidAccount() & " 25 0, " & GetDefaultInventoryAccount() & " 1400 0, " & GetDefaultInventoryAccount() & " 402 0", JournalLines(Sources.Purchase_Bill))
         Assert.Equal(1, CInt(Scalar("Select Converted From PurchasesOrder Where POID=1")))
 
         ' The register now lists the bill, and the order as converted.
@@ -187,7 +206,7 @@ Public Class VouchersTests
         Assert.Equal("Yes", register.lvOrders.Items(0).SubItems(4).Text)
         register.TabControl1.SelectedTab = register.tpBills
         Assert.Equal(1, register.lvBills.Items.Count)
-        Assert.Equal("85.00", register.txtDueAmount.Text)
+        Assert.Equal("1,827.00", register.txtDueAmount.Text)
     End Sub
 
     <Fact>
