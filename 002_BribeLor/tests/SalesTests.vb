@@ -76,7 +76,7 @@ Public Class SalesTests
     End Sub
 
     <Fact>
-    Public Sub ProductBarcodeAndDiscountThenSaleLinesByBarcodeAndCode()
+    Public Sub ProductBarcodeDiscountAndAccountsThenSaleLinesByBarcodeAndCode()
         Dim frm = Shown(New ProductsManager)
         frm.txtName.Text = "Biscuits"
         frm.txtSalePriceLoose.Text = "250"
@@ -85,10 +85,18 @@ Public Class SalesTests
         Click(frm.Button7)
         Dim barcode = frm.txtBarcode.Text
         Assert.Equal(11, barcode.Length)
+        ' Each account list is opened as a click opens it (its rows are painted), and a leaf account is picked in it.
+        For Each account In {Tuple.Create(frm.lkpCOGSAccount, "005-002 Cost of Goods Sold"), Tuple.Create(frm.lkpInventoryAccount, "001-007 Inventory"), Tuple.Create(frm.lkpIncomeAccount, "004-003 Sales")}
+            Dim list = account.Item1.Controls.OfType(Of ComboBox)().Single()
+            Act(Sub() list.DroppedDown = True)
+            list.SelectedIndex = list.FindStringExact(account.Item2)
+            list.DroppedDown = False
+        Next
         Click(frm.btnAdd)
         frm.Close()
-        Dim product = Table("Select Code, DiscountRs From ProductsManager Where Barcode='" & barcode & "'").Rows(0)
+        Dim product = Table("Select Code, DiscountRs, COGSAccountCode, InventoryAccountCode, IncomeAccountCode From ProductsManager Where Barcode='" & barcode & "'").Rows(0)
         Assert.Equal(10.0, CDbl(product("DiscountRs")))
+        Assert.Equal("005-002 001-007 004-003", product("COGSAccountCode") & " " & product("InventoryAccountCode") & " " & product("IncomeAccountCode"))
         Execute("Update ProductsManager Set CurrentStockLoose=20, CurrentValue=3000 Where Code=" & product("Code").ToString())
 
         Dim sale = Shown(New NewSalePharma)

@@ -323,9 +323,14 @@ Namespace DevExpress.XtraEditors.Repository
         Inherits RepositoryItemLookUpEditBase
 
         Public ReadOnly Property AppearanceDropDownHeader As New AppearanceObject()
-        Public ReadOnly Property Columns As New Collection(Of LookUpColumnInfo)()
+        Public ReadOnly Property Columns As New ObservableCollection(Of LookUpColumnInfo)()
         Public Property DropDownRows As Integer = 7
         Public Property PopupWidth As Integer
+
+        ' Columns added after the data (as the loaders do) remake the choices, so each has a cell per column.
+        Public Sub New()
+            AddHandler Columns.CollectionChanged, Sub(s, e) OnChanged()
+        End Sub
 
         Protected Overrides Function NewEditor() As BaseEdit
             Return New LookUpEdit()
