@@ -1,5 +1,5 @@
 ''' <summary>
-''' The Low Stock report of the Reports ribbon, as its button, the start and the daily alert show it.
+''' The Low Stock window that the start and the daily alert open: the products CheckForLowStock counts.
 ''' </summary>
 Public Class LowStockReport
     Inherits DevexGridReport2
@@ -9,11 +9,10 @@ Public Class LowStockReport
 
         Dim sQuery As String = ""
 
-        ' Negative loose stock is clamped to 0 before the comparison, so CurrentStockLoose -3 with
-        ' a minimum of 10 gives Stock 0 and the product is listed. Only products found in at least
-        ' one purchase bill are included, and distinct keeps one row per product. Rows whose
-        ' MinimumStockLevelPack is -1 are excluded.
-        sQuery = "Select Code as [Product Code], Name as [Product Name], Company, Stock AS [Current Stock] from (select *, Case When CurrentStockLoose <= 0 then 0 else CurrentStockLoose end as Stock from ProductsManager ) P Inner Join (Select distinct ProductCode From PurchaseBillDetail) PB on PB.ProductCode=P.Code Where IsActive=1 And Stock < MinimumStockLevelPack and MinimumStockLevelPack <> -1"
+        ' CheckForLowStock's condition: packs (loose stock over the pack size, 0 when stock is 0 or
+        ' less) at or under MinimumStockLevelPack, bought or not; a minimum of -1 is never listed.
+        ' [Current Stock] is the loose stock, as in the ribbon's Low Stock report.
+        sQuery = "Select Code as [Product Code], Name as [Product Name], Company, Stock AS [Current Stock] from (select *, Case When CurrentStockLoose <= 0 then 0 else CurrentStockLoose end as Stock, Case When CurrentStockLoose <= 0 then 0 else (CurrentStockLoose/(cast(substring(packquantity,1,charindex('x',packquantity)-1) as int) * cast(substring(packquantity,charindex('x',packquantity)+1, len(packquantity)-charindex('x',packquantity)) as int))) end as Packs from ProductsManager ) P Where IsActive=1 And Packs <= MinimumStockLevelPack and MinimumStockLevelPack <> -1"
 
         ' Sorts on the raw value, so products with negative stock come before those at zero.
         sQuery = sQuery & " Order By CurrentStockLoose asc "

@@ -130,9 +130,14 @@ Public Class StartupDialogsTests
         ExecuteNonQuery("Insert Into ProductsManager (Code, Name, Company, PackQuantity, CurrentStockLoose, IsActive, MinimumStockLevelPack) Values (2, 'Soap', 'Lux', '1x1', 50, 1, 2)")
         ExecuteNonQuery("Insert Into PurchaseBillDetail (POID, RowID, ProductCode, Quantity) Values (1, 1, '1', 1)")
         ExecuteNonQuery("Insert Into PurchaseBillDetail (POID, RowID, ProductCode, Quantity) Values (1, 2, '2', 50)")
+        ' Amoxil holds 20 packs of 10 under its minimum of 25; Brufen and Flagyl were never bought.
+        ExecuteNonQuery("Insert Into ProductsManager (Code, Name, Company, PackQuantity, CurrentStockLoose, IsActive, MinimumStockLevelPack) Values (3, 'Amoxil', 'GSK', '1X10', 200, 1, 25)")
+        ExecuteNonQuery("Insert Into ProductsManager (Code, Name, Company, PackQuantity, CurrentStockLoose, IsActive, MinimumStockLevelPack) Values (4, 'Brufen', 'Abbott', '1x10', 0, 1, 5)")
+        ExecuteNonQuery("Insert Into ProductsManager (Code, Name, Company, PackQuantity, CurrentStockLoose, IsActive, MinimumStockLevelPack) Values (5, 'Flagyl', 'Sanofi', '2x10', 40, 1, 3)")
+        ExecuteNonQuery("Insert Into PurchaseBillDetail (POID, RowID, ProductCode, Quantity) Values (1, 3, '3', 200)")
         ExecuteNonQuery("Insert Into ExpiryManager (ProductCode, BatchNo, Stock, ExpiryDate, CompanyCode) Values ('1', 'B-7', 1, '" & CStandardDateTime(Today.AddDays(10)) & "', 1)")
         ExecuteNonQuery("Insert Into ExpiryManager (ProductCode, BatchNo, Stock, ExpiryDate, CompanyCode) Values ('2', 'S-1', 50, '" & CStandardDateTime(Today.AddDays(400)) & "', 1)")
-        Assert.Equal(1L, CheckForLowStock())
+        Assert.Equal(4L, CheckForLowStock())
         Assert.Equal(1L, CheckForExpiry())
 
         Dim shown As List(Of String) = Nothing
@@ -144,8 +149,12 @@ Public Class StartupDialogsTests
         Assert.Same(main, low.MdiParent)
         Assert.Equal("Low Stock Report", low.Text)
         Dim lowView = low.XtraUserControlDevexGrid1.GridView1
-        Assert.Equal(1, lowView.RowCount)
-        Assert.Equal("Panadol", lowView.GetRowCellValue(0, "Product Name"))
+        Assert.Equal({"Brufen", "Panadol", "Flagyl", "Amoxil"}, Enumerable.Range(0, lowView.RowCount).Select(Function(i) CStr(lowView.GetRowCellValue(i, "Product Name"))))
+        ' The ribbon's Low Stock report lists bought products whose loose stock is under the minimum.
+        ClickRibbon(main, "Reports", "Low Stock")
+        Dim ribbonView = DirectCast(main.TabbedView1.Documents.Last().Control, DevexGridReport2).XtraUserControlDevexGrid1.GridView1
+        Assert.Equal(1, ribbonView.RowCount)
+        Assert.Equal("Panadol", ribbonView.GetRowCellValue(0, "Product Name"))
 
         Dim expiry = Global.BribeLor.My.MyProject.Forms.ExpiryReport
         Assert.Same(main, expiry.MdiParent)
