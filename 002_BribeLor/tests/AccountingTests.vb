@@ -410,7 +410,7 @@ Public Class AccountingTests
         Assert.Equal(1, CInt(Scalar("Select Count(*) From LocationsManager")))
         Assert.Equal(0.0, Balance("005-005"))
         Assert.Equal(CInt(Scalar("Select Count(*) From ChartOfAccounts_Retaila")), CInt(Scalar("Select Count(*) From ChartOfAccounts")))
-        Assert.Equal(25, CInt(Scalar("Select Count(*) From Options")))
+        Assert.Equal(24, CInt(Scalar("Select Count(*) From Options")))
     End Sub
 
     <Fact>

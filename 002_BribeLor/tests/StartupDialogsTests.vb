@@ -165,7 +165,6 @@ Public Class StartupDialogsTests
 
     <Fact>
     Public Sub TheTutorialShowsAtStartWhenOnAndAboutShowsThisMachinesKey()
-        ExecuteNonQuery("Update Options Set Value='1' Where Name='TutorialShow'")
         Dim shown As List(Of String) = Nothing
         Dim main = StartMain(shown)
         Assert.Equal(1, main.TabbedView1.Documents.Where(Function(d) d.Caption = "Tutorial").Count())
