@@ -414,15 +414,47 @@ Public Class AccountingTests
     End Sub
 
     <Fact>
-    Public Sub LoadMedicinesReplacesTheProducts()
-        Execute("Insert Into ProductsManager(Code, Name) Values(1, 'Soap')",
-                "Insert Into ProductsManager_Medicines(Code, Name) Values(5, 'Panadol')")
+    Public Sub LoadMedicinesReplacesTheProductsWithTheShippedOnesThatCanBeBoughtAndSold()
+        Execute("Insert Into ProductsManager(Code, Name) Values(1, 'Soap')")
         Dim opt = Shown(New Options)
         CloseDialogs(Sub() opt.btnLoadMedicines.PerformClick(), DialogResult.Yes)
         Assert.Contains("Medicines Database Loaded.", Toasts())
         opt.Close()
-        Assert.Equal("Panadol", Scalar("Select Name From ProductsManager"))
-        Assert.Equal(1, CInt(Scalar("Select Count(*) From ProductsManager")))
+        Assert.Equal(0, CInt(Scalar("Select Count(*) From ProductsManager Where Name='Soap'")))
+        Assert.Equal("Paracetamol 500mg Tablet", Scalar("Select Name From ProductsManager Where Code=1"))
+        Assert.Equal(CInt(Scalar("Select Count(*) From ProductsManager_Medicines")), CInt(Scalar("Select Count(*) From ProductsManager")))
+        Assert.NotEqual(0, CInt(Scalar("Select Count(*) From Companies")))
+        Assert.NotEqual(0, CInt(Scalar("Select Count(*) From Categories")))
+
+        ' Twenty tablets bought from a new supplier, then five sold for cash.
+        Dim supplierForm = Shown(New SuppliersManager)
+        Dim supplier = CLng(supplierForm.txtCode.Text)
+        supplierForm.txtName.Text = "Acme Traders"
+        Click(supplierForm.btnAdd)
+        supplierForm.Close()
+        Dim bill = Shown(New PurchaseBill)
+        bill.lkpSuppliers.EditValue = supplier
+        Pick(bill.SearchLookUpEditProducts, 1L)
+        bill.txtQuantity.Text = "20"
+        bill.txtPurchasePrice.Text = "1"
+        bill.txtBatchNo.Text = "B1"
+        bill.dtpExpiryDate.Value = Today.AddYears(2)
+        Click(bill.btnAdd)
+        Click(bill.Button2)
+        bill.Close()
+        Assert.Equal(20.0, CDbl(Scalar("Select CurrentStockLoose From ProductsManager Where Code=1")))
+
+        Dim sale = Shown(New NewSalePharma)
+        Pick(sale.SearchLookUpEditProducts, 1L)
+        sale.txtQuantity.Text = "5"
+        Click(sale.btnAdd)
+        sale.txtPaidAmount.Text = sale.txtTotalAmount.Text
+        Click(sale.btnSave)
+        sale.Close()
+        Assert.Equal(15.0, CDbl(Scalar("Select CurrentStockLoose From ProductsManager Where Code=1")))
+        Assert.Equal(1, CInt(Scalar("Select Count(*) From SalesDetail Where ProductCode=1")))
+        Dim journal = Table("Select Sum(DebitAmount) D, Sum(CreditAmount) C From Journal").Rows(0)
+        Assert.Equal(CDbl(journal("D")), CDbl(journal("C")), 2)
     End Sub
 
     <Fact>
