@@ -219,41 +219,45 @@ Public Class AccountingTests
 
     <Fact>
     Public Sub TransferStockMovesQuantityBetweenLocations()
-        ' Rice (code 7) in red: 10 at location 1, worth 250.
+        ' Rice (code 7) in red: 10 at location 1, worth 250; beans (code 8): 5 there, worth 100.
         Execute("Insert Into ItemAttributes Values('Color','Red','ListBox1')",
                 "Insert Into LocationsManager(Code, Name, CompanyCode, IsActive) Values(2, 'Store', 1, 1)",
                 "Insert Into ProductsManager(Code, Name, Unit, CurrentStockLoose, CurrentValue, IsActive) Values(7, 'Rice', 'kg', 10, 250, 1)",
+                "Insert Into ProductsManager(Code, Name, Unit, CurrentStockLoose, CurrentValue, IsActive) Values(8, 'Beans', 'kg', 5, 100, 1)",
                 cmd.GetCommand_StockByLocation_Insert(1, 7, "Color=Red", 10, 250),
-                cmd.GetCommand_ItemAttributesCurrentStock_Insert(7, "Color=Red", 10, 250, "001-007", "", ""))
+                cmd.GetCommand_ItemAttributesCurrentStock_Insert(7, "Color=Red", 10, 250, "001-007", "", ""),
+                cmd.GetCommand_StockByLocation_Insert(1, 8, "", 5, 100),
+                cmd.GetCommand_ItemAttributesCurrentStock_Insert(8, "", 5, 100, "001-007", "", ""))
         BribeLor.Utility.GlobalOptions.LoadOptions()
-        Dim frm = Shown(New TransferStock)
+        Dim frm = OpenFromRibbon(Of TransferStock)("Inventory", "Transfer Stock")
         Dim transfer = CLng(frm.txtTransferNo.Text)
         frm.lkpFromLocation.EditValue = 1
         frm.lkpToLocation.EditValue = 1
         Click(frm.btSave)
         Assert.Contains("Stock within the same Location can't be transferred.", Toasts())
 
+        ' The second line goes into the grid's new row.
         frm.lkpToLocation.EditValue = 2
         Dim view = frm.GridViewInventory
-        view.SetRowCellValue(0, "Item", "7")
-        view.SetRowCellValue(0, "Color", "Red")
-        view.SetRowCellValue(0, "Quantity", "40")
-        view.SetRowCellValue(0, "InventoryCreditAccount", "001-007")
-        view.SetRowCellValue(0, "InventoryDebitAccount", "001-007")
+        For Each line In {"0 Item 7", "0 Color Red", "0 Quantity 40", "0 InventoryCreditAccount 001-007", "0 InventoryDebitAccount 001-007",
+                          "1 Item 8", "1 Quantity 2", "1 InventoryCreditAccount 001-007", "1 InventoryDebitAccount 001-007"}
+            Dim cell = line.Split(" "c)
+            EnterCell(view, CInt(cell(0)), cell(1), cell(2))
+        Next
         Click(frm.btSave)
         Assert.Contains("The selected from location doesn't have sufficient stock to be transferred.", Toasts())
 
-        view.SetRowCellValue(0, "Quantity", "4")
+        EnterCell(view, 0, "Quantity", "4")
         Click(frm.btSave)
         Assert.Contains("Stock Transferred.", Toasts())
         Assert.Equal(transfer + 1, CLng(frm.txtTransferNo.Text))
         frm.Close()
 
-        Assert.Equal("6 150", String.Join(" ", Table("Select Stock, CurrentValue From StockByLocation Where LocationCode=1").Rows(0).ItemArray.Select(Function(v) CDbl(v))))
-        Assert.Equal("4 100", String.Join(" ", Table("Select Stock, CurrentValue From StockByLocation Where LocationCode=2 And Attributes='Color=Red'").Rows(0).ItemArray.Select(Function(v) CDbl(v))))
-        Assert.Equal("1 2 7 4", String.Join(" ", Table("Select FromLocationCode, ToLocationCode, ProductCode, QuantityTransferred From StockTransfers Where ID=" & transfer).Rows(0).ItemArray))
+        ' Rice 4 at 25 and beans 2 at 20 move; each line posts its value on both sides.
+        Assert.Equal({"7 1 6 150", "7 2 4 100", "8 1 3 60", "8 2 2 40"}, Table("Select ProductCode, LocationCode, Stock, CurrentValue From StockByLocation Order By ProductCode, LocationCode").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) CDbl(v)))).ToArray())
+        Assert.Equal({"1 2 7 4", "1 2 8 2"}, Table("Select FromLocationCode, ToLocationCode, ProductCode, QuantityTransferred From StockTransfers Where ID=" & transfer & " Order By ProductCode").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(" ", r.ItemArray)).ToArray())
         Assert.Equal(1, CInt(Scalar("Select Count(*) From ItemAttributesStockDetail Where Attributes='Color=Red' And SourceID=" & transfer)))
-        Assert.Equal(200.0, CDbl(Scalar("Select Sum(DebitAmount+CreditAmount) From Journal Where Source='" & GetSourceName(Sources.Stock_Transfer) & "'")))
+        Assert.Equal(280.0, CDbl(Scalar("Select Sum(DebitAmount+CreditAmount) From Journal Where Source='" & GetSourceName(Sources.Stock_Transfer) & "'")))
     End Sub
 
     <Fact>

@@ -23,12 +23,11 @@ Public Class ProductionLabelsTests
         End If
     End Sub
 
-    ' A grid line as a user enters it: product, quantity, inventory account; a new row when needed.
+    ' A grid line as a user enters it, the second one in the grid's new row: product, quantity, inventory account.
     Private Shared Sub EnterLine(ByVal view As GridView, ByVal row As Integer, ByVal item As Long, ByVal quantity As Double, ByVal accountColumn As String)
-        If row >= view.RowCount Then view.AddNewRow()
-        view.SetRowCellValue(row, "Item", item.ToString())
-        view.SetRowCellValue(row, "Quantity", quantity.ToString())
-        view.SetRowCellValue(row, accountColumn, "001-007")
+        EnterCell(view, row, "Item", item.ToString())
+        EnterCell(view, row, "Quantity", quantity.ToString())
+        EnterCell(view, row, accountColumn, "001-007")
     End Sub
 
     ' A product picked in the lookup, its copies typed, then Add.

@@ -165,6 +165,24 @@ Public Module TestDatabase
         GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, New Object() {e})
     End Sub
 
+    ' A grid cell edited as a user edits it: a click on the cell (the grid's new row too), then the value
+    ' typed into its editor, or picked in its lookup list.
+    Public Sub EnterCell(ByVal view As DevExpress.XtraGrid.Views.Grid.GridView, ByVal row As Integer, ByVal field As String, ByVal value As String)
+        Dim sheet = view.GridControl.Controls.OfType(Of DataGridView)().Single()
+        Dim cell = sheet.GetCellDisplayRectangle(sheet.Columns(field).Index, row, False)
+        Dim click As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+        Raise(sheet, "OnMouseDown", click)
+        Raise(sheet, "OnMouseUp", click)
+        Dim list = sheet.Controls.OfType(Of ComboBox)().Single()
+        If list.Visible Then
+            list.SelectedValue = value
+            GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, New Object() {EventArgs.Empty})
+        Else
+            sheet.EditingControl.Text = value
+            Assert.True(sheet.EndEdit())
+        End If
+    End Sub
+
     ' Clicks a button that asks where to save: the save dialog takes file as a user types it, then Save.
     Public Sub SaveAs(ByVal button As Button, ByVal file As String)
         CloseDialogs(Sub() button.PerformClick(), DialogResult.Cancel,

@@ -124,6 +124,13 @@ Namespace DevExpress.XtraGrid
             AsUserInput(Sub() handled = MyBase.ProcessDataGridViewKey(e))
             Return handled
         End Function
+
+        ' The user entering the new row of a bound grid adds a row to the rows first and enters that. Mono's own adding removes its
+        ' new row while it is current: the move that follows cancels the edit of the row before (its typed and picked values) and adds two rows.
+        Protected Overrides Function SetCurrentCellAddressCore(columnIndex As Integer, rowIndex As Integer, setAnchorCellAddress As Boolean, validateCurrentCell As Boolean, throughMouseClick As Boolean) As Boolean
+            If UserInput AndAlso AllowUserToAddRows AndAlso rowIndex = NewRowIndex AndAlso TypeOf DataSource Is DataView Then CType(DataSource, DataView).Table.Rows.Add()
+            Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+        End Function
     End Class
 
     Public Class GridSummaryItem
