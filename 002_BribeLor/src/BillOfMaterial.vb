@@ -39,7 +39,9 @@ Public Class BillOfMaterial
                 Dim Attributename As String = CStr(r("Name"))
                 GridView_Column_Setup(View, Attributename, -1, True, True, True, True, DTGrid.Columns.IndexOf(Attributename))
                 Dim DTAttribVal As DataTable
-                DTAttribVal = ExecuteDataTable("Select Value as Value from ItemAttributes Where Name='" + Replace(Attributename, "'", "''") + "' Order By Value", Nothing)
+                Dim d_cmd As New DBConn()
+                d_cmd.AddParameter("@Name", Attributename)
+                DTAttribVal = d_cmd.ExecuteDataTable("Select Value as Value from ItemAttributes Where Name = @Name Order By Value")
                 View.Columns(Attributename).ColumnEdit = GridView_LookupEdit(DTAttribVal, 8, 100, "Value", "Value", "Value", "100", "Value")
                 View.Columns(Attributename).Tag = "Attribute"
             Next
