@@ -142,13 +142,13 @@ Public Class PDCToCDC
                 ' three calls use DBConn, so they see the uncommitted change. Moving the reads
                 ' around the post would record the wrong balances.
                 g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
-                g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Debit, g_SelectedCompanyCode, Me.Amount, 0, DBConn)
+                g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Creditor, g_SelectedCompanyCode, Me.Amount, 0, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
                 InsertJournalEntry(JournalID, EntryDate, SourceName, SourceID, Account, GroupItemId, ItemId, Rate, TransNo, CardID, BankCashID, WarehouseID, Narration, Me.Amount, 0, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
                 Account = AccountCode
                 g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
-                g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Credit, g_SelectedCompanyCode, 0, Me.Amount, DBConn)
+                g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Debitor, g_SelectedCompanyCode, 0, Me.Amount, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
                 InsertJournalEntry(JournalID, EntryDate, SourceName, SourceID, Account, GroupItemId, ItemId, Rate, TransNo, CardID, BankCashID, WarehouseID, Narration, 0, Me.Amount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
@@ -163,13 +163,13 @@ Public Class PDCToCDC
                 Dim GroupItemId As Long = -1, ItemId As Long = -1, Rate As Double = -1, TransNo As Long, CardID As Long = -1, BankCashID As Long = -1, WarehouseID As Long = -1
                 Account = Account2
                 g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
-                g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Credit, g_SelectedCompanyCode, 0, Me.Amount, DBConn)
+                g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Debitor, g_SelectedCompanyCode, 0, Me.Amount, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
                 InsertJournalEntry(JournalID, EntryDate, SourceName, SourceID, Account, GroupItemId, ItemId, Rate, TransNo, CardID, BankCashID, WarehouseID, Narration, 0, Me.Amount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
                 Account = AccountCode
                 g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
-                g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Credit, g_SelectedCompanyCode, Me.Amount, 0, DBConn)
+                g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Debitor, g_SelectedCompanyCode, Me.Amount, 0, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
                 InsertJournalEntry(JournalID, EntryDate, SourceName, SourceID, Account, GroupItemId, ItemId, Rate, TransNo, CardID, BankCashID, WarehouseID, Narration, Me.Amount, 0, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 

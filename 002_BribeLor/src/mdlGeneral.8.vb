@@ -78,8 +78,6 @@ Partial Module mdlGeneral
     Public Enum AccountTypes
         Debitor = 0
         Creditor = 1
-        Debit = Debitor
-        Credit = Creditor
     End Enum
 
     Public Enum LabelPrinters

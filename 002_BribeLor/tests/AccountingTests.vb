@@ -159,12 +159,14 @@ Public Class AccountingTests
         End If
     End Sub
 
-    <Fact>
-    Public Sub PDCPayableProcessedToCDCPostsItsJournal()
-        AddPDC(True)
-        Dim frm = Shown(New ViewPDCs With {.Title = "PDC Payables"})
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub PDCProcessedToCDCPostsItsJournal(ByVal payable As Boolean)
+        AddPDC(payable)
+        Dim frm = Shown(New ViewPDCs With {.Title = If(payable, "PDC Payables", "PDC Receivables")})
         Assert.Equal(1, frm.GridView.RowCount)
-        Assert.Equal("Zafar Mills", frm.GridView.GetRowCellValue(0, "Name"))
+        Assert.Equal(If(payable, "Zafar Mills", "Ali"), frm.GridView.GetRowCellValue(0, "Name"))
         frm.GridView.FocusedRowHandle = 0
         Dim amount As String = Nothing
         Dim dialogs = CloseDialogs(Sub() frm.btnClosePDC.PerformClick(), DialogResult.Cancel,
@@ -180,7 +182,15 @@ Public Class AccountingTests
         frm.Close()
 
         Assert.True(CBool(Scalar("Select PDCtoCDC From PaymentMethodDetail Where ID=1")))
-        Assert.Equal("002-002 700 0, 001-001 0 700", JournalLines(Sources.Close_PDC_Payable))
+        If payable Then
+            Assert.Equal("002-002 700 0, 001-001 0 700", JournalLines(Sources.Close_PDC_Payable))
+        Else
+            Assert.Equal("001-003 0 700, 001-001 700 0", JournalLines(Sources.Close_PDC_Receivable))
+        End If
+        ' From 0 (AddPDC posts no journal): the PDC account gives up the cheque, the cash account
+        ' pays it out or takes it in.
+        Assert.Equal(-700.0, Balance(If(payable, "002-002", "001-003")))
+        Assert.Equal(If(payable, -700.0, 700.0), Balance("001-001"))
     End Sub
 
     <Fact>
