@@ -114,8 +114,9 @@ Public Class SetOpeningBalances
         Else
 
             If e.Column.FieldName = "OpeningBalance" Then
-                ' For example, a baseline of 1000 with 250 entered gives 1250.
-                NewclosingBalance = CDbl(e.Value) + ClosingBalance
+                ' The baseline holds the stored opening, which the new one replaces. For example, a
+                ' baseline of 1000 holding an opening of 400, with 250 entered, gives 850.
+                NewclosingBalance = CDbl(e.Value) + ClosingBalance - dsAccounts.Tables("Accounts").Rows.Find(AccountCode)("OpeningBalance")
                 GridView1.SetRowCellValue(e.RowHandle, "ClosingBalance", NewclosingBalance)
                 CalculateEquityFields()
             End If

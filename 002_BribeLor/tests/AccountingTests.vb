@@ -132,6 +132,10 @@ Public Class AccountingTests
         Assert.Equal("5000", frm.txtLiabilititesAndEquity.Text)
         Click(frm.btnSave)
         Assert.Contains("Changes Saved.", Toasts())
+        ' Changing a saved opening balance replaces it rather than adding to it.
+        TypeIntoCell(frm.GridControl1, RowOf(frm.GridView1, "AccountCode", "001-001"), "OpeningBalance", "6000")
+        Assert.Equal(6000.0, CDbl(frm.GridView1.GetRowCellValue(RowOf(frm.GridView1, "AccountCode", "001-001"), "ClosingBalance")))
+        Assert.Equal("6000", frm.txtTotalAssets.Text)
         frm.Close()
 
         Dim tb = Shown(New TrialBalance)
