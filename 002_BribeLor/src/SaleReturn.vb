@@ -672,7 +672,7 @@ Public Class SaleReturn
                 ' Stock value is restored at average cost, not at the return price. For example, 4
                 ' loose at cost 5 restores 20 even when the line total is 24.
                 Dim dThisRowValue As Double = dAverageCost * dr.Cells(7).Value
-                Dim dNewStockOnHandValue As Double = dStockOnHandValue + CDbl(dr.Cells(9).Value)
+                Dim dNewStockOnHandValue As Double = dStockOnHandValue + dThisRowValue
 
 
                 ' This is what is refunded minus what it cost, e.g. line total 24 minus cost 20
@@ -737,7 +737,6 @@ Public Class SaleReturn
                 dStockOnHand = GetStockForProductAttributes(CStr(dr.Cells(2).Value), strAttributes, dbCon)
                 dNewStockOnHand = dReturnQuantityLoose + dStockOnHand
                 dStockOnHandValue = GetCurrentValueForProductAttributes(CStr(dr.Cells(2).Value), strAttributes, dbCon)
-                dThisRowValue = CDbl(dr.Cells(9).Value)
                 dNewStockOnHandValue = dStockOnHandValue + dThisRowValue
                 dStockOnHandBonus = 0
                 dNewStockOnHandBonus = 0

@@ -28,7 +28,8 @@ Public Class SalesTests
         frm.Close()
         Dim code = CLng(Scalar("Select Code From ProductsManager Where Name='" & name & "'"))
         Execute("Update ProductsManager Set CurrentStockLoose=" & stock & ", CurrentValue=" & stock * cost & " Where Code=" & code,
-                BribeLor.cmd.GetCommand_StockByLocation_Insert(1, code, "", stock, CDec(stock * cost)))
+                BribeLor.cmd.GetCommand_StockByLocation_Insert(1, code, "", stock, CDec(stock * cost)),
+                BribeLor.cmd.GetCommand_ItemAttributesCurrentStock_Insert(code, "", stock, CDec(stock * cost), "001-007", "", ""))
         Return code
     End Function
 
@@ -239,6 +240,10 @@ Public Class SalesTests
 
         Assert.Equal(37.0, Stock(sugar))
         Assert.Equal(37, CInt(Scalar("Select Stock From StockByLocation Where LocationCode=1 And ProductCode=" & sugar)))
+        ' The returned stock is valued at its cost of 70, not at the return price of 90.
+        Assert.Equal(37 * 70.0, CDbl(Scalar("Select ClosingValue From InventoryLedger Where Source='" & GetSourceName(Sources.Sale_Return) & "'")))
+        Assert.Equal(37 * 70.0, CDbl(Scalar("Select CurrentValue From ItemAttributesCurrentStock Where ProductCode=" & sugar)))
+        Assert.Equal(37 * 70.0, CDbl(Scalar("Select CurrentValue From StockByLocation Where LocationCode=1 And ProductCode=" & sugar)))
         Assert.Equal(180.0, CDbl(Scalar("Select TotalAmount From SaleReturn Where CustomerCode=" & customer)))
         Assert.Equal(1, CInt(Scalar("Select Count(*) From SaleReturnDetail")))
         Dim journal = Table("Select Sum(DebitAmount) D, Sum(CreditAmount) C From Journal").Rows(0)
