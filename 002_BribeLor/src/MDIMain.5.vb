@@ -388,7 +388,7 @@ Partial Public Class MDIMain
         sQuery = sQuery & "Select * From Transactions Where Account in ('PettyCash', 'BankCash') and (debitamount > 0 or creditamount > 0) Order By TransDate"
 
         item.Query = sQuery
-        item.SummaryColumnsCommaList = "Balance (Payables)"
+        item.SummaryColumnsCommaList = "DebitAmount, CreditAmount"
         item.Title = "View Transactions"
 
         AddFormToTabbedView(item, item.Title, False, False)

@@ -155,6 +155,17 @@ Public Class GridReportsTests
     End Sub
 
     <Fact>
+    Public Sub ViewTransactionsSumsTheDebitsAndCredits()
+        Execute(cmd.GetCommand_Transactions_Insert(1, Now, "PettyCash", "Cash Transfer", 1, "", 500, 0),
+                cmd.GetCommand_Transactions_Insert(2, Now, "BankCash", "Cash Transfer", 1, "", 0, 500),
+                cmd.GetCommand_Transactions_Insert(3, Now, "PettyCash", "Invoice Receipt", 7, "", 0, 120))
+        Dim view = OpenFromRibbon(Of DevexGridReport2)("Reports", "View Transactions").XtraUserControlDevexGrid1.GridView
+        Assert.Equal(3, view.RowCount)
+        Assert.True(IsSummed(view, "DebitAmount"))
+        Assert.True(IsSummed(view, "CreditAmount"))
+    End Sub
+
+    <Fact>
     Public Sub ExportWritesTheReportRowsToTheChosenFile()
         SampleBooks()
         Dim grid = OpenFromRibbon(Of DevexGridReport2)("Reports", "Sales Master").XtraUserControlDevexGrid1
