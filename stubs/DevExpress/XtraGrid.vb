@@ -128,19 +128,27 @@ Namespace DevExpress.XtraGrid
         ' The user entering the new row of a bound grid adds a row to the rows first and enters that. Mono's own adding removes its
         ' new row while it is current: the move that follows cancels the edit of the row before (its typed and picked values) and adds two rows.
         Protected Overrides Function SetCurrentCellAddressCore(columnIndex As Integer, rowIndex As Integer, setAnchorCellAddress As Boolean, validateCurrentCell As Boolean, throughMouseClick As Boolean) As Boolean
-            If UserInput AndAlso AllowUserToAddRows AndAlso rowIndex = NewRowIndex AndAlso TypeOf DataSource Is DataView Then _added = CType(DataSource, DataView).Table.Rows.Add()
+            If UserInput AndAlso AllowUserToAddRows AndAlso rowIndex = NewRowIndex AndAlso TypeOf DataSource Is DataView Then
+                If Untouched(_added) AndAlso Not IsCurrentCellDirty Then Return False
+                _added = CType(DataSource, DataView).Table.Rows.Add()
+            End If
             Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
         End Function
 
-        ' A row so added that the user leaves with nothing entered goes again, as the grid's untouched new row does.
+        ' A row so added stays the new row until something is entered in it: the user can't go past it, and leaving it untouched
+        ' removes it again.
         Private _added As DataRow
+
+        Private Shared Function Untouched(row As DataRow) As Boolean
+            Return row IsNot Nothing AndAlso row.RowState = DataRowState.Added AndAlso Array.TrueForAll(row.ItemArray, Function(v) v Is DBNull.Value)
+        End Function
 
         Protected Overrides Sub OnCurrentCellChanged(e As EventArgs)
             MyBase.OnCurrentCellChanged(e)
             Dim row As DataRow = _added
-            If row Is Nothing OrElse (CurrentRow IsNot Nothing AndAlso TypeOf CurrentRow.DataBoundItem Is DataRowView AndAlso CType(CurrentRow.DataBoundItem, DataRowView).Row Is row) Then Return
+            If TypeOf CurrentRow?.DataBoundItem Is DataRowView AndAlso CType(CurrentRow.DataBoundItem, DataRowView).Row Is row Then Return
             _added = Nothing
-            If row.RowState = DataRowState.Added AndAlso Array.TrueForAll(row.ItemArray, Function(v) v Is DBNull.Value) Then BeginInvoke(New Action(AddressOf row.Delete))
+            If Untouched(row) Then BeginInvoke(New Action(AddressOf row.Delete))
         End Sub
     End Class
 
