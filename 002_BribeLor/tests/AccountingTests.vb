@@ -261,10 +261,12 @@ Public Class AccountingTests
         Click(frm.btSave)
         Assert.Contains("The selected from location doesn't have sufficient stock to be transferred.", Toasts())
 
-        ' The new row entered and left with nothing in it adds no line.
+        ' The new row entered and left with nothing in it adds no line, whether the user goes on to another row or to Save.
         EnterCell(view, 2, "Quantity", "")
         EnterCell(view, 0, "Quantity", "4")
         Application.DoEvents()
+        EnterCell(view, 2, "Item", "")
+        frm.btSave.Focus()
         Click(frm.btSave)
         Assert.Contains("Stock Transferred.", Toasts())
         Assert.Equal(transfer + 1, CLng(frm.txtTransferNo.Text))

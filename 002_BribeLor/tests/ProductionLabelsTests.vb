@@ -53,6 +53,10 @@ Public Class ProductionLabelsTests
         EnterLine(bom.GridViewInput, 1, 2, 2, "InventoryCreditAccount")
         EnterLine(bom.GridViewOutput, 0, 3, 3, "InventoryDebitAccount")
         EnterLine(bom.GridViewOutput, 1, 4, 1, "InventoryDebitAccount")
+        ' The new row entered and left with Escape adds no line.
+        EnterCell(bom.GridViewOutput, 2, "Quantity", "")
+        Dim sheet = bom.GridViewOutput.GridControl.Controls.OfType(Of DataGridView)().Single()
+        GetType(Control).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(sheet, New Object() {Keys.Escape})
         Click(bom.btSave)
 
         ' Flour 4 at 10 and sugar 2 at 5 leave; their cost of 50 goes 3 : 1 to the cakes and the bun.

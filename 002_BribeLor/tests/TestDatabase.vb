@@ -175,6 +175,8 @@ Public Module TestDatabase
         Raise(sheet, "OnMouseUp", click)
         Dim list = sheet.Controls.OfType(Of ComboBox)().Single()
         If list.Visible Then
+            ' The list opens on the cell's own value, on nothing while the cell is empty.
+            Assert.Equal(Convert.ToString(view.GetRowCellValue(row, field)), Convert.ToString(list.SelectedValue))
             list.SelectedValue = value
             GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, New Object() {EventArgs.Empty})
         Else

@@ -963,8 +963,9 @@ Namespace DevExpress.XtraGrid.Views.Grid
             _pickerRow = e.RowIndex
             _pickerColumn = column
             _picker.DataSource = LookupOf(lookup).Items
-            _picker.SelectedValue = Convert.ToString(CellValue(e.RowIndex, column.FieldName))
-            If _picker.SelectedValue Is Nothing Then _picker.SelectedIndex = -1
+            Dim value As String = Convert.ToString(CellValue(e.RowIndex, column.FieldName))
+            _picker.SelectedValue = value
+            If Not value.Equals(_picker.SelectedValue) Then _picker.SelectedIndex = -1
             _picker.Bounds = _grid.Sheet.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False)
             _picker.Visible = True
             _picker.Focus()

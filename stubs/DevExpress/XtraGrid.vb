@@ -116,6 +116,7 @@ Namespace DevExpress.XtraGrid
         Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
             Dim handled As Boolean
             AsUserInput(Sub() handled = MyBase.ProcessDialogKey(keyData))
+            If keyData = Keys.Escape Then DropUntouched()
             Return handled
         End Function
 
@@ -149,6 +150,21 @@ Namespace DevExpress.XtraGrid
             If TypeOf CurrentRow?.DataBoundItem Is DataRowView AndAlso CType(CurrentRow.DataBoundItem, DataRowView).Row Is row Then Return
             _added = Nothing
             If Untouched(row) Then BeginInvoke(New Action(AddressOf row.Delete))
+        End Sub
+
+        ' Leaving the grid for another control, such as a Save button, or Escape on it removes an untouched added row before that
+        ' control reads the rows.
+        Protected Overrides Sub OnLeave(e As EventArgs)
+            MyBase.OnLeave(e)
+            DropUntouched()
+        End Sub
+
+        Private Sub DropUntouched()
+            If Not Untouched(_added) OrElse IsCurrentCellDirty Then Return
+            Dim row As DataRow = _added
+            _added = Nothing
+            CurrentCell = Nothing
+            row.Delete()
         End Sub
     End Class
 
