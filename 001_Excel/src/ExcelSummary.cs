@@ -42,9 +42,8 @@ namespace Excel
                 {
                     for (int row = 0; row < rowCount - 1; row++)
                     {
-                        // Commas in cell text become "$" before writing; every value, numbers
-                        // included, is written as a string.
-                        dataArr[row + 1, col] = dt.Rows[row].ItemArray[col].ToString().Replace(",", "$"); //данные
+                        // Values are written as they are, so numbers stay numeric; nulls become empty text.
+                        dataArr[row + 1, col] = dt.Rows[row].ItemArray[col] == DBNull.Value ? (object)String.Empty : dt.Rows[row].ItemArray[col]; //данные
                     }
                 }
 

@@ -8,7 +8,7 @@ namespace Excel.Tests
     public class ExportTests
     {
         [Fact]
-        public void ExportToExcel_Fast_WritesSheetHeaderAndCellsWithCommasAsDollar()
+        public void ExportToExcel_Fast_WritesSheetHeaderAndCellsAsTheyAre()
         {
             var ds = new DataSet();
             var dt = ds.Tables.Add("Data");
@@ -23,7 +23,7 @@ namespace Excel.Tests
                 var lines = File.ReadAllLines(path);
                 Assert.Equal("[Data]", lines[0]);
                 Assert.Equal("Name\tAmount", lines[1]);
-                Assert.Equal("Smith$ John\t1250.5", lines[2]);
+                Assert.Equal("Smith, John\t1250.5", lines[2]);
                 Assert.Equal("Panadol\t12", lines[3]);
             }
             finally { File.Delete(path); }
