@@ -42,10 +42,10 @@ Namespace System.Data.SqlServerCe
 
         ' Rows changed by INSERT, UPDATE or DELETE; -1 for other statements.
         Public Function ExecuteNonQuery() As Integer
-            Dim tr As TSql = Nothing
-            Using c = Prepare(tr)
+            Dim translator As TSql = Nothing
+            Using c = Prepare(translator)
                 Dim n = c.ExecuteNonQuery()
-                Return If(tr.IsDml, n, -1)
+                Return If(translator.IsDml, n, -1)
             End Using
         End Function
 
@@ -56,7 +56,7 @@ Namespace System.Data.SqlServerCe
             Return t.Rows(0)(0)
         End Function
 
-        Private Function Prepare(ByRef tr As TSql) As SqliteCommand
+        Private Function Prepare(ByRef translator As TSql) As SqliteCommand
             If Connection Is Nothing OrElse Connection.Db Is Nothing Then Throw New InvalidOperationException("The command needs an open connection.")
             If String.IsNullOrWhiteSpace(CommandText) Then Throw New InvalidOperationException("The command text was not set.")
             Dim types As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
@@ -64,9 +64,9 @@ Namespace System.Data.SqlServerCe
                 types(p.Name) = TSql.ValueType(p.Value)
             Next
             Connection.ForgetColumns()
-            tr = New TSql(AddressOf Connection.ColumnType, types)
-            Dim sql = tr.Translate(CommandText)
-            Dim c As New SqliteCommand(sql, If(tr.IsDml, Connection.WriteDb(), Connection.Db))
+            translator = New TSql(AddressOf Connection.ColumnType, types)
+            Dim sql = translator.Translate(CommandText)
+            Dim c As New SqliteCommand(sql, If(translator.IsDml, Connection.WriteDb(), Connection.Db))
             c.CommandTimeout = SqlCeConnection.LockTimeout
             For Each p In Parameters
                 c.Parameters.Add(New SqliteParameter(p.Name, TSqlValues.Bind(p.Value)))
@@ -77,9 +77,9 @@ Namespace System.Data.SqlServerCe
         ' Reads the result (all rows when maxRows is 0) into a table whose columns carry the
         ' declared type, or the SQL Server type of the select item, or else the type the values share.
         Friend Function Read(ByVal maxRows As Integer) As DataTable
-            Dim tr As TSql = Nothing
+            Dim translator As TSql = Nothing
             Dim t As New DataTable
-            Using c = Prepare(tr), r = c.ExecuteReader()
+            Using c = Prepare(translator), r = c.ExecuteReader()
                 Dim n = r.FieldCount, decl(n - 1) As String, rows As New List(Of Object())
                 For i = 0 To n - 1
                     decl(i) = TSql.Norm(r.GetDataTypeName(i))
@@ -93,7 +93,7 @@ Namespace System.Data.SqlServerCe
                 End While
                 Dim unnamed = 0
                 For i = 0 To n - 1
-                    Dim item = tr.ItemAt(i, n)
+                    Dim item = translator.ItemAt(i, n)
                     Dim name = If(item Is Nothing OrElse item.Named, r.GetName(i), "")
                     If name = "" Then
                         unnamed += 1

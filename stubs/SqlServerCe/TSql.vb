@@ -113,13 +113,13 @@ Namespace System.Data.SqlServerCe
 
         ' The tables named after FROM and JOIN, by alias: "From [Sales] NS" types NS.Discount as
         ' Sales.Discount.
-        Private Sub FindTables(ByVal n As List(Of TSqlToken))
-            For k = 0 To n.Count - 1
-                If n(k).Kind = "G"c Then FindTables(n(k).Items)
-                If k = 0 OrElse Not n(k - 1).IsWord("from", "join") OrElse Not IsName(n(k)) Then Continue For
-                Dim table = Unquote(n(k).Text), a = k + 1
-                If a < n.Count AndAlso n(a).IsWord("as") Then a += 1
-                For Each name In {table, If(a < n.Count AndAlso IsName(n(a)), Unquote(n(a).Text), table)}
+        Private Sub FindTables(ByVal tokens As List(Of TSqlToken))
+            For k = 0 To tokens.Count - 1
+                If tokens(k).Kind = "G"c Then FindTables(tokens(k).Items)
+                If k = 0 OrElse Not tokens(k - 1).IsWord("from", "join") OrElse Not IsName(tokens(k)) Then Continue For
+                Dim table = Unquote(tokens(k).Text), a = k + 1
+                If a < tokens.Count AndAlso tokens(a).IsWord("as") Then a += 1
+                For Each name In {table, If(a < tokens.Count AndAlso IsName(tokens(a)), Unquote(tokens(a).Text), table)}
                     mTables(name) = If(mTables.ContainsKey(name) AndAlso mTables(name) <> table, "", table)
                 Next
             Next
@@ -159,24 +159,24 @@ Namespace System.Data.SqlServerCe
 
         ' DDL from SynchronizeDatabase: text columns compare without regard to case; a primary key
         ' becomes a unique index; alter column has no SQLite form and does nothing.
-        Private Function Statement(ByVal n As List(Of TSqlToken), ByVal first As Boolean) As String
-            If first Then IsDml = n(0).IsWord("insert", "update", "delete")
-            If n.Count > 3 AndAlso n(0).IsWord("create") AndAlso n(1).IsWord("table") Then
-                Dim g = n.FindIndex(Function(t) t.Kind = "G"c)
+        Private Function Statement(ByVal tokens As List(Of TSqlToken), ByVal first As Boolean) As String
+            If first Then IsDml = tokens(0).IsWord("insert", "update", "delete")
+            If tokens.Count > 3 AndAlso tokens(0).IsWord("create") AndAlso tokens(1).IsWord("table") Then
+                Dim g = tokens.FindIndex(Function(t) t.Kind = "G"c)
                 If g > 2 Then
-                    Return "CREATE TABLE " & Raw(n.GetRange(2, g - 2)) & " (" & String.Join(", ", Split(n(g).Items).Select(AddressOf ColumnDef)) & ") " & Raw(n.Skip(g + 1))
+                    Return "CREATE TABLE " & Raw(tokens.GetRange(2, g - 2)) & " (" & String.Join(", ", Split(tokens(g).Items).Select(AddressOf ColumnDef)) & ") " & Raw(tokens.Skip(g + 1))
                 End If
-            ElseIf n.Count > 4 AndAlso n(0).IsWord("alter") AndAlso n(1).IsWord("table") Then
-                Dim table = n(2).Text
-                If n(3).IsWord("alter") Then Return "SELECT 0 WHERE 0"
-                If n(3).IsWord("add") AndAlso n(4).IsWord("constraint") AndAlso n.Count > 6 AndAlso n(6).IsWord("primary", "unique") Then
-                    Dim g = n.FindIndex(6, Function(t) t.Kind = "G"c)
-                    If g > 0 Then Return "CREATE UNIQUE INDEX " & n(5).Text & " ON " & table & " " & Raw(n.Skip(g))
+            ElseIf tokens.Count > 4 AndAlso tokens(0).IsWord("alter") AndAlso tokens(1).IsWord("table") Then
+                Dim table = tokens(2).Text
+                If tokens(3).IsWord("alter") Then Return "SELECT 0 WHERE 0"
+                If tokens(3).IsWord("add") AndAlso tokens(4).IsWord("constraint") AndAlso tokens.Count > 6 AndAlso tokens(6).IsWord("primary", "unique") Then
+                    Dim g = tokens.FindIndex(6, Function(t) t.Kind = "G"c)
+                    If g > 0 Then Return "CREATE UNIQUE INDEX " & tokens(5).Text & " ON " & table & " " & Raw(tokens.Skip(g))
                 End If
-                If n(3).IsWord("add") Then Return "ALTER TABLE " & table & " ADD " & ColumnDef(n.Skip(If(n(4).IsWord("column"), 5, 4)).ToList())
-                If n(3).IsWord("drop") AndAlso n(4).IsWord("constraint") AndAlso n.Count > 5 Then Return "DROP INDEX " & n(5).Text
+                If tokens(3).IsWord("add") Then Return "ALTER TABLE " & table & " ADD " & ColumnDef(tokens.Skip(If(tokens(4).IsWord("column"), 5, 4)).ToList())
+                If tokens(3).IsWord("drop") AndAlso tokens(4).IsWord("constraint") AndAlso tokens.Count > 5 Then Return "DROP INDEX " & tokens(5).Text
             End If
-            Return Seq(n, True).Text
+            Return Seq(tokens, True).Text
         End Function
 
         Private Function ColumnDef(ByVal d As List(Of TSqlToken)) As String
@@ -192,23 +192,23 @@ Namespace System.Data.SqlServerCe
 
         ' A run of tokens at one level of parentheses. The result has a type when the run is a
         ' single expression.
-        Private Function Seq(ByVal n As List(Of TSqlToken), Optional ByVal top As Boolean = False) As TSqlExpr
-            Dim query = n.Count > 0 AndAlso n(0).IsWord("select")
+        Private Function Seq(ByVal tokens As List(Of TSqlToken), Optional ByVal top As Boolean = False) As TSqlExpr
+            Dim query = tokens.Count > 0 AndAlso tokens(0).IsWord("select")
             If query Then mLevel += 1
             Dim out As New List(Of String), last As TSqlExpr = Nothing, limit As String = Nothing
             Dim i = 0, exprs = 0, other = 0, item As TSqlItem = Nothing, assign = False, orderBy = False
             Dim sel As List(Of TSqlItem) = Nothing
-            While i < n.Count
-                Dim t = n(i)
+            While i < tokens.Count
+                Dim t = tokens(i)
                 If t.IsWord("select") Then
                     out.Add(t.Text)
                     i += 1
-                    If i < n.Count AndAlso n(i).IsWord("distinct", "all") Then
-                        out.Add(n(i).Text)
+                    If i < tokens.Count AndAlso tokens(i).IsWord("distinct", "all") Then
+                        out.Add(tokens(i).Text)
                         i += 1
                     End If
-                    If i + 1 < n.Count AndAlso n(i).IsWord("top") Then
-                        limit = Raw(n.GetRange(i + 1, 1)).Trim("("c, ")"c, " "c)
+                    If i + 1 < tokens.Count AndAlso tokens(i).IsWord("top") Then
+                        limit = Raw(tokens.GetRange(i + 1, 1)).Trim("("c, ")"c, " "c)
                         i += 2
                     End If
                     If sel Is Nothing Then
@@ -220,7 +220,7 @@ Namespace System.Data.SqlServerCe
                     other += 1
                     Continue While
                 End If
-                If t.IsWord("with") AndAlso i + 1 < n.Count AndAlso n(i + 1).Kind = "G"c AndAlso Raw(n(i + 1).Items).ToLowerInvariant().Contains("nolock") Then
+                If t.IsWord("with") AndAlso i + 1 < tokens.Count AndAlso tokens(i + 1).Kind = "G"c AndAlso Raw(tokens(i + 1).Items).ToLowerInvariant().Contains("nolock") Then
                     i += 2
                     Continue While
                 End If
@@ -235,8 +235,8 @@ Namespace System.Data.SqlServerCe
                         item = Nothing
                     End If
                 End If
-                If StartsOperand(n, i) Then
-                    last = Compare(n, i, assign)
+                If StartsOperand(tokens, i) Then
+                    last = Compare(tokens, i, assign)
                     If orderBy AndAlso last.IsName AndAlso sel IsNot Nothing Then last = OrderByName(last, sel)
                     out.Add(last.Text)
                     exprs += 1
@@ -272,57 +272,57 @@ Namespace System.Data.SqlServerCe
             Return If(found.Count = 1, found(0).Exprs(0), e)
         End Function
 
-        Private Function StartsOperand(ByVal n As List(Of TSqlToken), ByVal i As Integer) As Boolean
-            If i >= n.Count Then Return False
-            Dim t = n(i)
+        Private Function StartsOperand(ByVal tokens As List(Of TSqlToken), ByVal i As Integer) As Boolean
+            If i >= tokens.Count Then Return False
+            Dim t = tokens(i)
             Select Case t.Kind
                 Case "S"c, "N"c, "P"c, "Q"c, "G"c
                     Return True
                 Case "W"c
                     Return Not Keywords.Contains(t.Text) OrElse t.IsWord("null", "case")
                 Case Else
-                    Return t.IsOp("-", "+", "~") AndAlso StartsOperand(n, i + 1)
+                    Return t.IsOp("-", "+", "~") AndAlso StartsOperand(tokens, i + 1)
             End Select
         End Function
 
         ' A comparison with a datetime on either side compares both sides as datetimes, as SQL
         ' Server converts the other side; in a SET list "=" is an assignment.
-        Private Function Compare(ByVal n As List(Of TSqlToken), ByRef i As Integer, ByVal assign As Boolean) As TSqlExpr
-            Dim l = Additive(n, i)
-            If assign OrElse i >= n.Count OrElse Not n(i).IsOp("=", "<>", "!=", "<", ">", "<=", ">=") OrElse Not StartsOperand(n, i + 1) Then Return l
-            Dim op = n(i).Text
+        Private Function Compare(ByVal tokens As List(Of TSqlToken), ByRef i As Integer, ByVal assign As Boolean) As TSqlExpr
+            Dim l = Additive(tokens, i)
+            If assign OrElse i >= tokens.Count OrElse Not tokens(i).IsOp("=", "<>", "!=", "<", ">", "<=", ">=") OrElse Not StartsOperand(tokens, i + 1) Then Return l
+            Dim op = tokens(i).Text
             i += 1
-            Dim r = Additive(n, i)
+            Dim r = Additive(tokens, i)
             If Kind(l.Type) = "d"c OrElse Kind(r.Type) = "d"c Then Return New TSqlExpr("sqlce_dt(" & l.Text & ") " & op & " sqlce_dt(" & r.Text & ")", Nothing)
             Return New TSqlExpr(l.Text & " " & op & " " & r.Text, Nothing)
         End Function
 
-        Private Function Additive(ByVal n As List(Of TSqlToken), ByRef i As Integer) As TSqlExpr
-            Dim l = Multiplicative(n, i)
-            While i < n.Count AndAlso n(i).IsOp("+", "-") AndAlso StartsOperand(n, i + 1)
-                Dim op = n(i).Text
+        Private Function Additive(ByVal tokens As List(Of TSqlToken), ByRef i As Integer) As TSqlExpr
+            Dim l = Multiplicative(tokens, i)
+            While i < tokens.Count AndAlso tokens(i).IsOp("+", "-") AndAlso StartsOperand(tokens, i + 1)
+                Dim op = tokens(i).Text
                 i += 1
-                l = Combine(l, op, Multiplicative(n, i))
+                l = Combine(l, op, Multiplicative(tokens, i))
             End While
             Return l
         End Function
 
-        Private Function Multiplicative(ByVal n As List(Of TSqlToken), ByRef i As Integer) As TSqlExpr
-            Dim l = Unary(n, i)
-            While i < n.Count AndAlso n(i).IsOp("*", "/", "%") AndAlso StartsOperand(n, i + 1)
-                Dim op = n(i).Text
+        Private Function Multiplicative(ByVal tokens As List(Of TSqlToken), ByRef i As Integer) As TSqlExpr
+            Dim l = Unary(tokens, i)
+            While i < tokens.Count AndAlso tokens(i).IsOp("*", "/", "%") AndAlso StartsOperand(tokens, i + 1)
+                Dim op = tokens(i).Text
                 i += 1
-                Dim r = Unary(n, i)
+                Dim r = Unary(tokens, i)
                 l = New TSqlExpr(l.Text & " " & op & " " & r.Text, Arith(l.Type, r.Type, op))
             End While
             Return l
         End Function
 
-        Private Function Unary(ByVal n As List(Of TSqlToken), ByRef i As Integer) As TSqlExpr
-            If Not n(i).IsOp("-", "+", "~") Then Return Primary(n, i)
-            Dim op = n(i).Text
+        Private Function Unary(ByVal tokens As List(Of TSqlToken), ByRef i As Integer) As TSqlExpr
+            If Not tokens(i).IsOp("-", "+", "~") Then Return Primary(tokens, i)
+            Dim op = tokens(i).Text
             i += 1
-            Dim e = Unary(n, i)
+            Dim e = Unary(tokens, i)
             Return New TSqlExpr(op & " " & e.Text, e.Type)
         End Function
 
@@ -341,8 +341,8 @@ Namespace System.Data.SqlServerCe
             Return New TSqlExpr("sqlce_add(" & l.Text & ", " & r.Text & ")", Nothing)
         End Function
 
-        Private Function Primary(ByVal n As List(Of TSqlToken), ByRef i As Integer) As TSqlExpr
-            Dim t = n(i)
+        Private Function Primary(ByVal tokens As List(Of TSqlToken), ByRef i As Integer) As TSqlExpr
+            Dim t = tokens(i)
             i += 1
             Select Case t.Kind
                 Case "S"c
@@ -358,19 +358,19 @@ Namespace System.Data.SqlServerCe
                     Return New TSqlExpr("(" & e.Text & ")", e.Type)
             End Select
             If t.IsWord("null") Then Return New TSqlExpr("NULL", Nothing)
-            If t.IsWord("case") Then Return CaseExpr(n, i)
-            If t.Kind = "W"c AndAlso i < n.Count AndAlso n(i).Kind = "G"c Then
+            If t.IsWord("case") Then Return CaseExpr(tokens, i)
+            If t.Kind = "W"c AndAlso i < tokens.Count AndAlso tokens(i).Kind = "G"c Then
                 i += 1
-                Return Func(t.Text.ToLowerInvariant(), n(i - 1).Items)
+                Return Func(t.Text.ToLowerInvariant(), tokens(i - 1).Items)
             End If
             Dim parts As New List(Of String) From {t.Text}
-            While i + 1 < n.Count AndAlso n(i).IsOp(".") AndAlso (n(i + 1).Kind = "W"c OrElse n(i + 1).Kind = "Q"c OrElse n(i + 1).IsOp("*"))
-                parts.Add(n(i + 1).Text)
+            While i + 1 < tokens.Count AndAlso tokens(i).IsOp(".") AndAlso (tokens(i + 1).Kind = "W"c OrElse tokens(i + 1).Kind = "Q"c OrElse tokens(i + 1).IsOp("*"))
+                parts.Add(tokens(i + 1).Text)
                 i += 2
             End While
             If parts.Count = 2 AndAlso t.IsWord("information_schema") Then
                 Dim view = InfoSchema(parts(1))
-                Dim aliased = i < n.Count AndAlso (n(i).Kind = "Q"c OrElse (n(i).Kind = "W"c AndAlso Not Keywords.Contains(n(i).Text)))
+                Dim aliased = i < tokens.Count AndAlso (tokens(i).Kind = "Q"c OrElse (tokens(i).Kind = "W"c AndAlso Not Keywords.Contains(tokens(i).Text)))
                 If view IsNot Nothing Then Return New TSqlExpr(view & If(aliased, "", " AS [" & parts(1) & "]"), Nothing)
             End If
             Dim name = Unquote(parts.Last()), table As String = Nothing
@@ -391,11 +391,11 @@ Namespace System.Data.SqlServerCe
         End Function
 
         ' i is just past CASE; the type is that of the THEN and ELSE results when all are known.
-        Private Function CaseExpr(ByVal n As List(Of TSqlToken), ByRef i As Integer) As TSqlExpr
+        Private Function CaseExpr(ByVal tokens As List(Of TSqlToken), ByRef i As Integer) As TSqlExpr
             Dim depth = 0, parts As New List(Of List(Of TSqlToken)), words As New List(Of String) From {"CASE"}
             Dim cur As New List(Of TSqlToken)
-            While i < n.Count
-                Dim t = n(i)
+            While i < tokens.Count
+                Dim t = tokens(i)
                 i += 1
                 If t.IsWord("end") Then
                     If depth = 0 Then Exit While
