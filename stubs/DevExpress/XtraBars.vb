@@ -201,9 +201,9 @@ Namespace DevExpress.XtraBars
             If mSetting Then Return
             mSetting = True
             cb.Items.Clear()
-            Dim combo = TryCast(Edit, RepositoryItemComboBox)
-            If combo IsNot Nothing Then
-                For Each o In combo.Items
+            Dim comboItem = TryCast(Edit, RepositoryItemComboBox)
+            If comboItem IsNot Nothing Then
+                For Each o In comboItem.Items
                     cb.Items.Add(o)
                 Next
             End If

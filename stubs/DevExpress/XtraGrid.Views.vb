@@ -857,18 +857,18 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Try
                 _grid.Sheet.Columns.Clear()
                 For Each column As GridColumn In Columns
-                    Dim cell As DataGridViewColumn
+                    Dim sheetColumn As DataGridViewColumn
                     If TypeOf column.ColumnEdit Is RepositoryItemCheckEdit OrElse (column.ColumnEdit Is Nothing AndAlso column.ColumnType Is GetType(Boolean)) Then
-                        cell = New DataGridViewCheckBoxColumn()
+                        sheetColumn = New DataGridViewCheckBoxColumn()
                     Else
-                        cell = New DataGridViewTextBoxColumn()
+                        sheetColumn = New DataGridViewTextBoxColumn()
                     End If
-                    cell.DataPropertyName = column.FieldName
-                    cell.Name = column.FieldName
-                    cell.SortMode = DataGridViewColumnSortMode.Programmatic
-                    cell.Tag = column
-                    column.TableColumn = cell
-                    _grid.Sheet.Columns.Add(cell)
+                    sheetColumn.DataPropertyName = column.FieldName
+                    sheetColumn.Name = column.FieldName
+                    sheetColumn.SortMode = DataGridViewColumnSortMode.Programmatic
+                    sheetColumn.Tag = column
+                    column.TableColumn = sheetColumn
+                    _grid.Sheet.Columns.Add(sheetColumn)
                 Next
             Finally
                 _syncing = False
@@ -883,14 +883,14 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Try
                 Dim shown As List(Of GridColumn) = ShownColumns()
                 For Each column As GridColumn In Columns
-                    Dim cell As DataGridViewColumn = column.TableColumn
-                    If cell Is Nothing OrElse cell.DataGridView Is Nothing Then Continue For
-                    cell.Frozen = False
-                    cell.HeaderText = HeaderText(column)
-                    cell.Visible = shown.Contains(column)
-                    cell.ReadOnly = column.OptionsColumn.ReadOnly OrElse Not column.OptionsColumn.AllowEdit OrElse Not column.OptionsColumn.AllowFocus
-                    If OptionsView.ColumnAutoWidth Then cell.FillWeight = Math.Max(1, column.WidthValue) Else cell.Width = Math.Max(5, column.WidthValue)
-                    cell.HeaderCell.SortGlyphDirection = If(column.GroupIndexValue < 0 AndAlso column.SortOrderValue = ColumnSortOrder.Ascending, SortOrder.Ascending, If(column.GroupIndexValue < 0 AndAlso column.SortOrderValue = ColumnSortOrder.Descending, SortOrder.Descending, SortOrder.None))
+                    Dim sheetColumn As DataGridViewColumn = column.TableColumn
+                    If sheetColumn Is Nothing OrElse sheetColumn.DataGridView Is Nothing Then Continue For
+                    sheetColumn.Frozen = False
+                    sheetColumn.HeaderText = HeaderText(column)
+                    sheetColumn.Visible = shown.Contains(column)
+                    sheetColumn.ReadOnly = column.OptionsColumn.ReadOnly OrElse Not column.OptionsColumn.AllowEdit OrElse Not column.OptionsColumn.AllowFocus
+                    If OptionsView.ColumnAutoWidth Then sheetColumn.FillWeight = Math.Max(1, column.WidthValue) Else sheetColumn.Width = Math.Max(5, column.WidthValue)
+                    sheetColumn.HeaderCell.SortGlyphDirection = If(column.GroupIndexValue < 0 AndAlso column.SortOrderValue = ColumnSortOrder.Ascending, SortOrder.Ascending, If(column.GroupIndexValue < 0 AndAlso column.SortOrderValue = ColumnSortOrder.Descending, SortOrder.Descending, SortOrder.None))
                 Next
                 For i As Integer = 0 To shown.Count - 1
                     If shown(i).TableColumn IsNot Nothing AndAlso shown(i).TableColumn.DataGridView IsNot Nothing Then shown(i).TableColumn.DisplayIndex = i
