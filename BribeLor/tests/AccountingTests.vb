@@ -255,8 +255,8 @@ Public Class AccountingTests
         Dim view = frm.GridViewInventory
         For Each line In {"0 Item 7", "0 Color Red", "0 Quantity 40", "0 InventoryCreditAccount 001-007", "0 InventoryDebitAccount 001-007",
                           "1 Item 8", "1 Quantity 2", "1 InventoryCreditAccount 001-007", "1 InventoryDebitAccount 001-007"}
-            Dim cell = line.Split(" "c)
-            EnterCell(view, CInt(cell(0)), cell(1), cell(2))
+            Dim parts = line.Split(" "c)
+            EnterCell(view, CInt(parts(0)), parts(1), parts(2))
         Next
         Click(frm.btSave)
         Assert.Contains("The selected from location doesn't have sufficient stock to be transferred.", Toasts())

@@ -161,8 +161,8 @@ Public Module TestDatabase
     End Sub
 
     ' Raises a key, focus or mouse event on a control as the user's input does (OnKeyUp, OnLostFocus, OnDoubleClick).
-    Public Sub Raise(ByVal box As Control, ByVal name As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, New Object() {e})
+    Public Sub Raise(ByVal target As Control, ByVal name As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, New Object() {e})
     End Sub
 
     ' A grid cell edited as a user edits it: a click on the cell (the grid's new row too), then the value
@@ -189,9 +189,9 @@ Public Module TestDatabase
     Public Sub SaveAs(ByVal button As Button, ByVal file As String)
         CloseDialogs(Sub() button.PerformClick(), DialogResult.Cancel,
                      Sub(dialog)
-                         Dim name = FindControl(Of ComboBox)(dialog, "")
-                         If name Is Nothing Then Return
-                         name.Text = file
+                         Dim fileNameBox = FindControl(Of ComboBox)(dialog, "")
+                         If fileNameBox Is Nothing Then Return
+                         fileNameBox.Text = file
                          FindControl(Of Button)(dialog, "Save").PerformClick()
                      End Sub)
     End Sub
