@@ -17,7 +17,7 @@ namespace Excel
         public static void ExportToExcel_Fast(DataSet dataSet, string outputPath)
         {
             Microsoft.Office.Interop.Excel.Application app = new Microsoft.Office.Interop.Excel.Application();
-            Microsoft.Office.Interop.Excel.Workbook workbook = null; ;
+            Microsoft.Office.Interop.Excel.Workbook workbook = null;
             if (outputPath.ToLower().EndsWith(".xls"))
             {
                 workbook = app.Workbooks.Add();
@@ -43,7 +43,7 @@ namespace Excel
                     for (int row = 0; row < rowCount - 1; row++)
                     {
                         // Values are written as they are, so numbers stay numeric; nulls become empty text.
-                        dataArr[row + 1, col] = dt.Rows[row].ItemArray[col] == DBNull.Value ? (object)String.Empty : dt.Rows[row].ItemArray[col]; //данные
+                        dataArr[row + 1, col] = dt.Rows[row].ItemArray[col] == DBNull.Value ? String.Empty : dt.Rows[row].ItemArray[col]; //данные
                     }
                 }
 
@@ -65,8 +65,7 @@ namespace Excel
 
                 // The range spans the header plus every data row and must match the array's
                 // dimensions exactly.
-                string cellRange = String.Format("A1:{0}{1}", colLetter, rowCount - 1 + 1);
-                worksheet.get_Range(cellRange).Value2 = dataArr;
+                worksheet.get_Range(String.Format("A1:{0}{1}", colLetter, rowCount)).Value2 = dataArr;
 
                 ((Microsoft.Office.Interop.Excel.Range)worksheet.Rows[1]).Font.Bold = true;
             }
