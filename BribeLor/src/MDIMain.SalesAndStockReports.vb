@@ -12,13 +12,13 @@ Partial Public Class MDIMain
     ''' </summary>
     Private Sub RestoreSQLServerDatabase()
 
-        Dim bFIlePicker As New OpenFileDialog
-        bFIlePicker.Filter = "Backup Files (*.bak)|*.bak"
+        Dim dlgOpen As New OpenFileDialog
+        dlgOpen.Filter = "Backup Files (*.bak)|*.bak"
 
         ' Only Cancel stops here; any other dialog result goes on to the restore.
-        If bFIlePicker.ShowDialog = DialogResult.Cancel Then : Exit Sub : End If
+        If dlgOpen.ShowDialog = DialogResult.Cancel Then : Exit Sub : End If
 
-        Dim sFile As String = bFIlePicker.FileName
+        Dim sFile As String = dlgOpen.FileName
         If sFile Is Nothing Or sFile = "" Then
             ShowMessageToast(Me, "Please specify a file name", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
 

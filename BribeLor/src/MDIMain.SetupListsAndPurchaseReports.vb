@@ -24,13 +24,13 @@ Partial Public Class MDIMain
     ''' </summary>
     Private Sub BarButtonItem55_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItemCompanies.ItemClick
 
-        Dim RailEntity As New JellyEntityFormSimple
+        Dim entityForm As New JellyEntityFormSimple
         Dim listOfJellyEntity As New List(Of JellyEntityClass)
         Dim listOfComboDBInfo As New List(Of ComboDBInfo)
-        RailEntity.Title = "Comapnies"
+        entityForm.Title = "Comapnies"
 
-        RailEntity.DBTableName = "CompaniesManager"
-        RailEntity.DBKeyColumnName = "Code"
+        entityForm.DBTableName = "CompaniesManager"
+        entityForm.DBKeyColumnName = "Code"
         listOfJellyEntity.Add(New JellyEntityClass("Company Information", "Code", "Code", JellyEntityClass.JellyValidationRules.IsNumeric, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.TextBox, "MaxID", False))
         listOfJellyEntity.Add(New JellyEntityClass("Company Information", "Name", "Name", JellyEntityClass.JellyValidationRules.NotEmpty, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.TextBox, String.Empty, False))
         listOfJellyEntity.Add(New JellyEntityClass("Company Information", "Telephone", "Telephone", JellyEntityClass.JellyValidationRules.OptionalValue, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.TextBox, String.Empty, False))
@@ -45,9 +45,9 @@ Partial Public Class MDIMain
         ' Every editor here ends with this hidden IsActive check box, which defaults to True.
         listOfJellyEntity.Add(New JellyEntityClass("Delete", "IsActive", "Active", JellyEntityClass.JellyValidationRules.OptionalValue, JellyEntityClass.JellyFieldVisibility.Hide, JellyEntityClass.JellyControlTypes.CheckBox, True, False))
 
-        RailEntity.EntityList = listOfJellyEntity
+        entityForm.EntityList = listOfJellyEntity
         ' This is the only call in this file that passes True as the third argument.
-        AddFormToTabbedView(RailEntity, RailEntity.Title, True, False)
+        AddFormToTabbedView(entityForm, entityForm.Title, True, False)
 
     End Sub
 
@@ -57,19 +57,19 @@ Partial Public Class MDIMain
     ''' </summary>
     Private Sub BarButtonItem56_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem56.ItemClick
 
-        Dim RailEntity As New JellyEntityFormSimple
+        Dim entityForm As New JellyEntityFormSimple
         Dim listOfJellyEntity As New List(Of JellyEntityClass)
         Dim listOfComboDBInfo As New List(Of ComboDBInfo)
-        RailEntity.Title = "Locations"
+        entityForm.Title = "Locations"
 
-        RailEntity.DBTableName = "LocationsManager"
-        RailEntity.DBKeyColumnName = "Code"
+        entityForm.DBTableName = "LocationsManager"
+        entityForm.DBKeyColumnName = "Code"
         listOfJellyEntity.Add(New JellyEntityClass("Location Information", "Code", "Code", JellyEntityClass.JellyValidationRules.IsNumeric, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.TextBox, "MaxID", False))
         listOfJellyEntity.Add(New JellyEntityClass("Location Information", "Name", "Name", JellyEntityClass.JellyValidationRules.NotEmpty, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.TextBox, String.Empty, False))
         listOfJellyEntity.Add(New JellyEntityClass("Location Information", "CompanyCode", "Company", JellyEntityClass.JellyValidationRules.NotEmpty, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.LookupEdit, String.Empty, False))
         listOfJellyEntity.Add(New JellyEntityClass("Delete", "IsActive", "Active", JellyEntityClass.JellyValidationRules.OptionalValue, JellyEntityClass.JellyFieldVisibility.Hide, JellyEntityClass.JellyControlTypes.CheckBox, True, False))
 
-        RailEntity.EntityList = listOfJellyEntity
+        entityForm.EntityList = listOfJellyEntity
 
         Dim LookupEditInfoList As New List(Of LookupEditDBInfo)
 
@@ -77,8 +77,8 @@ Partial Public Class MDIMain
         ' is stored and Name is shown from CompaniesManager.
         LookupEditInfoList.Add(New LookupEditDBInfo("CompanyCode", "CompaniesManager", "Code", "Name"))
 
-        RailEntity.LookupEditInfoList = LookupEditInfoList
-        AddFormToTabbedView(RailEntity, RailEntity.Title, False, False)
+        entityForm.LookupEditInfoList = LookupEditInfoList
+        AddFormToTabbedView(entityForm, entityForm.Title, False, False)
     End Sub
 
     ''' <summary>
@@ -95,14 +95,14 @@ Partial Public Class MDIMain
                 ' A code of -1 means no company is selected yet. In that case the tabs stay open
                 ' and nothing is asked.
                 If g_SelectedCompanyCode <> -1 Then
-                    Dim ss As Boolean = MsgBox("Selecting a different company will close all the forms", MsgBoxStyle.OkOnly) = MsgBoxResult.Ok
-                    If ss = True Then
+                    Dim bConfirmed As Boolean = MsgBox("Selecting a different company will close all the forms", MsgBoxStyle.OkOnly) = MsgBoxResult.Ok
+                    If bConfirmed = True Then
                         ' Walks backwards so the indices still valid after each Dispose are the
                         ' ones not yet visited, even if disposing takes the document out of the
                         ' collection.
                         For i As Integer = TabbedView1.Documents.Count - 1 To 0 Step -1
-                            Dim Form1 As DevExpress.XtraBars.Docking2010.Views.BaseDocument = TabbedView1.Documents.Item(i)
-                            Form1.Dispose()
+                            Dim doc As DevExpress.XtraBars.Docking2010.Views.BaseDocument = TabbedView1.Documents.Item(i)
+                            doc.Dispose()
                         Next
                     Else
                         bSelecting = True
@@ -140,34 +140,34 @@ Partial Public Class MDIMain
     End Sub
 
     Private Sub BarButtonItem59_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem59.ItemClick
-        Dim RailEntity As New JellyEntityFormSimple
+        Dim entityForm As New JellyEntityFormSimple
         Dim listOfJellyEntity As New List(Of JellyEntityClass)
         Dim listOfComboDBInfo As New List(Of ComboDBInfo)
-        RailEntity.Title = "Payment Terms"
+        entityForm.Title = "Payment Terms"
 
-        RailEntity.DBTableName = "Terms"
-        RailEntity.DBKeyColumnName = "Code"
+        entityForm.DBTableName = "Terms"
+        entityForm.DBKeyColumnName = "Code"
         listOfJellyEntity.Add(New JellyEntityClass("Details", "Code", "Code", JellyEntityClass.JellyValidationRules.IsNumeric, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.TextBox, "MaxID", False))
         listOfJellyEntity.Add(New JellyEntityClass("Details", "Description", "Description", JellyEntityClass.JellyValidationRules.NotEmpty, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.TextBox, String.Empty, False))
         ' A spin field with a numeric default of 0, unlike the string defaults of the text fields.
         listOfJellyEntity.Add(New JellyEntityClass("Details", "DueInDays", "Due in days", JellyEntityClass.JellyValidationRules.NotEmpty, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.Spin, 0, False))
         listOfJellyEntity.Add(New JellyEntityClass("Delete", "IsActive", "Active", JellyEntityClass.JellyValidationRules.OptionalValue, JellyEntityClass.JellyFieldVisibility.Hide, JellyEntityClass.JellyControlTypes.CheckBox, True, False))
 
-        RailEntity.EntityList = listOfJellyEntity
-        AddFormToTabbedView(RailEntity, RailEntity.Title, False, False)
+        entityForm.EntityList = listOfJellyEntity
+        AddFormToTabbedView(entityForm, entityForm.Title, False, False)
 
     End Sub
 
     Private Sub BarButtonItem60_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem60.ItemClick
 
-        Dim RailEntity As New JellyEntityFormSimple
+        Dim entityForm As New JellyEntityFormSimple
         Dim listOfJellyEntity As New List(Of JellyEntityClass)
         Dim listOfComboDBInfo As New List(Of ComboDBInfo)
-        RailEntity.Title = "Banks"
+        entityForm.Title = "Banks"
 
-        RailEntity.DBTableName = "Banks"
+        entityForm.DBTableName = "Banks"
         ' Banks and BankAccounts are keyed on ID, not on Code like the other editors.
-        RailEntity.DBKeyColumnName = "ID"
+        entityForm.DBKeyColumnName = "ID"
         listOfJellyEntity.Add(New JellyEntityClass("Details", "ID", "ID", JellyEntityClass.JellyValidationRules.IsNumeric, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.TextBox, "MaxID", False))
         listOfJellyEntity.Add(New JellyEntityClass("Details", "BankName", "Bank Name", JellyEntityClass.JellyValidationRules.NotEmpty, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.TextBox, String.Empty, False))
         listOfJellyEntity.Add(New JellyEntityClass("Details", "Branch", "Branch", JellyEntityClass.JellyValidationRules.OptionalValue, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.TextBox, String.Empty, False))
@@ -183,20 +183,20 @@ Partial Public Class MDIMain
         listOfJellyEntity.Add(New JellyEntityClass("Details", "Remarks", "Remarks", JellyEntityClass.JellyValidationRules.OptionalValue, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.TextBox, String.Empty, False))
         listOfJellyEntity.Add(New JellyEntityClass("Delete", "IsActive", "Active", JellyEntityClass.JellyValidationRules.OptionalValue, JellyEntityClass.JellyFieldVisibility.Hide, JellyEntityClass.JellyControlTypes.CheckBox, True, False))
 
-        RailEntity.EntityList = listOfJellyEntity
-        AddFormToTabbedView(RailEntity, RailEntity.Title, False, False)
+        entityForm.EntityList = listOfJellyEntity
+        AddFormToTabbedView(entityForm, entityForm.Title, False, False)
 
     End Sub
 
     Private Sub BarButtonItem61_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem61.ItemClick
 
-        Dim RailEntity As New JellyEntityFormSimple
+        Dim entityForm As New JellyEntityFormSimple
         Dim listOfJellyEntity As New List(Of JellyEntityClass)
         Dim listOfComboDBInfo As New List(Of ComboDBInfo)
-        RailEntity.Title = "Bank Accounts"
+        entityForm.Title = "Bank Accounts"
 
-        RailEntity.DBTableName = "BankAccounts"
-        RailEntity.DBKeyColumnName = "ID"
+        entityForm.DBTableName = "BankAccounts"
+        entityForm.DBKeyColumnName = "ID"
         listOfJellyEntity.Add(New JellyEntityClass("Details", "ID", "ID", JellyEntityClass.JellyValidationRules.IsNumeric, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.TextBox, "MaxID", False))
         listOfJellyEntity.Add(New JellyEntityClass("Details", "BankID", "Bank", JellyEntityClass.JellyValidationRules.NotEmpty, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.LookupEdit, "", False))
         listOfJellyEntity.Add(New JellyEntityClass("Details", "BankAccountNumber", "Bank Account Number", JellyEntityClass.JellyValidationRules.NotEmpty, JellyEntityClass.JellyFieldVisibility.Show, JellyEntityClass.JellyControlTypes.TextBox, String.Empty, False))
@@ -211,15 +211,15 @@ Partial Public Class MDIMain
 
         listOfJellyEntity.Add(New JellyEntityClass("Delete", "IsActive", "Active", JellyEntityClass.JellyValidationRules.OptionalValue, JellyEntityClass.JellyFieldVisibility.Hide, JellyEntityClass.JellyControlTypes.CheckBox, True, False))
 
-        RailEntity.EntityList = listOfJellyEntity
+        entityForm.EntityList = listOfJellyEntity
         Dim LookupEditInfoList As New List(Of LookupEditDBInfo)
 
         LookupEditInfoList.Add(New LookupEditDBInfo("BankID", "Banks", "ID", "BankName"))
         ' The ledger lookup is registered in both branches above. Only the field's rules differ.
         LookupEditInfoList.Add(New LookupEditDBInfo("LedgerAccountCode", "ChartOfAccounts", "AccountCode", "Name"))
 
-        RailEntity.LookupEditInfoList = LookupEditInfoList
-        AddFormToTabbedView(RailEntity, RailEntity.Title, False, False)
+        entityForm.LookupEditInfoList = LookupEditInfoList
+        AddFormToTabbedView(entityForm, entityForm.Title, False, False)
 
     End Sub
 
