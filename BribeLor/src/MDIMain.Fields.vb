@@ -24,11 +24,6 @@ Partial Public Class MDIMain
     ''' </summary>
     Private WithEvents siStatus As BarStaticItem
     Private WithEvents iClose As BarButtonItem
-    ''' <summary>
-    ''' This line mixes BarButtonGroup and BarButtonItem declarators. Each name takes the type of
-    ''' its own As clause, so reordering or splitting the line must keep every name paired with its
-    ''' type.
-    ''' </summary>
     Private WithEvents alignButtonGroup As BarButtonGroup
     Private WithEvents skinsRibbonPageGroup As RibbonPageGroup
 
