@@ -184,9 +184,9 @@ Public Class EmployeePayment
                 ' A new ID is taken per row through DBT, inside the open transaction. That way
                 ' each row sees the IDs already inserted earlier in this loop. The journal entries
                 ' below use this ID as their source value.
-                Dim NewSalesReturnID As Long = GetNewIDFromTable("EmployeePayments", "ID", DBT)
+                Dim NewPaymentID As Long = GetNewIDFromTable("EmployeePayments", "ID", DBT)
                 Dim rw As DataGridViewRow = dgvEmployee.Rows(i)
-                DBT.ExecuteNonQuery(GetCommand_EmployeePayments_Insert(NewSalesReturnID, _
+                DBT.ExecuteNonQuery(GetCommand_EmployeePayments_Insert(NewPaymentID, _
                                                            EmployeeCode, _
                                                            dtpDate.Value, _
                                                            rw.Cells("Expense Type").Value, _
@@ -204,16 +204,16 @@ Public Class EmployeePayment
                 Dim DatabaseSourceValue As Long
                 Dim TransactionDate As String = CStandardDate(dtpDate.Value)
                 Dim SourceName As String = GetSourceName(Sources.Employee_Payments)
-                DatabaseSourceValue = NewSalesReturnID
-                TransactionMemo = "Employee Payment # " & CStr(NewSalesReturnID)
+                DatabaseSourceValue = NewPaymentID
+                TransactionMemo = "Employee Payment # " & CStr(NewPaymentID)
 
-                Dim LongParticular As Long = -1
-                Dim TransportID As Long = -1
-                Dim Quantity As Double = -1
-                Dim ConcernBranchID As Long = -1
-                Dim DealerCode As Long = -1
-                Dim SalesMan As Long = -1
-                Dim CustomerCode As Long = -1
+                Dim CardID As Long = -1
+                Dim ItemID As Long = -1
+                Dim ItemQuantity As Double = -1
+                Dim SupplierPurchaseID As Long = -1
+                Dim CustomerPurchaseID As Long = -1
+                Dim PDCPayableID As Long = -1
+                Dim PDCReceivableID As Long = -1
 
                 ' The payment account is credited with the row amount, and the expense account is
                 ' then debited with the same amount. For a row of 500, that is credit 500 on the
@@ -234,8 +234,8 @@ Public Class EmployeePayment
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, DCType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBT)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBT)
                 InsertJournalEntry(NewTransactionNo, TransactionDate, SourceName, DatabaseSourceValue, _
-                                   AccountCode, LongParticular, TransportID, Quantity, ConcernBranchID, _
-                                   DealerCode, SalesMan, CustomerCode, TransactionMemo, DebitAmount, _
+                                   AccountCode, CardID, ItemID, ItemQuantity, SupplierPurchaseID, _
+                                   CustomerPurchaseID, PDCPayableID, PDCReceivableID, TransactionMemo, DebitAmount, _
                                    CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, _
                                    g_SelectedCompanyCode, DBT, "")
 
@@ -251,8 +251,8 @@ Public Class EmployeePayment
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, DCType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBT)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBT)
                 InsertJournalEntry(NewTransactionNo, TransactionDate, SourceName, DatabaseSourceValue, _
-                                   AccountCode, LongParticular, TransportID, Quantity, ConcernBranchID, _
-                                   DealerCode, SalesMan, CustomerCode, TransactionMemo, DebitAmount, _
+                                   AccountCode, CardID, ItemID, ItemQuantity, SupplierPurchaseID, _
+                                   CustomerPurchaseID, PDCPayableID, PDCReceivableID, TransactionMemo, DebitAmount, _
                                    CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, _
                                    g_SelectedCompanyCode, DBT, "")
             Next

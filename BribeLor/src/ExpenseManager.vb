@@ -182,7 +182,7 @@ Public Class ExpenseManager
         Try
             conn.Open()
 
-            Dim accMethod As String = lkpPaymentAccount.EditValue
+            Dim accPaymentAccount As String = lkpPaymentAccount.EditValue
             Dim accExpenseAccount As String = lkpExpenseAccount.EditValue
 
             ' One journal ID is taken before the transaction opens and is shared by every row in
@@ -202,17 +202,17 @@ Public Class ExpenseManager
                 'ProcessAccounting
                 Dim strDate = CStandardDate(dtpDate.Value)
                 Dim Source = GetSourceName(Sources.Monthly_Expenses)
-                Dim TransactionID As Long = lngExpenseID
+                Dim SourceID As Long = lngExpenseID
                 Dim Narration As String = "Expense # " & lngExpenseID.ToString
-                Dim MergeJournalEntryDetailsID As Long = -1
-                Dim InventoryTransactionID As Long = -1
-                Dim InventoryMUIN As Double = -1
-                Dim AddressBookTransactionID As Long = -1
-                Dim AddressBookMUIN As Long = -1
-                Dim ColumnHeading1 As Long = -1
-                Dim ColumnHeading2 As Long = -1
+                Dim CardID As Long = -1
+                Dim ItemID As Long = -1
+                Dim ItemQuantity As Double = -1
+                Dim SupplierPurchaseID As Long = -1
+                Dim CustomerPurchaseID As Long = -1
+                Dim PDCPayableID As Long = -1
+                Dim PDCReceivableID As Long = -1
 
-                Dim AccountCode As String = accMethod
+                Dim AccountCode As String = accPaymentAccount
                 ' The balance is read before and after DebitOrCreditAccount, so the journal line
                 ' records the account's balance on each side of this posting. Swapping these steps
                 ' would store the wrong pair.
@@ -222,7 +222,7 @@ Public Class ExpenseManager
                 ' (250, 0) to the expense account below, so the two lines balance.
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountTypes.Debitor, g_SelectedCompanyCode, 0, CDbl(drExpenses.Cells("Amount").Value), conn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, conn)
-                InsertJournalEntry(lngTransactionJournalID, strDate, Source, TransactionID, AccountCode, MergeJournalEntryDetailsID, InventoryTransactionID, InventoryMUIN, AddressBookTransactionID, AddressBookMUIN, ColumnHeading1, ColumnHeading2, Narration, 0, CDbl(drExpenses.Cells("Amount").Value), g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, conn, "")
+                InsertJournalEntry(lngTransactionJournalID, strDate, Source, SourceID, AccountCode, CardID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, 0, CDbl(drExpenses.Cells("Amount").Value), g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, conn, "")
 
 
                 AccountCode = accExpenseAccount
@@ -231,7 +231,7 @@ Public Class ExpenseManager
                 ' by the same amount.
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountTypes.Debitor, g_SelectedCompanyCode, CDbl(drExpenses.Cells("Amount").Value), 0, conn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, conn)
-                InsertJournalEntry(lngTransactionJournalID, strDate, Source, TransactionID, AccountCode, MergeJournalEntryDetailsID, InventoryTransactionID, InventoryMUIN, AddressBookTransactionID, AddressBookMUIN, ColumnHeading1, ColumnHeading2, Narration, CDbl(drExpenses.Cells("Amount").Value), 0, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, conn, "")
+                InsertJournalEntry(lngTransactionJournalID, strDate, Source, SourceID, AccountCode, CardID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, CDbl(drExpenses.Cells("Amount").Value), 0, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, conn, "")
                 'ProcessAccounting
 
 
@@ -263,7 +263,7 @@ Public Class ExpenseManager
         Try
             conn.Open()
 
-            Dim accMethod As String = lkpPaymentAccount.EditValue
+            Dim accPaymentAccount As String = lkpPaymentAccount.EditValue
             Dim accExpenseAccount As String = lkpExpenseAccount.EditValue
 
             Dim lngTransactionJournalID As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
@@ -276,30 +276,30 @@ Public Class ExpenseManager
                 'ProcessAccounting
                 Dim strDate = CStandardDate(dtpDate.Value)
                 Dim Source = GetSourceName(Sources.Daily_Expenses)
-                Dim TransactionID As Long = lngExpenseID
+                Dim SourceID As Long = lngExpenseID
                 Dim Narration As String = "Expense # " & lngExpenseID.ToString
-                Dim MergeJournalEntryDetailsID As Long = -1
-                Dim InventoryTransactionID As Long = -1
-                Dim InventoryMUIN As Double = -1
-                Dim AddressBookTransactionID As Long = -1
-                Dim AddressBookMUIN As Long = -1
-                Dim ColumnHeading1 As Long = -1
-                Dim ColumnHeading2 As Long = -1
+                Dim CardID As Long = -1
+                Dim ItemID As Long = -1
+                Dim ItemQuantity As Double = -1
+                Dim SupplierPurchaseID As Long = -1
+                Dim CustomerPurchaseID As Long = -1
+                Dim PDCPayableID As Long = -1
+                Dim PDCReceivableID As Long = -1
 
-                Dim AccountCode As String = accMethod
+                Dim AccountCode As String = accPaymentAccount
                 g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, conn)
                 ' Same posting rule as the monthly batch: the payment account is credited with (0,
                 ' amount).
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountTypes.Debitor, g_SelectedCompanyCode, 0, CDbl(drExpenses.Cells("Amount").Value), conn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, conn)
-                InsertJournalEntry(lngTransactionJournalID, strDate, Source, TransactionID, AccountCode, MergeJournalEntryDetailsID, InventoryTransactionID, InventoryMUIN, AddressBookTransactionID, AddressBookMUIN, ColumnHeading1, ColumnHeading2, Narration, 0, CDbl(drExpenses.Cells("Amount").Value), g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, conn, "")
+                InsertJournalEntry(lngTransactionJournalID, strDate, Source, SourceID, AccountCode, CardID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, 0, CDbl(drExpenses.Cells("Amount").Value), g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, conn, "")
 
                 AccountCode = accExpenseAccount
                 g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, conn)
                 ' The expense account is debited with (amount, 0), so the journal balances.
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountTypes.Debitor, g_SelectedCompanyCode, CDbl(drExpenses.Cells("Amount").Value), 0, conn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, conn)
-                InsertJournalEntry(lngTransactionJournalID, strDate, Source, TransactionID, AccountCode, MergeJournalEntryDetailsID, InventoryTransactionID, InventoryMUIN, AddressBookTransactionID, AddressBookMUIN, ColumnHeading1, ColumnHeading2, Narration, CDbl(drExpenses.Cells("Amount").Value), 0, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, conn, "")
+                InsertJournalEntry(lngTransactionJournalID, strDate, Source, SourceID, AccountCode, CardID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, CDbl(drExpenses.Cells("Amount").Value), 0, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, conn, "")
                 'ProcessAccounting
             Next
             conn.CommitTransaction()

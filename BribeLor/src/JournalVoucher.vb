@@ -246,20 +246,13 @@ Public Class JournalVoucher
             Dim journalDate As String = CStandardDate(dtpDate.Value)
             Dim source As String = GetSourceName(Sources.Journal_Voucher)
             Dim sourceReferenceID As Long = journalVoucherID
-            'Purchase module fields
-            Dim purchaseID As Long = -1 'This field should be blank
-
-            'Sales module fields
-            Dim salesID As Long = -1 'This field should be blank
-
-            'Manufacturing module fields
-            Dim manufacturingBillID As Double = -1 'This field should be blank
-
-            'Finance module fields
-            Dim paymentID As Long = -1 'This field should be blank
-            Dim expenseID As Long = -1 'This field should be blank
+            Dim cardID As Long = -1 'This field should be blank
+            Dim itemID As Long = -1 'This field should be blank
+            Dim itemQuantity As Double = -1 'This field should be blank
+            Dim supplierPurchaseID As Long = -1 'This field should be blank
+            Dim customerPurchaseID As Long = -1 'This field should be blank
             Dim paymentMethodDetailRef As Long = paymentMethodDetailID 'This is the reference to PaymentMethodDetail table
-            Dim receiptID As Long = -1 'This field should be blank
+            Dim pdcReceivableID As Long = -1 'This field should be blank
 
 
             ' All rows are posted inside the one transaction, so no journal line is committed
@@ -285,8 +278,8 @@ Public Class JournalVoucher
                                                              dbCon)
                 g_AccountClosingBalance = GetAccountClosingBalance(entryAccountCode, g_SelectedCompanyCode, dbCon)
                 InsertJournalEntry(journalVoucherID, journalDate, source, sourceReferenceID, entryAccountCode, _
-                                   purchaseID, salesID, manufacturingBillID, _
-                                   paymentID, expenseID, paymentMethodDetailRef, receiptID, _
+                                   cardID, itemID, itemQuantity, _
+                                   supplierPurchaseID, customerPurchaseID, paymentMethodDetailRef, pdcReceivableID, _
                                    memo, debit, credit, _
                                    g_AccountOpeningBalance, _
                                    g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, "")
