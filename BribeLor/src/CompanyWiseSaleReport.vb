@@ -26,18 +26,18 @@ Public Class CompanyWiseSaleReport
         cmbCompany.Sorted = True
 
 
-        Dim objCompany As New DBConn()
+        Dim objDB As New DBConn()
 
         Try
-            objCompany.Open()
-            Dim dtCompany As DataTable = objCompany.ExecuteDataTable("Select Distinct Company From Companies Order By Company")
+            objDB.Open()
+            Dim dtCompany As DataTable = objDB.ExecuteDataTable("Select Distinct Company From Companies Order By Company")
             For Each drCompany As DataRow In dtCompany.Rows
                 cmbCompany.Items.Add(drCompany("Company"))
             Next
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            objCompany.Close()
+            objDB.Close()
         End Try
     End Sub
 

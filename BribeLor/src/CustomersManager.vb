@@ -168,7 +168,7 @@ Public Class CustomersManager
     ''' The customer name becomes the ledger account name.
     ''' </summary>
     Function AddCustomerLedgerAccount(ByVal Name As String) As String
-        Dim strAccountType As String = "Debitor"
+        Dim strDebitorOrCreditor As String = "Debitor"
         Dim strCustomersHeaderAccount As String = GetCustomersHeaderAccount()
         ' The new account sits under the customers header, one level below it, e.g. header level 2
         ' gives level 3.
@@ -183,7 +183,7 @@ Public Class CustomersManager
                             , "System Generated Customer Account" _
                             , 0 _
                             , 0 _
-                            , strAccountType _
+                            , strDebitorOrCreditor _
                             , "Assets" _
                             , False _
                             , False _

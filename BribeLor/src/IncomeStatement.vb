@@ -78,13 +78,13 @@ Public Class IncomeStatement
         Dim SQL As String = Query
 
         Dim Dt As DataTable = ExecuteDataTable(SQL)
-        Dim Job As Double
+        Dim TotalExpenses As Double
         ' LIKE still matches after the prefixes. Net income is income minus expenses, e.g. 5000 -
         ' 3200 = 1800.
-        Dim Eqpt As Double = Dt.Compute("Sum(TotalAmount)", "AccountType like '%Income%'") 'CURRENCY
-        Job = Dt.Compute("Sum(TotalAmount)", "AccountType like '%Expenses%'") 'CURRENCY
+        Dim TotalIncome As Double = Dt.Compute("Sum(TotalAmount)", "AccountType like '%Income%'") 'CURRENCY
+        TotalExpenses = Dt.Compute("Sum(TotalAmount)", "AccountType like '%Expenses%'") 'CURRENCY
 
-        txtNetIncome.Text = Eqpt - Job
+        txtNetIncome.Text = TotalIncome - TotalExpenses
 
 
     End Sub

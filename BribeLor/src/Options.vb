@@ -475,31 +475,31 @@ Public Class Options
             End If
 
             'Accounting Part
-            Dim sAutoYes As String
-            sAutoYes = If(chkAutomaticPartyLedgers.Checked, "1", "0")
+            Dim sAutoPartyLedgers As String
+            sAutoPartyLedgers = If(chkAutomaticPartyLedgers.Checked, "1", "0")
 
             If dbConn.ExecuteScalar("Select Value From Options Where Name='AutomaticPartyLedgers' ") IsNot Nothing Then
-                dbConn.ExecuteNonQuery("Update Options set Value='" & sAutoYes & "' Where Name='AutomaticPartyLedgers'")
+                dbConn.ExecuteNonQuery("Update Options set Value='" & sAutoPartyLedgers & "' Where Name='AutomaticPartyLedgers'")
             Else
-                dbConn.ExecuteNonQuery("Insert Into Options Values('AutomaticPartyLedgers','" & sAutoYes & "')")
+                dbConn.ExecuteNonQuery("Insert Into Options Values('AutomaticPartyLedgers','" & sAutoPartyLedgers & "')")
             End If
 
-            Dim sAutoYesBank As String
-            sAutoYesBank = If(chkAutomaticBankLedgers.Checked, "1", "0")
+            Dim sAutoBankLedgers As String
+            sAutoBankLedgers = If(chkAutomaticBankLedgers.Checked, "1", "0")
 
             If dbConn.ExecuteScalar("Select Value From Options Where Name='AutomaticBankLedgers' ") IsNot Nothing Then
-                dbConn.ExecuteNonQuery("Update Options set Value='" & sAutoYesBank & "' Where Name='AutomaticBankLedgers'")
+                dbConn.ExecuteNonQuery("Update Options set Value='" & sAutoBankLedgers & "' Where Name='AutomaticBankLedgers'")
             Else
-                dbConn.ExecuteNonQuery("Insert Into Options Values('AutomaticBankLedgers','" & sAutoYesBank & "')")
+                dbConn.ExecuteNonQuery("Insert Into Options Values('AutomaticBankLedgers','" & sAutoBankLedgers & "')")
             End If
 
-            Dim sAutoYesInventory As String
-            sAutoYesInventory = If(chkAutomaticInventoryLedgers.Checked, "1", "0")
+            Dim sAutoInventoryLedgers As String
+            sAutoInventoryLedgers = If(chkAutomaticInventoryLedgers.Checked, "1", "0")
 
             If dbConn.ExecuteScalar("Select Value From Options Where Name='AutomaticInventoryLedgers' ") IsNot Nothing Then
-                dbConn.ExecuteNonQuery("Update Options set Value='" & sAutoYesInventory & "' Where Name='AutomaticInventoryLedgers'")
+                dbConn.ExecuteNonQuery("Update Options set Value='" & sAutoInventoryLedgers & "' Where Name='AutomaticInventoryLedgers'")
             Else
-                dbConn.ExecuteNonQuery("Insert Into Options Values('AutomaticInventoryLedgers','" & sAutoYesInventory & "')")
+                dbConn.ExecuteNonQuery("Insert Into Options Values('AutomaticInventoryLedgers','" & sAutoInventoryLedgers & "')")
             End If
 
             ' SaveCompanyLogo opens its own connection and catches its own errors. A logo failure

@@ -263,7 +263,7 @@ Public Class Payments
         Dim DBConn As New DBConn
         Try
             DBConn.Open()
-            Dim LastPMId As Long = GetNewIDFromTable("PaymentMethodDetail", "ID", Nothing)
+            Dim NewPaymentMethodID As Long = GetNewIDFromTable("PaymentMethodDetail", "ID", Nothing)
             Dim ContactAccount As String = If(ContactType = "Supplier", GetSupplierPaymentAccount(Code, True), GetCustomerReceivableAccount(Code, True))
             Dim ContactAccountType As AccountTypes = If(ContactType = "Supplier", AccountTypes.Creditor, AccountTypes.Debitor)
             Dim CashAccount As String = lkpPaymentAccount.EditValue
@@ -275,11 +275,11 @@ Public Class Payments
             Dim IsPDC As Boolean
             With DSPaymentMethodDetail.Tables("MethodDetail").Rows(0)
                 IsPDC = .Item("PDC")
-                ExecuteCommand(cmd.GetCommand_PaymentMethodDetail_Insert(LastPMId, .Item("PaymentMethod"), Code, .Item("ChequeNo"), .Item("BankName"), .Item("BankAccountNumber"), .Item("BankAccountName"), IIf(.Item("PaymentMethod").ToString.ToUpper = "CHEQUE", .Item("ChequeDate"), Nothing), IsPDC, False, .Item("CreditOrDebitCardNo"), .Item("CreditOrDebitCardType"), .Item("CardExpiryDate"), Amount, .Item("Notes"), If(bReceipt, "Receipt", "Payment")), DBConn)
+                ExecuteCommand(cmd.GetCommand_PaymentMethodDetail_Insert(NewPaymentMethodID, .Item("PaymentMethod"), Code, .Item("ChequeNo"), .Item("BankName"), .Item("BankAccountNumber"), .Item("BankAccountName"), IIf(.Item("PaymentMethod").ToString.ToUpper = "CHEQUE", .Item("ChequeDate"), Nothing), IsPDC, False, .Item("CreditOrDebitCardNo"), .Item("CreditOrDebitCardType"), .Item("CardExpiryDate"), Amount, .Item("Notes"), If(bReceipt, "Receipt", "Payment")), DBConn)
             End With
             If IsPDC And bReceipt Then CashAccount = GetDefaultPDCReceivablesAccount()
             If IsPDC And Not bReceipt Then CashAccount = GetDefaultPDCPayablesAccount() : CashAccountType = AccountTypes.Creditor
-            Dim InstrumentID As Long = If(IsPDC, LastPMId, -1)
+            Dim InstrumentID As Long = If(IsPDC, NewPaymentMethodID, -1)
 
             ' A payment raises the contact's Balance, a receipt lowers it; the row stores the balance after.
             DBConn.AddParameter("@Amount", If(bReceipt, -Amount, Amount))
@@ -290,12 +290,12 @@ Public Class Payments
             Dim Source As String = GetSourceName(VoucherSource)
 
             If bReceipt Then
-                DBConn.ExecuteNonQuery(cmd.GetCommand_Recovery_Insert(Code, VoucherID, dtpDate.Value, New Decimal(Amount), New Decimal(NewBalance), txtRemarks.Text, LastPMId, CashAccount, ContactAccount, "", g_SelectedCompanyCode, Source, LoginedUserName, ContactType), True)
+                DBConn.ExecuteNonQuery(cmd.GetCommand_Recovery_Insert(Code, VoucherID, dtpDate.Value, New Decimal(Amount), New Decimal(NewBalance), txtRemarks.Text, NewPaymentMethodID, CashAccount, ContactAccount, "", g_SelectedCompanyCode, Source, LoginedUserName, ContactType), True)
                 DBConn.ExecuteNonQuery(cmd.GetCommand_RecoveryDetail_Insert(VoucherID, -1, Amount), True)
                 PostEntry(DBConn, JournalID, CashAccount, CashAccountType, Amount, 0, -1, InstrumentID)
                 PostEntry(DBConn, JournalID, ContactAccount, ContactAccountType, 0, Amount, -1, InstrumentID)
             Else
-                DBConn.ExecuteNonQuery(cmd.GetCommand_Payments_Insert(Code, VoucherID, dtpDate.Value, New Decimal(Amount), New Decimal(NewBalance), txtRemarks.Text, LastPMId, ContactAccount, CashAccount, "", g_SelectedCompanyCode, Source, LoginedUserName, ContactType), True)
+                DBConn.ExecuteNonQuery(cmd.GetCommand_Payments_Insert(Code, VoucherID, dtpDate.Value, New Decimal(Amount), New Decimal(NewBalance), txtRemarks.Text, NewPaymentMethodID, ContactAccount, CashAccount, "", g_SelectedCompanyCode, Source, LoginedUserName, ContactType), True)
                 PostEntry(DBConn, JournalID, CashAccount, CashAccountType, 0, Amount, -1, InstrumentID)
                 ' Each bill the amount was applied to gets its detail row, its paid amount and its
                 ' debit; what is left is tied to no bill (-1).
