@@ -82,7 +82,7 @@ Public Class CustomersManager
 
     End Sub
 
-    Private Sub cmbPayablesAccount_ButtonClick(sender As Object, e As ButtonPressedEventArgs) Handles lkpReceivablesAccount.ButtonClick
+    Private Sub lkpReceivablesAccount_ButtonClick(sender As Object, e As ButtonPressedEventArgs) Handles lkpReceivablesAccount.ButtonClick
         If e.Button.Caption = "Refresh" Then
             PopulateAccountsCombo()
         ElseIf e.Button.Caption = "Add" Then

@@ -27,7 +27,7 @@ Public Class EmployeePayment
         End Try
     End Sub
 
-    Private Sub BillExpenses_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub EmployeePayment_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' These column names are the keys the save reads back with rw.Cells("Expense Type") and
         ' rw.Cells("Amount"). Renaming a column here requires changing it there too.
         dgvEmployee.Columns.Add("Expense Type", "Expense Type")

@@ -49,7 +49,7 @@ Public Class ExpenseManager
         End Try
     End Sub
 
-    Private Sub BillExpenses_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ExpenseManager_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' These column names are the keys read back from the cells when the expenses are recorded,
         ' so they must match.
         dgvMonthly.Columns.Add("Expense Type", "Expense Type")

@@ -12,7 +12,7 @@ Public Class MonthlyExpenseTypes
         If txtCategory.Text.StartsWith("<Type here new ") Then txtCategory.Text = ""
     End Sub
 
-    Private Sub ProductCategories_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MonthlyExpenseTypes_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.lstCategories.Items.Clear()
         ' Sorted keeps items added later by Add in order alongside the loaded ones.
         Me.lstCategories.Sorted = True

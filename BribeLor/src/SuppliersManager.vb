@@ -189,7 +189,7 @@ Public Class SuppliersManager
     Sub PopulateTermsCombo()
         LookupEdit_Load(lkpPaymentTerms, GetPaymentTermsList(), "Code", "Description", "Code,Description,DueInDays", "Code,Description,Due In Days", "100,130,100", 330, 10, "Code", "Code <> -1")
     End Sub
-    Private Sub cmbPayablesAccount_ButtonClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles lkpPayablesAccount.ButtonClick
+    Private Sub lkpPayablesAccount_ButtonClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles lkpPayablesAccount.ButtonClick
         'RefreshButton
         If e.Button.Caption = "Refresh" Then
             PopulateAccountsCombo()
