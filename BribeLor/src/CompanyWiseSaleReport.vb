@@ -98,7 +98,7 @@ Public Class CompanyWiseSaleReport
 
         ' This exports the data set from the last refresh, not what the grid currently shows after
         ' sorting or filtering.
-        Excel.ExcelSummary.ExportToExcel_Fast(CType(dsReport, DataSet), strFilePath)
+        Excel.ExcelSummary.ExportToExcel_Fast(dsReport, strFilePath)
         MsgBox("Export Done!")
     End Sub
 

@@ -60,25 +60,21 @@ Public Class CustomersManager
     End Sub
 
     Sub PopulateAccountsCombo()
-        Dim lkp As LookUpEdit = lkpReceivablesAccount
         ' Only leaf accounts under Assets with a non-empty code are offered; column widths are
         ' 100, 130 and 100.
-        LookupEdit_Load(lkp, GetLeafNodeAccountsList(g_SelectedCompanyCode, AccountHeaders.Assets), "AccountCode", "AccountCodeName" _
+        LookupEdit_Load(lkpReceivablesAccount, GetLeafNodeAccountsList(g_SelectedCompanyCode, AccountHeaders.Assets), "AccountCode", "AccountCodeName" _
                                        , "AccountCode,AccountName,AccountType" _
                                        , "Account Code,Account Name,Account Type" _
                                        , "100,130,100" _
                                        , 330, 10, "AccountCode", "AccountCode <> ''")
-        lkpReceivablesAccount = lkp
     End Sub
 
     Sub PopulateTermsCombo()
-        Dim lkp As LookUpEdit = lkpPaymentTerms
-        LookupEdit_Load(lkp, GetPaymentTermsList(), "Code", "Description" _
+        LookupEdit_Load(lkpPaymentTerms, GetPaymentTermsList(), "Code", "Description" _
                                        , "Code,Description,DueInDays" _
                                        , "Code,Description,Due In Days" _
                                        , "100,130,100" _
                                        , 330, 10, "Code", "Code <> -1")
-        lkpPaymentTerms = lkp
 
     End Sub
 

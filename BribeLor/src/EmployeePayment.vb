@@ -201,10 +201,8 @@ Public Class EmployeePayment
                                                         True)
 
                 Dim TransactionMemo As String
-                Dim DatabaseSourceValue As Long
                 Dim TransactionDate As String = CStandardDate(dtpDate.Value)
                 Dim SourceName As String = GetSourceName(Sources.Employee_Payments)
-                DatabaseSourceValue = NewPaymentID
                 TransactionMemo = "Employee Payment # " & CStr(NewPaymentID)
 
                 Dim CardID As Long = -1
@@ -233,7 +231,7 @@ Public Class EmployeePayment
                 g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBT)
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, DCType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBT)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBT)
-                InsertJournalEntry(NewTransactionNo, TransactionDate, SourceName, DatabaseSourceValue, _
+                InsertJournalEntry(NewTransactionNo, TransactionDate, SourceName, NewPaymentID, _
                                    AccountCode, CardID, ItemID, ItemQuantity, SupplierPurchaseID, _
                                    CustomerPurchaseID, PDCPayableID, PDCReceivableID, TransactionMemo, DebitAmount, _
                                    CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, _
@@ -250,7 +248,7 @@ Public Class EmployeePayment
                 g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBT)
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, DCType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBT)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBT)
-                InsertJournalEntry(NewTransactionNo, TransactionDate, SourceName, DatabaseSourceValue, _
+                InsertJournalEntry(NewTransactionNo, TransactionDate, SourceName, NewPaymentID, _
                                    AccountCode, CardID, ItemID, ItemQuantity, SupplierPurchaseID, _
                                    CustomerPurchaseID, PDCPayableID, PDCReceivableID, TransactionMemo, DebitAmount, _
                                    CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, _

@@ -75,9 +75,7 @@ Public Class IncomeStatement
 
     Public Sub UpdateSummaryFields()
 
-        Dim SQL As String = Query
-
-        Dim Dt As DataTable = ExecuteDataTable(SQL)
+        Dim Dt As DataTable = ExecuteDataTable(Query)
         Dim TotalExpenses As Double
         ' LIKE still matches after the prefixes. Net income is income minus expenses, e.g. 5000 -
         ' 3200 = 1800.

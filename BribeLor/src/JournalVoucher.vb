@@ -156,8 +156,8 @@ Public Class JournalVoucher
             lvItem.Text = account.AccountCode
             lvItem.SubItems.Add(ReplaceQuotes(account.AccountName))
             lvItem.SubItems.Add(ReplaceQuotes(account.Memo))
-            lvItem.SubItems.Add(CType(account.Debit, Double).ToString("0.00"))
-            lvItem.SubItems.Add(CType(account.Credit, Double).ToString("0.00"))
+            lvItem.SubItems.Add(account.Debit.ToString("0.00"))
+            lvItem.SubItems.Add(account.Credit.ToString("0.00"))
             lvAccounts.Items.Add(lvItem)
 
             Dim totalAmountForDebit As Double = 0
@@ -245,13 +245,11 @@ Public Class JournalVoucher
 
             Dim journalDate As String = CStandardDate(dtpDate.Value)
             Dim source As String = GetSourceName(Sources.Journal_Voucher)
-            Dim sourceReferenceID As Long = journalVoucherID
             Dim cardID As Long = -1 'This field should be blank
             Dim itemID As Long = -1 'This field should be blank
             Dim itemQuantity As Double = -1 'This field should be blank
             Dim supplierPurchaseID As Long = -1 'This field should be blank
             Dim customerPurchaseID As Long = -1 'This field should be blank
-            Dim paymentMethodDetailRef As Long = paymentMethodDetailID 'This is the reference to PaymentMethodDetail table
             Dim pdcReceivableID As Long = -1 'This field should be blank
 
 
@@ -277,9 +275,9 @@ Public Class JournalVoucher
                                                              credit, _
                                                              dbCon)
                 g_AccountClosingBalance = GetAccountClosingBalance(entryAccountCode, g_SelectedCompanyCode, dbCon)
-                InsertJournalEntry(journalVoucherID, journalDate, source, sourceReferenceID, entryAccountCode, _
+                InsertJournalEntry(journalVoucherID, journalDate, source, journalVoucherID, entryAccountCode, _
                                    cardID, itemID, itemQuantity, _
-                                   supplierPurchaseID, customerPurchaseID, paymentMethodDetailRef, pdcReceivableID, _
+                                   supplierPurchaseID, customerPurchaseID, paymentMethodDetailID, pdcReceivableID, _
                                    memo, debit, credit, _
                                    g_AccountOpeningBalance, _
                                    g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, "")

@@ -155,10 +155,7 @@ Partial Public Class MDIMain
 
         Dim item As New DevexGridReport2
 
-        Dim sQuery As String = ""
-
-        sQuery = "Select Code, Name, Company, Category, PackQuantity, CurrentStockLoose as CurrentStock, CurrentValue, LastPurchasePriceLoose as LastPurchasePrice, LastSalePriceLoose as LastSalePrice, IsActive, Expires, Barcode, Unit, CompanyCode  from ProductsManager Order By Code "
-        item.Query = sQuery
+        item.Query = "Select Code, Name, Company, Category, PackQuantity, CurrentStockLoose as CurrentStock, CurrentValue, LastPurchasePriceLoose as LastPurchasePrice, LastSalePriceLoose as LastSalePrice, IsActive, Expires, Barcode, Unit, CompanyCode  from ProductsManager Order By Code "
         item.SummaryColumnsCommaList = "CurrentStock, CurrentValue"
         item.Title = "Inventory Report"
 
@@ -272,10 +269,7 @@ Partial Public Class MDIMain
 
         Dim item As New DevexGridReport2
 
-        Dim sQuery As String = ""
-        sQuery = "Select ExpenseDate as Date, Expense, Amount, UserName from DailyExpenses Order By Date "
-
-        item.Query = sQuery
+        item.Query = "Select ExpenseDate as Date, Expense, Amount, UserName from DailyExpenses Order By Date "
         item.Title = "Daily Expense Report"
         item.SummaryColumnsCommaList = "Amount"
 
