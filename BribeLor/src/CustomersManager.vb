@@ -60,29 +60,25 @@ Public Class CustomersManager
     End Sub
 
     Sub PopulateAccountsCombo()
-        Dim lkp As LookUpEdit = lkpReceivablesAccount
         ' Only leaf accounts under Assets with a non-empty code are offered; column widths are
         ' 100, 130 and 100.
-        LookupEdit_Load(lkp, GetLeafNodeAccountsList(g_SelectedCompanyCode, AccountHeaders.Assets), "AccountCode", "AccountCodeName" _
+        LookupEdit_Load(lkpReceivablesAccount, GetLeafNodeAccountsList(g_SelectedCompanyCode, AccountHeaders.Assets), "AccountCode", "AccountCodeName" _
                                        , "AccountCode,AccountName,AccountType" _
                                        , "Account Code,Account Name,Account Type" _
                                        , "100,130,100" _
                                        , 330, 10, "AccountCode", "AccountCode <> ''")
-        lkpReceivablesAccount = lkp
     End Sub
 
     Sub PopulateTermsCombo()
-        Dim lkp As LookUpEdit = lkpPaymentTerms
-        LookupEdit_Load(lkp, GetPaymentTermsList(), "Code", "Description" _
+        LookupEdit_Load(lkpPaymentTerms, GetPaymentTermsList(), "Code", "Description" _
                                        , "Code,Description,DueInDays" _
                                        , "Code,Description,Due In Days" _
                                        , "100,130,100" _
                                        , 330, 10, "Code", "Code <> -1")
-        lkpPaymentTerms = lkp
 
     End Sub
 
-    Private Sub cmbPayablesAccount_ButtonClick(sender As Object, e As ButtonPressedEventArgs) Handles lkpReceivablesAccount.ButtonClick
+    Private Sub lkpReceivablesAccount_ButtonClick(sender As Object, e As ButtonPressedEventArgs) Handles lkpReceivablesAccount.ButtonClick
         If e.Button.Caption = "Refresh" Then
             PopulateAccountsCombo()
         ElseIf e.Button.Caption = "Add" Then
@@ -168,7 +164,7 @@ Public Class CustomersManager
     ''' The customer name becomes the ledger account name.
     ''' </summary>
     Function AddCustomerLedgerAccount(ByVal Name As String) As String
-        Dim strAccountType As String = "Debitor"
+        Dim strDebitorOrCreditor As String = "Debitor"
         Dim strCustomersHeaderAccount As String = GetCustomersHeaderAccount()
         ' The new account sits under the customers header, one level below it, e.g. header level 2
         ' gives level 3.
@@ -183,7 +179,7 @@ Public Class CustomersManager
                             , "System Generated Customer Account" _
                             , 0 _
                             , 0 _
-                            , strAccountType _
+                            , strDebitorOrCreditor _
                             , "Assets" _
                             , False _
                             , False _

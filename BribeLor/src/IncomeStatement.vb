@@ -75,16 +75,14 @@ Public Class IncomeStatement
 
     Public Sub UpdateSummaryFields()
 
-        Dim SQL As String = Query
-
-        Dim Dt As DataTable = ExecuteDataTable(SQL)
-        Dim Job As Double
+        Dim Dt As DataTable = ExecuteDataTable(Query)
+        Dim TotalExpenses As Double
         ' LIKE still matches after the prefixes. Net income is income minus expenses, e.g. 5000 -
         ' 3200 = 1800.
-        Dim Eqpt As Double = Dt.Compute("Sum(TotalAmount)", "AccountType like '%Income%'") 'CURRENCY
-        Job = Dt.Compute("Sum(TotalAmount)", "AccountType like '%Expenses%'") 'CURRENCY
+        Dim TotalIncome As Double = Dt.Compute("Sum(TotalAmount)", "AccountType like '%Income%'") 'CURRENCY
+        TotalExpenses = Dt.Compute("Sum(TotalAmount)", "AccountType like '%Expenses%'") 'CURRENCY
 
-        txtNetIncome.Text = Eqpt - Job
+        txtNetIncome.Text = TotalIncome - TotalExpenses
 
 
     End Sub

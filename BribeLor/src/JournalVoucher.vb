@@ -156,8 +156,8 @@ Public Class JournalVoucher
             lvItem.Text = account.AccountCode
             lvItem.SubItems.Add(ReplaceQuotes(account.AccountName))
             lvItem.SubItems.Add(ReplaceQuotes(account.Memo))
-            lvItem.SubItems.Add(CType(account.Debit, Double).ToString("0.00"))
-            lvItem.SubItems.Add(CType(account.Credit, Double).ToString("0.00"))
+            lvItem.SubItems.Add(account.Debit.ToString("0.00"))
+            lvItem.SubItems.Add(account.Credit.ToString("0.00"))
             lvAccounts.Items.Add(lvItem)
 
             Dim totalAmountForDebit As Double = 0
@@ -245,21 +245,12 @@ Public Class JournalVoucher
 
             Dim journalDate As String = CStandardDate(dtpDate.Value)
             Dim source As String = GetSourceName(Sources.Journal_Voucher)
-            Dim sourceReferenceID As Long = journalVoucherID
-            'Purchase module fields
-            Dim purchaseID As Long = -1 'This field should be blank
-
-            'Sales module fields
-            Dim salesID As Long = -1 'This field should be blank
-
-            'Manufacturing module fields
-            Dim manufacturingBillID As Double = -1 'This field should be blank
-
-            'Finance module fields
-            Dim paymentID As Long = -1 'This field should be blank
-            Dim expenseID As Long = -1 'This field should be blank
-            Dim paymentMethodDetailRef As Long = paymentMethodDetailID 'This is the reference to PaymentMethodDetail table
-            Dim receiptID As Long = -1 'This field should be blank
+            Dim cardID As Long = -1 'This field should be blank
+            Dim itemID As Long = -1 'This field should be blank
+            Dim itemQuantity As Double = -1 'This field should be blank
+            Dim supplierPurchaseID As Long = -1 'This field should be blank
+            Dim customerPurchaseID As Long = -1 'This field should be blank
+            Dim pdcReceivableID As Long = -1 'This field should be blank
 
 
             ' All rows are posted inside the one transaction, so no journal line is committed
@@ -284,9 +275,9 @@ Public Class JournalVoucher
                                                              credit, _
                                                              dbCon)
                 g_AccountClosingBalance = GetAccountClosingBalance(entryAccountCode, g_SelectedCompanyCode, dbCon)
-                InsertJournalEntry(journalVoucherID, journalDate, source, sourceReferenceID, entryAccountCode, _
-                                   purchaseID, salesID, manufacturingBillID, _
-                                   paymentID, expenseID, paymentMethodDetailRef, receiptID, _
+                InsertJournalEntry(journalVoucherID, journalDate, source, journalVoucherID, entryAccountCode, _
+                                   cardID, itemID, itemQuantity, _
+                                   supplierPurchaseID, customerPurchaseID, paymentMethodDetailID, pdcReceivableID, _
                                    memo, debit, credit, _
                                    g_AccountOpeningBalance, _
                                    g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, "")

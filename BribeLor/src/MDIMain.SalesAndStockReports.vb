@@ -12,13 +12,13 @@ Partial Public Class MDIMain
     ''' </summary>
     Private Sub RestoreSQLServerDatabase()
 
-        Dim bFIlePicker As New OpenFileDialog
-        bFIlePicker.Filter = "Backup Files (*.bak)|*.bak"
+        Dim dlgOpen As New OpenFileDialog
+        dlgOpen.Filter = "Backup Files (*.bak)|*.bak"
 
         ' Only Cancel stops here; any other dialog result goes on to the restore.
-        If bFIlePicker.ShowDialog = DialogResult.Cancel Then : Exit Sub : End If
+        If dlgOpen.ShowDialog = DialogResult.Cancel Then : Exit Sub : End If
 
-        Dim sFile As String = bFIlePicker.FileName
+        Dim sFile As String = dlgOpen.FileName
         If sFile Is Nothing Or sFile = "" Then
             ShowMessageToast(Me, "Please specify a file name", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
 
@@ -155,10 +155,7 @@ Partial Public Class MDIMain
 
         Dim item As New DevexGridReport2
 
-        Dim sQuery As String = ""
-
-        sQuery = "Select Code, Name, Company, Category, PackQuantity, CurrentStockLoose as CurrentStock, CurrentValue, LastPurchasePriceLoose as LastPurchasePrice, LastSalePriceLoose as LastSalePrice, IsActive, Expires, Barcode, Unit, CompanyCode  from ProductsManager Order By Code "
-        item.Query = sQuery
+        item.Query = "Select Code, Name, Company, Category, PackQuantity, CurrentStockLoose as CurrentStock, CurrentValue, LastPurchasePriceLoose as LastPurchasePrice, LastSalePriceLoose as LastSalePrice, IsActive, Expires, Barcode, Unit, CompanyCode  from ProductsManager Order By Code "
         item.SummaryColumnsCommaList = "CurrentStock, CurrentValue"
         item.Title = "Inventory Report"
 
@@ -272,10 +269,7 @@ Partial Public Class MDIMain
 
         Dim item As New DevexGridReport2
 
-        Dim sQuery As String = ""
-        sQuery = "Select ExpenseDate as Date, Expense, Amount, UserName from DailyExpenses Order By Date "
-
-        item.Query = sQuery
+        item.Query = "Select ExpenseDate as Date, Expense, Amount, UserName from DailyExpenses Order By Date "
         item.Title = "Daily Expense Report"
         item.SummaryColumnsCommaList = "Amount"
 
