@@ -37,9 +37,9 @@ Partial Public Class NewSalePharma
 
         Dim strAttributesSelected As String = GetSelectedAttributesFromGrid(GridViewAttributes, 0)
 
-        Dim IncomeAccountCode As String = If(GridViewAttributes.GetRowCellValue(0, "InventoryAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "InventoryAccount"))
-        Dim COGSAccountCode As String = If(GridViewAttributes.GetRowCellValue(0, "IncomeAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "IncomeAccount"))
-        Dim InventoryAccountCode As String = If(GridViewAttributes.GetRowCellValue(0, "COGSAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "COGSAccount"))
+        Dim InventoryAccountCode As String = If(GridViewAttributes.GetRowCellValue(0, "InventoryAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "InventoryAccount"))
+        Dim IncomeAccountCode As String = If(GridViewAttributes.GetRowCellValue(0, "IncomeAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "IncomeAccount"))
+        Dim COGSAccountCode As String = If(GridViewAttributes.GetRowCellValue(0, "COGSAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "COGSAccount"))
         'Validate Row
 
         Dim bItemexist As Boolean = False
@@ -81,9 +81,9 @@ Partial Public Class NewSalePharma
                            IIf(dtExpiry <> Nothing, CStandardDate(dtExpiry), ""),
                               strCompany,
                               strAttributesSelected,
+                              InventoryAccountCode,
                               IncomeAccountCode,
-                              COGSAccountCode,
-                              InventoryAccountCode
+                              COGSAccountCode
                               )
         End If
 

@@ -78,9 +78,9 @@ Partial Public Class NewSalePharma
             End If
             ' With bItemAttributes on, stock is checked per location from cell 17. This check sits
             ' outside the IsService test, so it also applies to service rows.
-            Dim sLocation As String = objrow.Cells(17).Value.ToString
+            Dim sAttributes As String = objrow.Cells(17).Value.ToString
             If Utility.GlobalOptions.bItemAttributes Then
-                If GetStockForProductAttributesLocationWise(1, objrow.Cells("ProductCode").Value, sLocation, Nothing) < CLng(objrow.Cells("Quantity").Value.ToString) Then
+                If GetStockForProductAttributesLocationWise(1, objrow.Cells("ProductCode").Value, sAttributes, Nothing) < CLng(objrow.Cells("Quantity").Value.ToString) Then
                     ShowMessageToast(Me, "The selected quantity for [" + objrow.Cells("ProductName").Value.ToString + "] with attributes [" + objrow.Cells(17).Value + "] exceeds its available stock.", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
                     Return False
                 End If
@@ -172,7 +172,7 @@ Partial Public Class NewSalePharma
     End Function
 
 
-    Private Sub dgvPurchase_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgvNewSale.RowsAdded
+    Private Sub dgvNewSale_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgvNewSale.RowsAdded
         UpdateTotals()
         If Not bViewMode Then
             ' Renumbers every row after each add or remove, so cell 0 stays 1..n with no gaps.
@@ -184,7 +184,7 @@ Partial Public Class NewSalePharma
 
         End If
     End Sub
-    Private Sub dgvPurchase_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles dgvNewSale.RowsRemoved
+    Private Sub dgvNewSale_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles dgvNewSale.RowsRemoved
         ' The percentage is recomputed from txtSubTotal before UpdateTotals runs.
         If bViewMode Then
             If CDbl(txtDiscountRs.Text) > 0 Then

@@ -5,7 +5,7 @@ Partial Public Class NewSalePharma
     Inherits DevExpress.XtraEditors.XtraForm
 
     Public Sub PrintReportForDistribution(ByVal ShowPreview As Boolean)
-        Dim oDSFones As New DSInvoiceDistribution
+        Dim oDSInvoice As New DSInvoiceDistribution
         Dim oXtraReport As XtraReportSalesInvoiceForDistribution
         Dim db As New DBConn
 
@@ -39,7 +39,7 @@ Partial Public Class NewSalePharma
             End If
 
             ' The logged-in user name fills three separate fields of the totals row.
-            oDSFones.Totals.AddTotalsRow(txtSaleID.Text, dtpSaleDateTime.Value, CDbl(txtSubTotal.Text),
+            oDSInvoice.Totals.AddTotalsRow(txtSaleID.Text, dtpSaleDateTime.Value, CDbl(txtSubTotal.Text),
             CDbl(txtDiscountRs.Text), CDbl(txtTotalAmount.Text), CDbl(txtPaidAmount.Text),
             IIf(lkpCustomers.EditValue Is Nothing, "", lkpCustomers.Properties.GetDisplayText(lkpCustomers.EditValue)), CDbl(txtBalance.Text),
             LoginedUserName, LoginedUserName, LoginedUserName, lkpCustomers.EditValue, Address)
@@ -48,14 +48,14 @@ Partial Public Class NewSalePharma
                 ' Cells are read by position, so reordering or inserting grid columns changes
                 ' which value lands in each report field. Blank cells 8 and 10 become 0. The line
                 ' amount is cell 6 times cell 7, e.g. 12.5 × 4 = 50.
-                oDSFones.Products.AddProductsRow(row.Cells(3).Value, CInt(row.Cells(7).Value),
+                oDSInvoice.Products.AddProductsRow(row.Cells(3).Value, CInt(row.Cells(7).Value),
                 CInt(IIf(row.Cells(8).Value.ToString = String.Empty, 0, row.Cells(8).Value)), CDbl(row.Cells(6).Value), CDbl(row.Cells(11).Value),
                 CDbl(row.Cells(6).Value) * CDbl(row.Cells(7).Value), CDbl(row.Cells(12).Value), CInt(IIf(row.Cells(10).Value.ToString = String.Empty, 0, row.Cells(10).Value)),
                 CStr(row.Cells(13).Value), CDate(IIf(row.Cells(15).Value.ToString = String.Empty, Nothing, row.Cells(15).Value)), CStr(row.Cells(16).Value))
             Next
 
             ' Terms is passed twice, filling two separate fields of the options row.
-            oDSFones.Options.AddOptionsRow(Title, AddressLine1, AddressLine2, LicenseNo, Terms, Terms)
+            oDSInvoice.Options.AddOptionsRow(Title, AddressLine1, AddressLine2, LicenseNo, Terms, Terms)
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -71,7 +71,7 @@ Partial Public Class NewSalePharma
         ' CInt uses banker's rounding, so a stored margin of 12.5 becomes 12 and 13.5 becomes 14.
         ' Margins stay 0 when the option row is missing or reading it failed.
         oXtraReport.Margins = New System.Drawing.Printing.Margins(CInt(LeftMargin), 0, CInt(TopMargin), 0)
-        oXtraReport.DataSource = oDSFones
+        oXtraReport.DataSource = oDSInvoice
 
         If ShowPreview = True Then
             oXtraReport.ShowPreview()

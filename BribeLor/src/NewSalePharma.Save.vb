@@ -25,7 +25,7 @@ Partial Public Class NewSalePharma
 
         Dim dbl_DiscountAmount As Double = CDbl(txtDiscountRs.Text)
 
-        Dim st_CostMethod As String
+        Dim attributes As String
 
         Dim dbl_TotalSaleAmount As Double = CDbl(txtTotalAmount.Text)
 
@@ -43,13 +43,13 @@ Partial Public Class NewSalePharma
 
             ' The voucher ID is taken before the transaction begins. All journal lines of this
             ' sale share it.
-            Dim voucherType As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
+            Dim journalID As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
 
 
             ' One transfer ID serves the whole sale. Each grid row becomes line i + 1 under it.
             Dim newTransferID As Long = GetNewIDFromTable("StockTransfers", "ID", localDBConn)
 
-            VoucherID = voucherType
+            VoucherID = journalID
 
             ' Without a customer, the sale is posted against the default petty cash account
             ' instead of a receivable.
@@ -96,7 +96,7 @@ Partial Public Class NewSalePharma
 
                 Dim currentRow As DataGridViewRow
                 currentRow = dgvNewSale.Rows(i)
-                st_CostMethod = currentRow.Cells(17).Value.ToString()
+                attributes = currentRow.Cells(17).Value.ToString()
                 Dim averageCostPerUnit As Double = 0
                 ' Pack and loose sales use different average costs, matched to the unit in cell 5.
                 If currentRow.Cells(5).Value.ToString().ToUpper() = "PACK" Then
@@ -160,7 +160,7 @@ Partial Public Class NewSalePharma
                                          dtpSaleDateTime.Value, _
                                          currentRow.Cells(2).Value, txtSaleID.Text, GetSourceName(Sources.Sale_Invoice), _
                                          CurrentStock, Balance, CurrentValue, CurrentValueBalance, g_SelectedCompanyCode, CurrentBonus, BonusBalance, _
-                                         st_CostMethod), True)
+                                         attributes), True)
 
                 If Expires(currentRow.Cells(2).Value, localDBConn) Then
                     Dim rowsUpdated As Integer = localDBConn.ExecuteNonQuery(cmd.GetCommand_ExpiryManager_Update_DecrementStock( _
@@ -187,14 +187,14 @@ Partial Public Class NewSalePharma
 
                 'Item with Attributes
                 'We are saving the transaction information
-                CurrentStock = GetStockForProductAttributes(currentRow.Cells(2).Value.ToString(), st_CostMethod, localDBConn)
+                CurrentStock = GetStockForProductAttributes(currentRow.Cells(2).Value.ToString(), attributes, localDBConn)
                 Balance = CurrentStock - QuantityForStockInfo
 
-                CurrentValue = GetCurrentValueForProductAttributes(currentRow.Cells(2).Value.ToString(), st_CostMethod, localDBConn)
+                CurrentValue = GetCurrentValueForProductAttributes(currentRow.Cells(2).Value.ToString(), attributes, localDBConn)
                 ' From here AverageCostTotal holds the attribute-level cost, which is the
                 ' attribute average cost times the loose quantity. The StockByLocation decrement
                 ' below uses this value, not the product-level one.
-                AverageCostTotal = GetAverageCostForProductAttributes(vProductCode, st_CostMethod, localDBConn) * QuantityForStockInfo
+                AverageCostTotal = GetAverageCostForProductAttributes(vProductCode, attributes, localDBConn) * QuantityForStockInfo
                 CurrentValueBalance = CurrentValue - AverageCostTotal
 
 
@@ -203,27 +203,27 @@ Partial Public Class NewSalePharma
                 BonusBalance = 0
 
                 localDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesStockDetail_Insert( _
-                        currentRow.Cells(2).Value.ToString(), i + 1, st_CostMethod, txtSaleID.Text, GetSourceName(Sources.Sale_Invoice)), True)
+                        currentRow.Cells(2).Value.ToString(), i + 1, attributes, txtSaleID.Text, GetSourceName(Sources.Sale_Invoice)), True)
 
                 localDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateDecrementStock( _
-                        currentRow.Cells(2).Value, st_CostMethod, QuantityForStockInfo, AverageCostTotal), True)
+                        currentRow.Cells(2).Value, attributes, QuantityForStockInfo, AverageCostTotal), True)
 
                 localDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateAccounts( _
-                        currentRow.Cells(2).Value, st_CostMethod, inventoryAccount, salesCostAccount, incomeAccount), True)
+                        currentRow.Cells(2).Value, attributes, inventoryAccount, salesCostAccount, incomeAccount), True)
 
                 'End Item with Attributes
 
-                st_CostMethod = If(currentRow.Cells(17).Value Is DBNull.Value Or currentRow.Cells(17).Value Is Nothing, "", currentRow.Cells(17).Value)
+                attributes = If(currentRow.Cells(17).Value Is DBNull.Value Or currentRow.Cells(17).Value Is Nothing, "", currentRow.Cells(17).Value)
 
                 localDBConn.ExecuteNonQuery(cmd.GetCommand_StockTransfers_Insert(newTransferID, i + 1, _
                                                                                  dtpSaleDateTime.Value, 1, _
                                                                                  GetSourceName(Sources.Sale_Invoice), _
-                                                                                 currentRow.Cells(2).Value, st_CostMethod, QuantityForStockInfo, _
+                                                                                 currentRow.Cells(2).Value, attributes, QuantityForStockInfo, _
                                                                                  LoginedUserName), True)
 
 
                 localDBConn.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateDecrementStock(1, _
-                                                                                                currentRow.Cells(2).Value, st_CostMethod, _
+                                                                                                currentRow.Cells(2).Value, attributes, _
                                                                                                 QuantityForStockInfo, CDec(AverageCostTotal)), True)
 
             Next
@@ -241,17 +241,17 @@ Partial Public Class NewSalePharma
 
             Dim accountCode As String
 
-            ' -1 marks the header entries as having no item, cost, cost centre, vehicle or route.
-            ' The item code and cost are overwritten per row in the second loop.
+            ' -1 marks the header entries as having no item, item quantity, supplier purchase or PDC.
+            ' The item code and quantity are overwritten per row in the second loop.
             Dim rowItemCode As Long = -1
-            Dim rowItemCost As Double = -1
-            Dim rowItemCostCenterCode As Long = -1
+            Dim rowItemQuantity As Double = -1
+            Dim rowSupplierPurchaseID As Long = -1
 
-            Dim rowVehicleCode As Long = -1
-            Dim rowRouteCode As Long = -1
+            Dim rowPDCPayableID As Long = -1
+            Dim rowPDCReceivableID As Long = -1
 
-            Dim rowInvoiceCode As Long
-            Dim rowAccountCode As Long
+            Dim rowCustomerPurchaseID As Long
+            Dim rowCardID As Long
             Dim rowNarration As String
 
             Dim rowCreditAmount As Double
@@ -264,9 +264,9 @@ Partial Public Class NewSalePharma
             rowSource = GetSourceName(Sources.Sale_Invoice)
             rowSourceID = txtSaleID.Text
             ' -1 stands for no customer, matching the value used for CustomerBalance.
-            rowAccountCode = If(lkpCustomers.EditValue Is Nothing, -1, lkpCustomers.EditValue)
+            rowCardID = If(lkpCustomers.EditValue Is Nothing, -1, lkpCustomers.EditValue)
 
-            rowInvoiceCode = txtSaleID.Text
+            rowCustomerPurchaseID = txtSaleID.Text
             accountCode = CustAccount
 
             rowNarration = "Sale Invoice # " & txtSaleID.Text
@@ -284,10 +284,10 @@ Partial Public Class NewSalePharma
             g_DebitOrCreditAmount = DebitOrCreditAccount(accountCode, rowAccountType, g_SelectedCompanyCode, rowDebitAmount, rowCreditAmount, localDBConn)
             g_AccountClosingBalance = GetAccountClosingBalance(accountCode, g_SelectedCompanyCode, localDBConn)
 
-            InsertJournalEntry(voucherType, voucherDate, rowSource, _
-                               rowSourceID, accountCode, rowAccountCode, _
-                               rowItemCode, rowItemCost, rowItemCostCenterCode, rowInvoiceCode, _
-                               rowVehicleCode, rowRouteCode, rowNarration, rowDebitAmount, _
+            InsertJournalEntry(journalID, voucherDate, rowSource, _
+                               rowSourceID, accountCode, rowCardID, _
+                               rowItemCode, rowItemQuantity, rowSupplierPurchaseID, rowCustomerPurchaseID, _
+                               rowPDCPayableID, rowPDCReceivableID, rowNarration, rowDebitAmount, _
                                rowCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, localDBConn, "")
 
             g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher( _
@@ -312,10 +312,10 @@ Partial Public Class NewSalePharma
                 g_DebitOrCreditAmount = DebitOrCreditAccount(accountCode, rowAccountType, g_SelectedCompanyCode, rowDebitAmount, rowCreditAmount, localDBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(accountCode, g_SelectedCompanyCode, localDBConn)
 
-                InsertJournalEntry(voucherType, voucherDate, rowSource, _
-                               rowSourceID, accountCode, rowAccountCode, _
-                               rowItemCode, rowItemCost, rowItemCostCenterCode, rowInvoiceCode, _
-                               rowVehicleCode, rowRouteCode, rowNarration, rowDebitAmount, _
+                InsertJournalEntry(journalID, voucherDate, rowSource, _
+                               rowSourceID, accountCode, rowCardID, _
+                               rowItemCode, rowItemQuantity, rowSupplierPurchaseID, rowCustomerPurchaseID, _
+                               rowPDCPayableID, rowPDCReceivableID, rowNarration, rowDebitAmount, _
                                rowCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, localDBConn, "")
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher( _
                                         accountCode, _
@@ -332,10 +332,10 @@ Partial Public Class NewSalePharma
                 g_DebitOrCreditAmount = DebitOrCreditAccount(accountCode, rowAccountType, g_SelectedCompanyCode, rowDebitAmount, rowCreditAmount, localDBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(accountCode, g_SelectedCompanyCode, localDBConn)
 
-                InsertJournalEntry(voucherType, voucherDate, rowSource, _
-                               rowSourceID, accountCode, rowAccountCode, _
-                               rowItemCode, rowItemCost, rowItemCostCenterCode, rowInvoiceCode, _
-                               rowVehicleCode, rowRouteCode, rowNarration, rowDebitAmount, _
+                InsertJournalEntry(journalID, voucherDate, rowSource, _
+                               rowSourceID, accountCode, rowCardID, _
+                               rowItemCode, rowItemQuantity, rowSupplierPurchaseID, rowCustomerPurchaseID, _
+                               rowPDCPayableID, rowPDCReceivableID, rowNarration, rowDebitAmount, _
                                rowCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, localDBConn, "")
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher( _
                                         accountCode, _
@@ -359,10 +359,10 @@ Partial Public Class NewSalePharma
                 g_DebitOrCreditAmount = DebitOrCreditAccount(accountCode, rowAccountType, g_SelectedCompanyCode, rowDebitAmount, rowCreditAmount, localDBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(accountCode, g_SelectedCompanyCode, localDBConn)
 
-                InsertJournalEntry(voucherType, voucherDate, rowSource, _
-                               rowSourceID, accountCode, rowAccountCode, _
-                               rowItemCode, rowItemCost, rowItemCostCenterCode, rowInvoiceCode, _
-                               rowVehicleCode, rowRouteCode, rowNarration, rowDebitAmount, _
+                InsertJournalEntry(journalID, voucherDate, rowSource, _
+                               rowSourceID, accountCode, rowCardID, _
+                               rowItemCode, rowItemQuantity, rowSupplierPurchaseID, rowCustomerPurchaseID, _
+                               rowPDCPayableID, rowPDCReceivableID, rowNarration, rowDebitAmount, _
                                rowCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, localDBConn, "")
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher( _
                                         accountCode, _
@@ -379,10 +379,10 @@ Partial Public Class NewSalePharma
                 g_DebitOrCreditAmount = DebitOrCreditAccount(accountCode, rowAccountType, g_SelectedCompanyCode, rowDebitAmount, rowCreditAmount, localDBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(accountCode, g_SelectedCompanyCode, localDBConn)
 
-                InsertJournalEntry(voucherType, voucherDate, rowSource, _
-                               rowSourceID, accountCode, rowAccountCode, _
-                               rowItemCode, rowItemCost, rowItemCostCenterCode, rowInvoiceCode, _
-                               rowVehicleCode, rowRouteCode, rowNarration, rowDebitAmount, _
+                InsertJournalEntry(journalID, voucherDate, rowSource, _
+                               rowSourceID, accountCode, rowCardID, _
+                               rowItemCode, rowItemQuantity, rowSupplierPurchaseID, rowCustomerPurchaseID, _
+                               rowPDCPayableID, rowPDCReceivableID, rowNarration, rowDebitAmount, _
                                rowCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, localDBConn, "")
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher( _
                                         accountCode, _
@@ -421,12 +421,11 @@ Partial Public Class NewSalePharma
 
                 accountCode = IIf(Utility.GlobalOptions.bItemAttributes = True, currentRow.Cells(18).Value, GetProductInventoryAccount(currentRow.Cells(2).Value, True, localDBConn))
 
-                Dim costcenter As String
-                costcenter = If(currentRow.Cells(17).Value Is DBNull.Value Or currentRow.Cells(17).Value Is Nothing, "", currentRow.Cells(17).Value)
+                Dim rowAttributes As String
+                rowAttributes = If(currentRow.Cells(17).Value Is DBNull.Value Or currentRow.Cells(17).Value Is Nothing, "", currentRow.Cells(17).Value)
 
                 rowItemCode = currentRow.Cells(2).Value
-                ' rowItemCost carries the loose quantity, not a money amount.
-                rowItemCost = quantity
+                rowItemQuantity = quantity
                 rowDebitAmount = 0
                 ' The inventory credit and the COGS debit below use the same rowAmount2, so they
                 ' cancel in total. Income is credited with the line amount in cell 12.
@@ -436,13 +435,13 @@ Partial Public Class NewSalePharma
                 g_DebitOrCreditAmount = DebitOrCreditAccount(accountCode, rowAccountType, g_SelectedCompanyCode, rowDebitAmount, rowCreditAmount, localDBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(accountCode, g_SelectedCompanyCode, localDBConn)
 
-                InsertJournalEntry(voucherType, voucherDate, rowSource, _
-                                   rowSourceID, accountCode, rowAccountCode, _
-                                   rowItemCode, rowItemCost, rowItemCostCenterCode, _
-                                   rowInvoiceCode, _
-                                 rowVehicleCode, rowRouteCode, rowNarration, rowDebitAmount, _
+                InsertJournalEntry(journalID, voucherDate, rowSource, _
+                                   rowSourceID, accountCode, rowCardID, _
+                                   rowItemCode, rowItemQuantity, rowSupplierPurchaseID, _
+                                   rowCustomerPurchaseID, _
+                                 rowPDCPayableID, rowPDCReceivableID, rowNarration, rowDebitAmount, _
                                    rowCreditAmount, _
-                                   g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, localDBConn, costcenter)
+                                   g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, localDBConn, rowAttributes)
 
 
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher( _
@@ -454,7 +453,7 @@ Partial Public Class NewSalePharma
                 accountCode = IIf(Utility.GlobalOptions.bItemAttributes = True, currentRow.Cells(19).Value, GetProductIncomeAccount(currentRow.Cells(2).Value, True, localDBConn))
 
                 rowItemCode = currentRow.Cells(2).Value
-                rowItemCost = quantity
+                rowItemQuantity = quantity
                 rowDebitAmount = 0
                 rowCreditAmount = currentRow.Cells(12).Value()
                 rowAccountType = AccountTypes.Creditor
@@ -462,11 +461,11 @@ Partial Public Class NewSalePharma
                 g_DebitOrCreditAmount = DebitOrCreditAccount(accountCode, rowAccountType, g_SelectedCompanyCode, rowDebitAmount, rowCreditAmount, localDBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(accountCode, g_SelectedCompanyCode, localDBConn)
 
-                InsertJournalEntry(voucherType, voucherDate, rowSource, _
-                                  rowSourceID, accountCode, rowAccountCode, _
-                                  rowItemCode, rowItemCost, rowItemCostCenterCode, rowInvoiceCode, _
-                                rowVehicleCode, rowRouteCode, rowNarration, rowDebitAmount, _
-                                  rowCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, localDBConn, costcenter)
+                InsertJournalEntry(journalID, voucherDate, rowSource, _
+                                  rowSourceID, accountCode, rowCardID, _
+                                  rowItemCode, rowItemQuantity, rowSupplierPurchaseID, rowCustomerPurchaseID, _
+                                rowPDCPayableID, rowPDCReceivableID, rowNarration, rowDebitAmount, _
+                                  rowCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, localDBConn, rowAttributes)
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher( _
                                          accountCode, _
                                                     GetAccountNameForCode(accountCode, localDBConn), _
@@ -478,7 +477,7 @@ Partial Public Class NewSalePharma
                 accountCode = IIf(Utility.GlobalOptions.bItemAttributes = True, currentRow.Cells(20).Value, GetProductCOGSAccount(currentRow.Cells(2).Value, True, localDBConn))
 
                 rowItemCode = currentRow.Cells(2).Value
-                rowItemCost = quantity
+                rowItemQuantity = quantity
                 rowDebitAmount = rowAmount2
                 rowCreditAmount = 0
                 rowAccountType = AccountTypes.Debitor
@@ -487,11 +486,11 @@ Partial Public Class NewSalePharma
                 g_DebitOrCreditAmount = DebitOrCreditAccount(accountCode, rowAccountType, g_SelectedCompanyCode, rowDebitAmount, rowCreditAmount, localDBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(accountCode, g_SelectedCompanyCode, localDBConn)
 
-                InsertJournalEntry(voucherType, voucherDate, rowSource, _
-                               rowSourceID, accountCode, rowAccountCode, _
-                               rowItemCode, rowItemCost, rowItemCostCenterCode, rowInvoiceCode, _
-                             rowVehicleCode, rowRouteCode, rowNarration, rowDebitAmount, _
-                               rowCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, localDBConn, costcenter)
+                InsertJournalEntry(journalID, voucherDate, rowSource, _
+                               rowSourceID, accountCode, rowCardID, _
+                               rowItemCode, rowItemQuantity, rowSupplierPurchaseID, rowCustomerPurchaseID, _
+                             rowPDCPayableID, rowPDCReceivableID, rowNarration, rowDebitAmount, _
+                               rowCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, localDBConn, rowAttributes)
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher( _
                                         accountCode, _
                                                    GetAccountNameForCode(accountCode, localDBConn), _
