@@ -340,27 +340,27 @@ Partial Public Class PurchaseBill
             Dim oRow As DataGridViewRow = dgvPurchase.Rows(I)
             ' Positions are fixed: 2 is Name, 9 SalePrice, 5 Quantity and 1 ProductCode in
             ' GridColumns order, so reordering the columns changes the labels.
-            Dim Code As String = oRow.Cells(2).Value
+            Dim ProductName As String = oRow.Cells(2).Value
             Dim nPrice As Double = CDbl(oRow.Cells(9).Value)
             ' One label holds three units, so copies round up: 7 units give 3 copies, and 9 units
             ' give 3.
             Dim nCopies As Int16 = CType(IIf(CInt(oRow.Cells(5).Value) Mod 3 = 0, CShort(CInt(oRow.Cells(5).Value) / 3), CShort(CInt(oRow.Cells(5).Value) \ 3 + 1)), Int16)
-            PrintLabel(oRow.Cells(1).Value, Code, nPrice, nCopies)
+            PrintLabel(oRow.Cells(1).Value, ProductName, nPrice, nCopies)
         Next
     End Sub
 
     ' One product's labels on the report LabelPrinterType chooses; PrintBarcodes prints through it too.
-    Shared Sub PrintLabel(ByVal ProductCode As String, ByVal Code As String, ByVal nPrice As Double, ByVal nCopies As Int16)
+    Shared Sub PrintLabel(ByVal ProductCode As String, ByVal ProductName As String, ByVal nPrice As Double, ByVal nCopies As Int16)
             Dim Barcode As String = GetBarcodeForProduct(ProductCode)
             ' Barcodes are cut to at most 13 characters. Products without a barcode are skipped.
             Barcode = Microsoft.VisualBasic.Left(Barcode, 13)
             If Barcode <> String.Empty Then
                 If LabelPrinterType = LabelPrinters.Thermal Then
-                    PrintReport(Code, nPrice, Barcode, nCopies)
+                    PrintReport(ProductName, nPrice, Barcode, nCopies)
                 ElseIf LabelPrinterType = LabelPrinters.NameAndPrice Then
-                    PrintReport_Price(Code, nPrice, Barcode, nCopies)
+                    PrintReport_Price(ProductName, nPrice, Barcode, nCopies)
                 ElseIf LabelPrinterType = LabelPrinters.ThreeStickers Then
-                    PrintReport_Stickers(Code, nPrice, Barcode, nCopies)
+                    PrintReport_Stickers(ProductName, nPrice, Barcode, nCopies)
                 End If
             End If
     End Sub

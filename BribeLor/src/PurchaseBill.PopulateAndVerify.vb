@@ -138,11 +138,11 @@ Partial Public Class PurchaseBill
     End Function
 
     Public Function GetNoOfItemsAgainstPackQuantity(ByVal PackQuantity As String) As Integer
-        Dim myStringArray() As Char = {"x"c, "X"c}
+        Dim PackSeparators() As Char = {"x"c, "X"c}
         Dim NoOfItems As Integer
         ' Splits on "x" or "X" and multiplies the two parts, so "12x10" gives 120 and "6X4" gives
         ' 24. Both parts must be whole numbers, and a value without the separator throws.
-        NoOfItems = CInt(PackQuantity.Split(myStringArray)(0)) * CInt(PackQuantity.Split(myStringArray)(1))
+        NoOfItems = CInt(PackQuantity.Split(PackSeparators)(0)) * CInt(PackQuantity.Split(PackSeparators)(1))
         Return NoOfItems
     End Function
 

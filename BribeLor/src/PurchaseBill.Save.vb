@@ -68,17 +68,17 @@ Partial Public Class PurchaseBill
                 ' Cell 3 holds the pack size as two numbers joined by "x" or "X"; "12x10" gives
                 ' 120 loose units per pack. Any other form throws here and rolls back the whole
                 ' bill.
-                Dim PacksAmount As Integer = (CInt(dgvRow.Cells(3).Value.ToString.Split(PackSeparators)(0)) * CInt(dgvRow.Cells(3).Value.ToString.Split(PackSeparators)(1)))
+                Dim LooseUnitsPerPack As Integer = (CInt(dgvRow.Cells(3).Value.ToString.Split(PackSeparators)(0)) * CInt(dgvRow.Cells(3).Value.ToString.Split(PackSeparators)(1)))
                 ' IIf evaluates both branches, so this division runs even for loose rows. With a
                 ' zero pack size it yields Infinity rather than an error, and that result is
                 ' discarded.
-                Dim PurchasePriceLoose As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(8).Value) / PacksAmount, CDbl(dgvRow.Cells(8).Value))
-                Dim SalePriceLoose As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(9).Value) / PacksAmount, CDbl(dgvRow.Cells(9).Value))
-                Dim PurchasePricePack As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(8).Value), CDbl(dgvRow.Cells(8).Value) * PacksAmount)
-                Dim SalePricePack As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(9).Value), CDbl(dgvRow.Cells(9).Value) * PacksAmount)
+                Dim PurchasePriceLoose As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(8).Value) / LooseUnitsPerPack, CDbl(dgvRow.Cells(8).Value))
+                Dim SalePriceLoose As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(9).Value) / LooseUnitsPerPack, CDbl(dgvRow.Cells(9).Value))
+                Dim PurchasePricePack As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(8).Value), CDbl(dgvRow.Cells(8).Value) * LooseUnitsPerPack)
+                Dim SalePricePack As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(9).Value), CDbl(dgvRow.Cells(9).Value) * LooseUnitsPerPack)
                 ' Stock is always kept in loose units. For example, 3 packs of "12x10" add 360 to
                 ' stock.
-                Dim PurchaseQty As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(5).Value) * PacksAmount, CDbl(dgvRow.Cells(5).Value))
+                Dim PurchaseQty As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(5).Value) * LooseUnitsPerPack, CDbl(dgvRow.Cells(5).Value))
                 ' Stock, bonus and value are read before the ProductsManager update below, so the
                 ' inventory ledger row can record both the before and after figures. Moving the
                 ' update above these reads would make both figures equal.
@@ -119,9 +119,9 @@ Partial Public Class PurchaseBill
                 End If
                 If True Then 'product attributes
 
-                    Dim StockControlAreaAccount As String = dgvRow.Cells(16).Value
-                    Dim PurchasesControlAreaAccount As String = dgvRow.Cells(17).Value
-                    Dim FreightControlAreaAccount As String = dgvRow.Cells(18).Value
+                    Dim InventoryAccount As String = dgvRow.Cells(16).Value
+                    Dim IncomeAccount As String = dgvRow.Cells(17).Value
+                    Dim COGSAccount As String = dgvRow.Cells(18).Value
 
                     Dim StockQtyAttribute As Double = GetStockForProductAttributes(dgvRow.Cells(1).Value, AttributesValue, objDBConn)
                     Dim StockAfterAttribute As Double = PurchaseQty + StockQtyAttribute
@@ -137,10 +137,10 @@ Partial Public Class PurchaseBill
                     ' string stands for "no attributes". An existing row also has its three
                     ' control accounts overwritten with this row's values.
                     If objDBConn.ExecuteScalar("Select 1 From [ItemAttributesCurrentStock] Where ProductCode='" & Replace(CStr(dgvRow.Cells(1).Value), "'", "''") & "' And Attributes='" & Replace(AttributesValue, "'", "''") & "'") Is Nothing = True Then
-                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_Insert(dgvRow.Cells(1).Value, AttributesValue, PurchaseQty, NewValueAttribute, StockControlAreaAccount, FreightControlAreaAccount, PurchasesControlAreaAccount), True)
+                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_Insert(dgvRow.Cells(1).Value, AttributesValue, PurchaseQty, NewValueAttribute, InventoryAccount, COGSAccount, IncomeAccount), True)
                     Else
                         objDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateIncrementStock(dgvRow.Cells(1).Value, AttributesValue, PurchaseQty, NewValueAttribute), True)
-                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateAccounts(dgvRow.Cells(1).Value, AttributesValue, StockControlAreaAccount, FreightControlAreaAccount, PurchasesControlAreaAccount), True)
+                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateAccounts(dgvRow.Cells(1).Value, AttributesValue, InventoryAccount, COGSAccount, IncomeAccount), True)
                     End If
                 End If
 
@@ -172,20 +172,20 @@ Partial Public Class PurchaseBill
             Dim CreditAmount As Double
             Dim AccountType As AccountTypes
 
-            Dim strTermCode As Long = -1
-            Dim strTermQty As Double = -1
-            Dim strTermBatchNo As Long = -1
+            Dim ItemID As Long = -1
+            Dim ItemQuantity As Double = -1
+            Dim CustomerPurchaseID As Long = -1
 
-            Dim strFromLocation As Long = -1
-            Dim strToLocation As Long = -1
+            Dim PDCPayableID As Long = -1
+            Dim PDCReceivableID As Long = -1
 
             Dim strSourceDate As String = CStandardDate(dtpDate.Value)
             Dim strSource As String = GetSourceName(Sources.Purchase_Bill)
             ' The bill number must be numeric, because converting it to Long throws and rolls back
             ' otherwise.
-            Dim strSourceRecord As Long = txtPONo.Text
+            Dim SourceID As Long = txtPONo.Text
             Dim SupplierID As Long = lkpSuppliers.EditValue
-            Dim strSourceTermCode As Long = txtPONo.Text
+            Dim SupplierPurchaseID As Long = txtPONo.Text
 
             'SAVE VOUCHER NO
 
@@ -205,7 +205,7 @@ Partial Public Class PurchaseBill
             g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, objDBConn)
             g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, objDBConn)
 
-            InsertJournalEntry(NewVoucherID, strSourceDate, strSource, strSourceRecord, AccountCode, SupplierID, strTermCode, strTermQty, strSourceTermCode, strTermBatchNo, strFromLocation, strToLocation, strNarration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, objDBConn)
+            InsertJournalEntry(NewVoucherID, strSourceDate, strSource, SourceID, AccountCode, SupplierID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, strNarration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, objDBConn)
 
             g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(AccountCode, GetAccountNameForCode(AccountCode, objDBConn), strNarration, DebitAmount, CreditAmount))
 
@@ -221,7 +221,7 @@ Partial Public Class PurchaseBill
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, objDBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, objDBConn)
 
-                InsertJournalEntry(NewVoucherID, strSourceDate, strSource, strSourceRecord, AccountCode, SupplierID, strTermCode, strTermQty, strSourceTermCode, strTermBatchNo, strFromLocation, strToLocation, strNarration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, objDBConn)
+                InsertJournalEntry(NewVoucherID, strSourceDate, strSource, SourceID, AccountCode, SupplierID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, strNarration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, objDBConn)
 
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(AccountCode, GetAccountNameForCode(AccountCode, objDBConn), strNarration, DebitAmount, CreditAmount))
 
@@ -235,7 +235,7 @@ Partial Public Class PurchaseBill
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, objDBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, objDBConn)
 
-                InsertJournalEntry(NewVoucherID, strSourceDate, strSource, strSourceRecord, AccountCode, SupplierID, strTermCode, strTermQty, strSourceTermCode, strTermBatchNo, strFromLocation, strToLocation, strNarration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, objDBConn)
+                InsertJournalEntry(NewVoucherID, strSourceDate, strSource, SourceID, AccountCode, SupplierID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, strNarration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, objDBConn)
 
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(AccountCode, GetAccountNameForCode(AccountCode, objDBConn), strNarration, DebitAmount, CreditAmount))
 
@@ -254,7 +254,7 @@ Partial Public Class PurchaseBill
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, objDBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, objDBConn)
 
-                InsertJournalEntry(NewVoucherID, strSourceDate, strSource, strSourceRecord, AccountCode, SupplierID, strTermCode, strTermQty, strSourceTermCode, strTermBatchNo, strFromLocation, strToLocation, strNarration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, objDBConn)
+                InsertJournalEntry(NewVoucherID, strSourceDate, strSource, SourceID, AccountCode, SupplierID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, strNarration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, objDBConn)
 
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(AccountCode, GetAccountNameForCode(AccountCode, objDBConn), strNarration, DebitAmount, CreditAmount))
 
@@ -267,7 +267,7 @@ Partial Public Class PurchaseBill
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, objDBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, objDBConn)
 
-                InsertJournalEntry(NewVoucherID, strSourceDate, strSource, strSourceRecord, AccountCode, SupplierID, strTermCode, strTermQty, strSourceTermCode, strTermBatchNo, strFromLocation, strToLocation, strNarration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, objDBConn)
+                InsertJournalEntry(NewVoucherID, strSourceDate, strSource, SourceID, AccountCode, SupplierID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, strNarration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, objDBConn)
 
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(AccountCode, GetAccountNameForCode(AccountCode, objDBConn), strNarration, DebitAmount, CreditAmount))
 
@@ -278,14 +278,14 @@ Partial Public Class PurchaseBill
                 Dim dgvRow As DataGridViewRow = dgvPurchase.Rows(intRow)
 
                 Dim PackSeparators As Char() = {"x"c, "X"c}
-                Dim PacksAmount As Integer = (CInt(dgvRow.Cells(3).Value.ToString.Split(PackSeparators)(0)) * CInt(dgvRow.Cells(3).Value.ToString.Split(PackSeparators)(1)))
+                Dim LooseUnitsPerPack As Integer = (CInt(dgvRow.Cells(3).Value.ToString.Split(PackSeparators)(0)) * CInt(dgvRow.Cells(3).Value.ToString.Split(PackSeparators)(1)))
 
                 ' IIf evaluates both arguments, so GetProductInventoryAccount runs even when item
                 ' attributes are on and cell 16 is used.
                 AccountCode = IIf(Utility.GlobalOptions.bItemAttributes, dgvRow.Cells(16).Value, GetProductInventoryAccount(dgvRow.Cells(1).Value, True, objDBConn))
                 Dim AttributesValue As String = If(dgvRow.Cells(15).Value Is DBNull.Value Or dgvRow.Cells(15).Value Is Nothing, "", dgvRow.Cells(15).Value)
-                strTermCode = dgvRow.Cells(1).Value
-                strTermQty = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(5).Value) * PacksAmount, CDbl(dgvRow.Cells(5).Value))
+                ItemID = dgvRow.Cells(1).Value
+                ItemQuantity = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(5).Value) * LooseUnitsPerPack, CDbl(dgvRow.Cells(5).Value))
                 ' Each row debits its line value from cell 12 to the row's inventory account. The
                 ' quantity is in loose units, as for stock.
                 DebitAmount = CDbl(dgvRow.Cells(12).Value)
@@ -296,7 +296,7 @@ Partial Public Class PurchaseBill
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, objDBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, objDBConn)
 
-                InsertJournalEntry(NewVoucherID, strSourceDate, strSource, strSourceRecord, AccountCode, SupplierID, strTermCode, strTermQty, strSourceTermCode, strTermBatchNo, strFromLocation, strToLocation, strNarration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, objDBConn, AttributesValue)
+                InsertJournalEntry(NewVoucherID, strSourceDate, strSource, SourceID, AccountCode, SupplierID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, strNarration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, objDBConn, AttributesValue)
 
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(AccountCode, GetAccountNameForCode(AccountCode, objDBConn), strNarration, DebitAmount, CreditAmount))
 

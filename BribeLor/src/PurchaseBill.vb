@@ -89,7 +89,7 @@ Partial Public Class PurchaseBill
         End If
     End Sub
 
-    Private Sub PurchaseOrder_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub PurchaseBill_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim col As DataGridViewColumn
 
         ' The voucher button is hidden when the global option is off, and always in view mode.
