@@ -363,7 +363,7 @@ Public Class ProductsManager
         End Try
     End Function
     Private Sub ListProducts_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListProducts.SelectedIndexChanged
-        Dim sParsingString As Char() = {"x"c, "X"c}
+        Dim PackSeparators As Char() = {"x"c, "X"c}
         Dim DBCon As New DBConn
 
         Try
@@ -378,8 +378,8 @@ Public Class ProductsManager
                 ' PackQuantity is stored as "AxB" and split on either "x" or "X". The pack is the
                 ' product of both parts, so "2X10" gives 20. A value with no separator throws
                 ' here, and the catch below shows the message.
-                productPack = CInt(dr("PackQuantity").ToString.Split(sParsingString)(0)) * _
-                              CInt(dr("PackQuantity").ToString.Split(sParsingString)(1))
+                productPack = CInt(dr("PackQuantity").ToString.Split(PackSeparators)(0)) * _
+                              CInt(dr("PackQuantity").ToString.Split(PackSeparators)(1))
                 Me.txtCode.Text = CType(dr("Code"), String)
 
                 Me.txtName.Text = CType(dr("Name"), String)
@@ -404,8 +404,8 @@ Public Class ProductsManager
                     cmbUnits.SelectedItem = dr("Unit")
                 End If
 
-                Me.txtPackQuantity1.Text = CType(dr("PackQuantity").ToString.Split(sParsingString)(0), String)
-                Me.txtPackQuantity2.Text = CType(dr("PackQuantity").ToString.Split(sParsingString)(1), String)
+                Me.txtPackQuantity1.Text = CType(dr("PackQuantity").ToString.Split(PackSeparators)(0), String)
+                Me.txtPackQuantity2.Text = CType(dr("PackQuantity").ToString.Split(PackSeparators)(1), String)
 
                 If CBool(dr("IsService")) Then
                     Me.txtValue.Text = "0"
