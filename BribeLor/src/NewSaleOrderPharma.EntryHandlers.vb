@@ -21,8 +21,7 @@ Partial Public Class NewSaleOrderPharma
         ' 135.
         Dim LineTotal = txtRetailPrice.Text * txtQuantity.Text - (txtQuantity.Text * txtDiscRs.Text)
 
-        Dim SelectedRows As String = GetSelectedAttributesFromGrid(GridViewAttributes, 0)
-        Dim Item2 As String = SelectedRows
+        Dim Attributes As String = GetSelectedAttributesFromGrid(GridViewAttributes, 0)
 
         ' Null accounts become empty strings so the grid never holds DBNull in these cells.
         Dim Inventory As String = If(GridViewAttributes.GetRowCellValue(0, "InventoryAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "InventoryAccount"))
@@ -34,7 +33,7 @@ Partial Public Class NewSaleOrderPharma
             ' An existing row is reused only when product code, type (Loose if none is chosen),
             ' attributes and batch (empty if none) all match. Cells 5, 17 and 13 are the positions
             ' of those values in the Rows.Add call below.
-            If dr.Cells("ProductCode").Value = txtProductCode.Text.Trim And dr.Cells(5).Value.ToString = If(cmbType.SelectedIndex = -1, "Loose", cmbType.SelectedItem.ToString) And dr.Cells(17).Value.ToString = Item2 And dr.Cells(13).Value.ToString = If(cmbBatchNo.SelectedItem, "") And Not txtProductCode.Text.Trim = String.Empty Then
+            If dr.Cells("ProductCode").Value = txtProductCode.Text.Trim And dr.Cells(5).Value.ToString = If(cmbType.SelectedIndex = -1, "Loose", cmbType.SelectedItem.ToString) And dr.Cells(17).Value.ToString = Attributes And dr.Cells(13).Value.ToString = If(cmbBatchNo.SelectedItem, "") And Not txtProductCode.Text.Trim = String.Empty Then
 
                 dr.Cells(7).Value = CDbl(dr.Cells(7).Value) + CDbl(txtQuantity.Text)
                 bFound = True
@@ -65,7 +64,7 @@ Partial Public Class NewSaleOrderPharma
                                   txtQuantity.Text,
                                   IIf(Not ExpiryDate = Nothing, CStandardDate(ExpiryDate), ""), '"Expiry
                                   sCompany, '"Company
-                                  Item2,
+                                  Attributes,
                                   Inventory,
                                   Income, COGS)
         End If
@@ -400,7 +399,7 @@ Partial Public Class NewSaleOrderPharma
         SaveSale()
     End Sub
 
-    Private Sub NewSalePharma_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
+    Private Sub NewSaleOrderPharma_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
         ' Ctrl+B moves focus to the barcode box only for general retail.
         If e.Control And e.KeyCode = Keys.B And BusinessType = BusinessTypes.GeneralRetail Then
             SetFocusWithTextSelected(Me.txtBarcode)

@@ -110,7 +110,7 @@ Partial Public Class NewSaleOrderPharma
         Return Result
 
     End Function
-    Private Sub dgvPurchase_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgvNewSaleOrder.RowsAdded
+    Private Sub dgvNewSaleOrder_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgvNewSaleOrder.RowsAdded
         UpdateTotals()
 
         If Not bViewMode Then
@@ -125,7 +125,7 @@ Partial Public Class NewSaleOrderPharma
     End Sub
 
 
-    Private Sub dgvPurchase_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles dgvNewSaleOrder.RowsRemoved
+    Private Sub dgvNewSaleOrder_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles dgvNewSaleOrder.RowsRemoved
 
         If bViewMode Then
             ' In view mode the discount percentage is rebuilt from the rupee discount whenever
