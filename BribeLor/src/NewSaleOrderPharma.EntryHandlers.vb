@@ -462,7 +462,7 @@ Partial Public Class NewSaleOrderPharma
         Dim strSql As String = "select Code, Name, Company, Description as Shelf, Specification AS Formulation,case when IsService = 1 then 0 else CurrentStockLoose end as [StockOnHand], '' as BatchNo From ProductsManager Where IsActive = 1"
 
         Dim dt As DataTable = ExecuteDataTable(strSql, Nothing)
-        SearchLookupEdit(SearchLookUpEditProducts, dt, 8, CInt(1000), "Code", "Name", "Code,Name,Company,Shelf,Formulation,StockOnHand", "100,300,300,100,100,100", "Code,Name,Company,Shelf,Formulation,StockOnHand", "Name", "")
+        SearchLookupEdit(SearchLookUpEditProducts, dt, 8, 1000, "Code", "Name", "Code,Name,Company,Shelf,Formulation,StockOnHand", "100,300,300,100,100,100", "Code,Name,Company,Shelf,Formulation,StockOnHand", "Name", "")
 
     End Sub
 
@@ -474,10 +474,9 @@ Partial Public Class NewSaleOrderPharma
     Private Sub btnConvertToSale_Click(sender As Object, e As EventArgs) Handles btnConvertToSale.Click
         ' The new sale form is opened with this order's ID as its invoice ID and bConvertToSale
         ' set.
-        Dim InvoiceID = txtSaleOrderID.Text
         Dim frmSale As New NewSalePharma
         frmSale.bConvertToSale = True
-        frmSale.InvoiceID = InvoiceID
+        frmSale.InvoiceID = txtSaleOrderID.Text
 
         frmSale.MdiParent = My.Forms.MDIMain
         frmSale.Show()

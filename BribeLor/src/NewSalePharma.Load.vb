@@ -354,7 +354,6 @@ Partial Public Class NewSalePharma
 
         If Me.txtSaleID.Text <> String.Empty Then
             Dim SQLDB As New DBConn
-            Dim dueAmount As Double
             Dim total As Double
             Try
                 SQLDB.Open()
@@ -364,11 +363,9 @@ Partial Public Class NewSalePharma
                 Dim saleID As Long = CLng(Me.txtSaleID.Text)
                 total = SQLDB.ExecuteScalar("Select TotalAmount From Sales Where SaleID=" & saleID.ToString())
                 Dim paid As Double = SQLDB.ExecuteScalar("Select PaidAmount From Sales Where SaleID=" & saleID.ToString())
-                dueAmount = total - paid
-                Return dueAmount
+                Return total - paid
             Catch ex As Exception
-                Dim msg As String = ex.Message
-                MsgBox(msg)
+                MsgBox(ex.Message)
             Finally
                 SQLDB.Close()
             End Try
@@ -382,19 +379,12 @@ Partial Public Class NewSalePharma
     Sub LoadDiscount()
 
         Dim SQLDB As New DBConn
-        Dim strQuery As String = ""
-        Dim discount As String
         Try
             SQLDB.Open()
-            strQuery = "Select Value From Options Where Name='Discount' "
-            discount = SQLDB.ExecuteScalar(strQuery)
-
-            txtDiscountPercentage.Text = discount
+            txtDiscountPercentage.Text = SQLDB.ExecuteScalar("Select Value From Options Where Name='Discount' ")
 
         Catch ex As Exception
-            Dim msg As String
-            msg = ex.Message
-            MsgBox(msg)
+            MsgBox(ex.Message)
         Finally
             SQLDB.Close()
         End Try

@@ -165,7 +165,7 @@ Partial Public Class NewSalePharma
                 If Expires(currentRow.Cells(2).Value, localDBConn) Then
                     Dim rowsUpdated As Integer = localDBConn.ExecuteNonQuery(cmd.GetCommand_ExpiryManager_Update_DecrementStock( _
                                             currentRow.Cells(2).Value.ToString(), currentRow.Cells(13).Value.ToString(), _
-                                            QuantityForStockInfo, CDbl(productBonus)), True)
+                                            QuantityForStockInfo, productBonus), True)
 
                     ' An expiry update that touches a row count other than one only shows a toast.
                     ' The loop carries on and the sale is still committed.
