@@ -170,7 +170,7 @@ Public Class ProductsManager
             txtPackQuantity1.Text & "X" & txtPackQuantity2.Text, _
             CType(txtSalePriceLoose.Text, Double), CType(txtSalePricePack.Text, Double), _
             txtDescription.Text, txtSpecs.Text, Date.Now, _
-            CType(txtMinimumStockLevel.Text, Integer), CType(txtBarcode.Text.Trim, String), _
+            CType(txtMinimumStockLevel.Text, Integer), txtBarcode.Text.Trim, _
             CType(cmbUnits.SelectedItem, String), g_SelectedCompanyCode, CType(lkpInventoryAccount.EditValue, String), _
             CType(lkpCOGSAccount.EditValue, String), CType(lkpIncomeAccount.EditValue, String), CType(txtdiscount.Text, Double), _
             CType(txtDiscRs.Text, Double)), True)
@@ -269,7 +269,7 @@ Public Class ProductsManager
             txtPackQuantity1.Text & "X" & txtPackQuantity2.Text, _
             0, 0, 0, 0, CType(txtSalePriceLoose.Text, Decimal), 0, _
             txtDescription.Text, txtSpecs.Text, 1, Date.Now, _
-            CType(txtMinimumStockLevel.Text, Integer), CType(IIf(chkExpires.Checked, 1, 0), Short), CType(txtBarcode.Text.Trim, String), _
+            CType(txtMinimumStockLevel.Text, Integer), CType(IIf(chkExpires.Checked, 1, 0), Short), txtBarcode.Text.Trim, _
             CType(cmbUnits.SelectedItem, String), CType(g_SelectedCompanyCode, Long), _
             CType(lkpInventoryAccount.EditValue, String), CType(lkpCOGSAccount.EditValue, String), _
             CType(lkpIncomeAccount.EditValue, String), 0, _
@@ -404,8 +404,8 @@ Public Class ProductsManager
                     cmbUnits.SelectedItem = dr("Unit")
                 End If
 
-                Me.txtPackQuantity1.Text = CType(dr("PackQuantity").ToString.Split(PackSeparators)(0), String)
-                Me.txtPackQuantity2.Text = CType(dr("PackQuantity").ToString.Split(PackSeparators)(1), String)
+                Me.txtPackQuantity1.Text = dr("PackQuantity").ToString.Split(PackSeparators)(0)
+                Me.txtPackQuantity2.Text = dr("PackQuantity").ToString.Split(PackSeparators)(1)
 
                 If CBool(dr("IsService")) Then
                     Me.txtValue.Text = "0"
@@ -733,13 +733,13 @@ Public Class ProductsManager
             If bDiscChanging Then Exit Sub
             ' Writing "0" here raises txtSalePriceLoose_TextChanged, which calls this method again
             ' before bDiscChanging is set.
-            If txtSalePriceLoose.Text = String.Empty Then txtSalePriceLoose.Text = CInt(0)
+            If txtSalePriceLoose.Text = String.Empty Then txtSalePriceLoose.Text = 0
             bDiscChanging = True
             ' The amount is the loose sale price times the percentage over 100. A price of 250
             ' with 4 gives 10.
             txtDiscRs.Text = CDbl(txtSalePriceLoose.Text) * CDbl(txtdiscount.Text) / 100
 
-            If CDbl(txtSalePriceLoose.Text) = 0 Then txtDiscRs.Text = CInt(0)
+            If CDbl(txtSalePriceLoose.Text) = 0 Then txtDiscRs.Text = 0
             bDiscChanging = False
         Catch ex As Exception
             bDiscChanging = False
@@ -748,7 +748,7 @@ Public Class ProductsManager
     Private Sub txtDiscRs_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDiscRs.TextChanged
         Try
             If bDiscChanging Then Exit Sub
-            If txtSalePriceLoose.Text = String.Empty Then txtSalePriceLoose.Text = CInt(0)
+            If txtSalePriceLoose.Text = String.Empty Then txtSalePriceLoose.Text = 0
             bDiscChanging = True
             ' The percentage is the amount times 100 over the loose sale price, rounded to 2
             ' places. An amount of 10 on a price of 250 gives 4.
@@ -756,7 +756,7 @@ Public Class ProductsManager
             txtdiscount.Text = Math.Round(CDbl(txtdiscount.Text), 2)
             ' A zero sale price has no meaningful percentage, so 0 is forced whatever the division
             ' produced.
-            If CDbl(txtSalePriceLoose.Text) = 0 Then txtdiscount.Text = CInt(0)
+            If CDbl(txtSalePriceLoose.Text) = 0 Then txtdiscount.Text = 0
             bDiscChanging = False
         Catch ex As Exception
             bDiscChanging = False

@@ -204,7 +204,7 @@ Partial Public Class PurchaseBill
             End If
             ' A blank bonus is saved as 0, so validation also changes the rows it checks.
             If oRow.Cells("Bonus").Value.ToString = String.Empty Then
-                oRow.Cells("Bonus").Value = CInt(0)
+                oRow.Cells("Bonus").Value = 0
             End If
         Next
         Return True

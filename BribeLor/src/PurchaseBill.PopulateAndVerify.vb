@@ -139,11 +139,9 @@ Partial Public Class PurchaseBill
 
     Public Function GetNoOfItemsAgainstPackQuantity(ByVal PackQuantity As String) As Integer
         Dim PackSeparators() As Char = {"x"c, "X"c}
-        Dim NoOfItems As Integer
         ' Splits on "x" or "X" and multiplies the two parts, so "12x10" gives 120 and "6X4" gives
         ' 24. Both parts must be whole numbers, and a value without the separator throws.
-        NoOfItems = CInt(PackQuantity.Split(PackSeparators)(0)) * CInt(PackQuantity.Split(PackSeparators)(1))
-        Return NoOfItems
+        Return CInt(PackQuantity.Split(PackSeparators)(0)) * CInt(PackQuantity.Split(PackSeparators)(1))
     End Function
 
     Private Sub btnSave_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
