@@ -47,17 +47,17 @@ Partial Public Class NewSaleOrderPharma
         If Not bFound Then
             ' Argument order must follow the grid's column order. The merge check above reads Type
             ' at 5, quantity at 7, Batch No at 13 and attributes at 17.
-            dgvNewSaleOrder.Rows.Add((dgvNewSaleOrder.Rows.Count + 1).ToString,      '"Supplier
+            dgvNewSaleOrder.Rows.Add((dgvNewSaleOrder.Rows.Count + 1).ToString,      '"SR#
                                   txtBarcode.Text,    '"Barcode
-                                  txtProductCode.Text,     '"ID
+                                  txtProductCode.Text,     '"Product Code
                                   SearchLookUpEditProducts.Properties.GetDisplayTextByKeyValue(SearchLookUpEditProducts.EditValue),     '"Name
                                   txtPackQuantity.Text,
                                   cmbType.SelectedItem, '"Type
                                   txtRetailPrice.Text,     '"Retail Price
-                                  txtQuantity.Text, '"New Stock
+                                  txtQuantity.Text, '"Quantity
                                   txtBonus.Text, '"Bonus
                                   txtStockOnHand.Text, '"Stock On Hand
-                                  txtDiscount.Text, '"Discount
+                                  txtDiscount.Text, '"Discount %
                                   txtDiscRs.Text * txtQuantity.Text, '"Discount (Rs)
                                   LineTotal, '"Line total
                                   IIf(cmbBatchNo.Enabled, cmbBatchNo.SelectedItem, ""), '"Batch No
