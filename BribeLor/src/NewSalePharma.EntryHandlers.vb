@@ -382,7 +382,7 @@ Partial Public Class NewSalePharma
                 dgvNewSale.ClearSelection()
                 ' Column 7 is GridColumns.Quantity, so Ctrl+Q opens the last row's quantity for
                 ' editing.
-                dgvNewSale.CurrentCell = dgvNewSale.Item(7, dgvNewSale.Rows.Count - 1)
+                dgvNewSale.CurrentCell = dgvNewSale.Item(GridColumns.Quantity, dgvNewSale.Rows.Count - 1)
                 dgvNewSale.BeginEdit(True)
             End If
         End If

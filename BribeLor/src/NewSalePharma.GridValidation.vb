@@ -34,11 +34,11 @@ Partial Public Class NewSalePharma
             Dim Quantity As Double
 
 
-            Quantity = CDbl(dgvNewSale.Rows(e.RowIndex).Cells(7).Value)
-            TransactionValue = CDbl(dgvNewSale.Rows(e.RowIndex).Cells(6).Value) * CDbl(dgvNewSale.Rows(e.RowIndex).Cells(7).Value) - (CDbl(dgvNewSale.Rows(e.RowIndex).Cells(7).Value) * _
-                               CDbl(IIf(dgvNewSale.Rows(e.RowIndex).Cells(11).Value.ToString = String.Empty, 0, dgvNewSale.Rows(e.RowIndex).Cells(11).Value)))
+            Quantity = CDbl(dgvNewSale.Rows(e.RowIndex).Cells(GridColumns.Quantity).Value)
+            TransactionValue = CDbl(dgvNewSale.Rows(e.RowIndex).Cells(GridColumns.RetailPrice).Value) * CDbl(dgvNewSale.Rows(e.RowIndex).Cells(GridColumns.Quantity).Value) - (CDbl(dgvNewSale.Rows(e.RowIndex).Cells(GridColumns.Quantity).Value) * _
+                               CDbl(IIf(dgvNewSale.Rows(e.RowIndex).Cells(GridColumns.Discount).Value.ToString = String.Empty, 0, dgvNewSale.Rows(e.RowIndex).Cells(GridColumns.Discount).Value)))
 
-            SetCellValue(dgvNewSale.Rows(e.RowIndex).Cells(12), TransactionValue)
+            SetCellValue(dgvNewSale.Rows(e.RowIndex).Cells(GridColumns.LineTotal), TransactionValue)
             'Calculate Discount Percentage Again
             If bViewMode Then
                 If CDbl(txtDiscountRs.Text) > 0 Then
@@ -78,10 +78,10 @@ Partial Public Class NewSalePharma
             End If
             ' With bItemAttributes on, stock is checked per location from cell 17. This check sits
             ' outside the IsService test, so it also applies to service rows.
-            Dim sAttributes As String = objrow.Cells(17).Value.ToString
+            Dim sAttributes As String = objrow.Cells(GridColumns.Attributes).Value.ToString
             If Utility.GlobalOptions.bItemAttributes Then
                 If GetStockForProductAttributesLocationWise(1, objrow.Cells("ProductCode").Value, sAttributes, Nothing) < CLng(objrow.Cells("Quantity").Value.ToString) Then
-                    ShowMessageToast(Me, "The selected quantity for [" + objrow.Cells("ProductName").Value.ToString + "] with attributes [" + objrow.Cells(17).Value + "] exceeds its available stock.", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
+                    ShowMessageToast(Me, "The selected quantity for [" + objrow.Cells("ProductName").Value.ToString + "] with attributes [" + objrow.Cells(GridColumns.Attributes).Value + "] exceeds its available stock.", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
                     Return False
                 End If
             End If
@@ -123,15 +123,15 @@ Partial Public Class NewSalePharma
         Dim Flag As Boolean = True
 
         For Each objrow As DataGridViewRow In dgvNewSale.Rows
-            If IsNumeric(objrow.Cells(7).Value) Then
-                If objrow.Cells(7).Value > 0 Then
+            If IsNumeric(objrow.Cells(GridColumns.Quantity).Value) Then
+                If objrow.Cells(GridColumns.Quantity).Value > 0 Then
                     Dim dbConnection As New DBConn
                     Try
                         dbConnection.Open()
                         ' Cell 0 is matched to the stored RowID. Outside view mode cell 0 is
                         ' renumbered 1..n, in view mode it is left as is.
-                        Dim AlreadyExistQuantity As Double = dbConnection.ExecuteScalar("Select Quantity from SalesDetail Where SaleID=" & CLng(txtSaleID.Text) & " And RowID=" & CLng(objrow.Cells(0).Value))
-                        If objrow.Cells(7).Value > AlreadyExistQuantity Then
+                        Dim AlreadyExistQuantity As Double = dbConnection.ExecuteScalar("Select Quantity from SalesDetail Where SaleID=" & CLng(txtSaleID.Text) & " And RowID=" & CLng(objrow.Cells(GridColumns.SrNo).Value))
+                        If objrow.Cells(GridColumns.Quantity).Value > AlreadyExistQuantity Then
                             ShowMessageToast(Me, "Please enter quantities less than sold", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
                             Flag = False
                             Exit For
@@ -147,9 +147,9 @@ Partial Public Class NewSalePharma
                     Dim TransactionValue As Double
                     ' Cell 10 is a percentage here: 20 x 5 - 100 x 10 / 100 = 90. CInt rounds the
                     ' quantity to a whole number (ties to even).
-                    TransactionValue = CDbl(objrow.Cells(6).Value) * CInt(objrow.Cells(7).Value) - (CDbl(objrow.Cells(6).Value) * CInt(objrow.Cells(7).Value)) * CDbl(IIf(objrow.Cells(10).Value.ToString = String.Empty, 0, objrow.Cells(10).Value)) / 100
+                    TransactionValue = CDbl(objrow.Cells(GridColumns.RetailPrice).Value) * CInt(objrow.Cells(GridColumns.Quantity).Value) - (CDbl(objrow.Cells(GridColumns.RetailPrice).Value) * CInt(objrow.Cells(GridColumns.Quantity).Value)) * CDbl(IIf(objrow.Cells(GridColumns.Discount_Percentage).Value.ToString = String.Empty, 0, objrow.Cells(GridColumns.Discount_Percentage).Value)) / 100
 
-                    objrow.Cells(12).Value = TransactionValue
+                    objrow.Cells(GridColumns.LineTotal).Value = TransactionValue
                     UpdateTotals()
 
 
@@ -179,7 +179,7 @@ Partial Public Class NewSalePharma
             ' Deleting row 2 of 3 makes the old row 3 become 2.
             For i As Integer = 0 To dgvNewSale.Rows.Count - 1
                 Dim iRow As DataGridViewRow = dgvNewSale.Rows(i)
-                iRow.Cells(0).Value = (i + 1).ToString
+                iRow.Cells(GridColumns.SrNo).Value = (i + 1).ToString
             Next
 
         End If
@@ -196,7 +196,7 @@ Partial Public Class NewSalePharma
         If Not bViewMode Then
             For i As Integer = 0 To dgvNewSale.Rows.Count - 1
                 Dim iRow As DataGridViewRow = dgvNewSale.Rows(i)
-                iRow.Cells(0).Value = (i + 1).ToString
+                iRow.Cells(GridColumns.SrNo).Value = (i + 1).ToString
             Next
 
         End If

@@ -272,7 +272,7 @@ Partial Public Class NewSalePharma
             PopulateGrid(InvoiceID, False)
             ' Index 7 is the Quantity column because of the order the columns are added above;
             ' adding, removing or reordering a column before it unlocks a different column here.
-            dgvNewSale.Columns(7).ReadOnly = False
+            dgvNewSale.Columns(GridColumns.Quantity).ReadOnly = False
 
             ' A viewed sale with no customer has no balance to update, so only a cash refund is
             ' offered.

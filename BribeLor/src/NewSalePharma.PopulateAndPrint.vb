@@ -253,7 +253,7 @@ Partial Public Class NewSalePharma
 
         For Each dgvRow As DataGridViewRow In dgvNewSale.Rows
             ' An empty discount cell is printed as 0.
-            oDS.Products.AddProductsRow(dgvRow.Cells(3).Value, CInt(dgvRow.Cells(7).Value), CDbl(dgvRow.Cells(6).Value), IIf(dgvRow.Cells(11).Value.ToString = String.Empty, 0, dgvRow.Cells(11).Value.ToString), CDbl(dgvRow.Cells(12).Value))
+            oDS.Products.AddProductsRow(dgvRow.Cells(GridColumns.Name).Value, CInt(dgvRow.Cells(GridColumns.Quantity).Value), CDbl(dgvRow.Cells(GridColumns.RetailPrice).Value), IIf(dgvRow.Cells(GridColumns.Discount).Value.ToString = String.Empty, 0, dgvRow.Cells(GridColumns.Discount).Value.ToString), CDbl(dgvRow.Cells(GridColumns.LineTotal).Value))
         Next
 
         Dim ODBConnection2 As New DBConn

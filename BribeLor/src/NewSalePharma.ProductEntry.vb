@@ -48,10 +48,10 @@ Partial Public Class NewSalePharma
                 ' Cells are read by position, so reordering or inserting grid columns changes
                 ' which value lands in each report field. Blank cells 8 and 10 become 0. The line
                 ' amount is cell 6 times cell 7, e.g. 12.5 × 4 = 50.
-                oDSInvoice.Products.AddProductsRow(row.Cells(3).Value, CInt(row.Cells(7).Value),
-                CInt(IIf(row.Cells(8).Value.ToString = String.Empty, 0, row.Cells(8).Value)), CDbl(row.Cells(6).Value), CDbl(row.Cells(11).Value),
-                CDbl(row.Cells(6).Value) * CDbl(row.Cells(7).Value), CDbl(row.Cells(12).Value), CInt(IIf(row.Cells(10).Value.ToString = String.Empty, 0, row.Cells(10).Value)),
-                CStr(row.Cells(13).Value), CDate(IIf(row.Cells(15).Value.ToString = String.Empty, Nothing, row.Cells(15).Value)), CStr(row.Cells(16).Value))
+                oDSInvoice.Products.AddProductsRow(row.Cells(GridColumns.Name).Value, CInt(row.Cells(GridColumns.Quantity).Value),
+                CInt(IIf(row.Cells(GridColumns.Bonus).Value.ToString = String.Empty, 0, row.Cells(GridColumns.Bonus).Value)), CDbl(row.Cells(GridColumns.RetailPrice).Value), CDbl(row.Cells(GridColumns.Discount).Value),
+                CDbl(row.Cells(GridColumns.RetailPrice).Value) * CDbl(row.Cells(GridColumns.Quantity).Value), CDbl(row.Cells(GridColumns.LineTotal).Value), CInt(IIf(row.Cells(GridColumns.Discount_Percentage).Value.ToString = String.Empty, 0, row.Cells(GridColumns.Discount_Percentage).Value)),
+                CStr(row.Cells(GridColumns.BatchNo).Value), CDate(IIf(row.Cells(GridColumns.ExpiryDate).Value.ToString = String.Empty, Nothing, row.Cells(GridColumns.ExpiryDate).Value)), CStr(row.Cells(GridColumns.Company).Value))
             Next
 
             ' Terms is passed twice, filling two separate fields of the options row.

@@ -96,25 +96,25 @@ Partial Public Class NewSalePharma
 
                 Dim currentRow As DataGridViewRow
                 currentRow = dgvNewSale.Rows(i)
-                attributes = currentRow.Cells(17).Value.ToString()
+                attributes = currentRow.Cells(GridColumns.Attributes).Value.ToString()
                 Dim averageCostPerUnit As Double = 0
                 ' Pack and loose sales use different average costs, matched to the unit in cell 5.
-                If currentRow.Cells(5).Value.ToString().ToUpper() = "PACK" Then
-                    averageCostPerUnit = GetAverageCostForPack(currentRow.Cells(2).Value.ToString(), localDBConn)
+                If currentRow.Cells(GridColumns.Type).Value.ToString().ToUpper() = "PACK" Then
+                    averageCostPerUnit = GetAverageCostForPack(currentRow.Cells(GridColumns.ProductCode).Value.ToString(), localDBConn)
                 Else
-                    averageCostPerUnit = GetAverageCostForLoose(currentRow.Cells(2).Value.ToString(), localDBConn)
+                    averageCostPerUnit = GetAverageCostForLoose(currentRow.Cells(GridColumns.ProductCode).Value.ToString(), localDBConn)
                 End If
 
                 'Inventory Ledger Calculations
-                Dim AverageCostTotal As Double = averageCostPerUnit * CDbl(currentRow.Cells(7).Value.ToString())
+                Dim AverageCostTotal As Double = averageCostPerUnit * CDbl(currentRow.Cells(GridColumns.Quantity).Value.ToString())
                 'Inventory Ledger Calculations
 
-                Dim QuantityForStockInfo As Double = ConvertPackQuantityToLooseIfAny(currentRow.Cells(5).Value.ToString(), _
-                                                                                     currentRow.Cells(4).Value.ToString(), _
-                                                                                     CDbl(currentRow.Cells(7).Value.ToString()))
+                Dim QuantityForStockInfo As Double = ConvertPackQuantityToLooseIfAny(currentRow.Cells(GridColumns.Type).Value.ToString(), _
+                                                                                     currentRow.Cells(GridColumns.PackQuantity).Value.ToString(), _
+                                                                                     CDbl(currentRow.Cells(GridColumns.Quantity).Value.ToString()))
 
                 'Inventory Ledger Calculations
-                Dim CurrentStock As Double = GetStockForProduct(currentRow.Cells(2).Value.ToString(), localDBConn)
+                Dim CurrentStock As Double = GetStockForProduct(currentRow.Cells(GridColumns.ProductCode).Value.ToString(), localDBConn)
                 ' The stock, bonus and value reads must stay ahead of the ProductsManager update
                 ' so the ledger row gets the before and after figures. Example: a stock of 120
                 ' loose units with 24 sold gives a Balance of 96.
@@ -122,30 +122,30 @@ Partial Public Class NewSalePharma
 
 
                 ' An empty bonus cell counts as zero.
-                Dim productBonus As Double = If(currentRow.Cells(8).Value.ToString() = "", 0, currentRow.Cells(8).Value.ToString())
+                Dim productBonus As Double = If(currentRow.Cells(GridColumns.Bonus).Value.ToString() = "", 0, currentRow.Cells(GridColumns.Bonus).Value.ToString())
                 'Inventory Ledger Calculations
-                Dim CurrentBonus As Double = GetBonusForProduct(currentRow.Cells(2).Value.ToString(), localDBConn)
+                Dim CurrentBonus As Double = GetBonusForProduct(currentRow.Cells(GridColumns.ProductCode).Value.ToString(), localDBConn)
                 Dim BonusBalance As Double = CurrentBonus - productBonus
 
                 'Inventory Ledger Calculations
-                Dim CurrentValue As Double = GetCurrentValueForProduct(currentRow.Cells(2).Value.ToString(), localDBConn)
+                Dim CurrentValue As Double = GetCurrentValueForProduct(currentRow.Cells(GridColumns.ProductCode).Value.ToString(), localDBConn)
                 Dim CurrentValueBalance As Double = CurrentValue - AverageCostTotal
 
                 'Profit margin amount
-                Dim ProfitAmount As Double = CDbl(currentRow.Cells(12).Value.ToString) - AverageCostTotal
+                Dim ProfitAmount As Double = CDbl(currentRow.Cells(GridColumns.LineTotal).Value.ToString) - AverageCostTotal
 
                 'We are saving the product information everytime regardless we maintain product stock information or not
                 localDBConn.ExecuteNonQuery(cmd.GetCommand_NewSalesDetail_Insert( _
                             txtSaleID.Text, _
                             i + 1, _
-                            currentRow.Cells(2).Value.ToString(), _
-                            currentRow.Cells(5).Value.ToString(), _
-                            CDbl(currentRow.Cells(6).Value.ToString()), _
-                            currentRow.Cells(7).Value, _
-                            IIf(currentRow.Cells(10).Value.ToString() = String.Empty, 0, currentRow.Cells(10).Value.ToString()), _
-                            CDbl(currentRow.Cells(12).Value.ToString()), _
+                            currentRow.Cells(GridColumns.ProductCode).Value.ToString(), _
+                            currentRow.Cells(GridColumns.Type).Value.ToString(), _
+                            CDbl(currentRow.Cells(GridColumns.RetailPrice).Value.ToString()), _
+                            currentRow.Cells(GridColumns.Quantity).Value, _
+                            IIf(currentRow.Cells(GridColumns.Discount_Percentage).Value.ToString() = String.Empty, 0, currentRow.Cells(GridColumns.Discount_Percentage).Value.ToString()), _
+                            CDbl(currentRow.Cells(GridColumns.LineTotal).Value.ToString()), _
                             AverageCostTotal, ProfitAmount, _
-                            currentRow.Cells(13).Value.ToString(), g_SelectedCompanyCode, productBonus), True)
+                            currentRow.Cells(GridColumns.BatchNo).Value.ToString(), g_SelectedCompanyCode, productBonus), True)
 
                 ' The product code is quoted with single quotes doubled so it can sit inside the
                 ' SQL literal.
@@ -153,18 +153,18 @@ Partial Public Class NewSalePharma
                                             QuantityForStockInfo.ToString() & _
                                             "), CurrentValue = CurrentValue - " & AverageCostTotal & _
                                             ", Bonus =" & BonusBalance & _
-                                            " Where Code='" & currentRow.Cells(2).Value.ToString().Replace("'", "''") & "'")
+                                            " Where Code='" & currentRow.Cells(GridColumns.ProductCode).Value.ToString().Replace("'", "''") & "'")
 
                 'We are saving the transaction information
                 localDBConn.ExecuteNonQuery(cmd.GetCommand_InventoryLedger_Insert( _
                                          dtpSaleDateTime.Value, _
-                                         currentRow.Cells(2).Value, txtSaleID.Text, GetSourceName(Sources.Sale_Invoice), _
+                                         currentRow.Cells(GridColumns.ProductCode).Value, txtSaleID.Text, GetSourceName(Sources.Sale_Invoice), _
                                          CurrentStock, Balance, CurrentValue, CurrentValueBalance, g_SelectedCompanyCode, CurrentBonus, BonusBalance, _
                                          attributes), True)
 
-                If Expires(currentRow.Cells(2).Value, localDBConn) Then
+                If Expires(currentRow.Cells(GridColumns.ProductCode).Value, localDBConn) Then
                     Dim rowsUpdated As Integer = localDBConn.ExecuteNonQuery(cmd.GetCommand_ExpiryManager_Update_DecrementStock( _
-                                            currentRow.Cells(2).Value.ToString(), currentRow.Cells(13).Value.ToString(), _
+                                            currentRow.Cells(GridColumns.ProductCode).Value.ToString(), currentRow.Cells(GridColumns.BatchNo).Value.ToString(), _
                                             QuantityForStockInfo, productBonus), True)
 
                     ' An expiry update that touches a row count other than one only shows a toast.
@@ -179,18 +179,18 @@ Partial Public Class NewSalePharma
                 'Working on Product Information
                 Dim vProductCode As String
 
-                vProductCode = currentRow.Cells(2).Value.ToString()
+                vProductCode = currentRow.Cells(GridColumns.ProductCode).Value.ToString()
 
-                inventoryAccount = currentRow.Cells(18).Value
-                incomeAccount = currentRow.Cells(19).Value
-                salesCostAccount = currentRow.Cells(20).Value
+                inventoryAccount = currentRow.Cells(GridColumns.InventoryAccountCode).Value
+                incomeAccount = currentRow.Cells(GridColumns.IncomeAccountCode).Value
+                salesCostAccount = currentRow.Cells(GridColumns.COGSAccountCode).Value
 
                 'Item with Attributes
                 'We are saving the transaction information
-                CurrentStock = GetStockForProductAttributes(currentRow.Cells(2).Value.ToString(), attributes, localDBConn)
+                CurrentStock = GetStockForProductAttributes(currentRow.Cells(GridColumns.ProductCode).Value.ToString(), attributes, localDBConn)
                 Balance = CurrentStock - QuantityForStockInfo
 
-                CurrentValue = GetCurrentValueForProductAttributes(currentRow.Cells(2).Value.ToString(), attributes, localDBConn)
+                CurrentValue = GetCurrentValueForProductAttributes(currentRow.Cells(GridColumns.ProductCode).Value.ToString(), attributes, localDBConn)
                 ' From here AverageCostTotal holds the attribute-level cost, which is the
                 ' attribute average cost times the loose quantity. The StockByLocation decrement
                 ' below uses this value, not the product-level one.
@@ -203,27 +203,27 @@ Partial Public Class NewSalePharma
                 BonusBalance = 0
 
                 localDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesStockDetail_Insert( _
-                        currentRow.Cells(2).Value.ToString(), i + 1, attributes, txtSaleID.Text, GetSourceName(Sources.Sale_Invoice)), True)
+                        currentRow.Cells(GridColumns.ProductCode).Value.ToString(), i + 1, attributes, txtSaleID.Text, GetSourceName(Sources.Sale_Invoice)), True)
 
                 localDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateDecrementStock( _
-                        currentRow.Cells(2).Value, attributes, QuantityForStockInfo, AverageCostTotal), True)
+                        currentRow.Cells(GridColumns.ProductCode).Value, attributes, QuantityForStockInfo, AverageCostTotal), True)
 
                 localDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateAccounts( _
-                        currentRow.Cells(2).Value, attributes, inventoryAccount, salesCostAccount, incomeAccount), True)
+                        currentRow.Cells(GridColumns.ProductCode).Value, attributes, inventoryAccount, salesCostAccount, incomeAccount), True)
 
                 'End Item with Attributes
 
-                attributes = If(currentRow.Cells(17).Value Is DBNull.Value Or currentRow.Cells(17).Value Is Nothing, "", currentRow.Cells(17).Value)
+                attributes = If(currentRow.Cells(GridColumns.Attributes).Value Is DBNull.Value Or currentRow.Cells(GridColumns.Attributes).Value Is Nothing, "", currentRow.Cells(GridColumns.Attributes).Value)
 
                 localDBConn.ExecuteNonQuery(cmd.GetCommand_StockTransfers_Insert(newTransferID, i + 1, _
                                                                                  dtpSaleDateTime.Value, 1, _
                                                                                  GetSourceName(Sources.Sale_Invoice), _
-                                                                                 currentRow.Cells(2).Value, attributes, QuantityForStockInfo, _
+                                                                                 currentRow.Cells(GridColumns.ProductCode).Value, attributes, QuantityForStockInfo, _
                                                                                  LoginedUserName), True)
 
 
                 localDBConn.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateDecrementStock(1, _
-                                                                                                currentRow.Cells(2).Value, attributes, _
+                                                                                                currentRow.Cells(GridColumns.ProductCode).Value, attributes, _
                                                                                                 QuantityForStockInfo, CDec(AverageCostTotal)), True)
 
             Next
@@ -400,31 +400,31 @@ Partial Public Class NewSalePharma
                 Dim currentRow As DataGridViewRow
                 currentRow = dgvNewSale.Rows(i)
                 averageCost = 0
-                If currentRow.Cells(5).Value.ToString().ToUpper() = "PACK" Then
-                    averageCost = GetAverageCostForPack(currentRow.Cells(2).Value.ToString(), localDBConn)
+                If currentRow.Cells(GridColumns.Type).Value.ToString().ToUpper() = "PACK" Then
+                    averageCost = GetAverageCostForPack(currentRow.Cells(GridColumns.ProductCode).Value.ToString(), localDBConn)
                 Else
-                    averageCost = GetAverageCostForLoose(currentRow.Cells(2).Value.ToString(), localDBConn)
+                    averageCost = GetAverageCostForLoose(currentRow.Cells(GridColumns.ProductCode).Value.ToString(), localDBConn)
                 End If
 
 
                 'For Inventory Acccount
-                Dim rowAmount2 As Double = averageCost * currentRow.Cells(7).Value
-                Dim quantity As Double = ConvertPackQuantityToLooseIfAny(currentRow.Cells(5).Value.ToString(), _
-                                                                                     currentRow.Cells(4).Value.ToString(), _
-                                                                                     CDbl(currentRow.Cells(7).Value.ToString()))
+                Dim rowAmount2 As Double = averageCost * currentRow.Cells(GridColumns.Quantity).Value
+                Dim quantity As Double = ConvertPackQuantityToLooseIfAny(currentRow.Cells(GridColumns.Type).Value.ToString(), _
+                                                                                     currentRow.Cells(GridColumns.PackQuantity).Value.ToString(), _
+                                                                                     CDbl(currentRow.Cells(GridColumns.Quantity).Value.ToString()))
                 ' With item attributes on, the cost comes from the attribute average over loose
                 ' units, and the three accounts come from grid cells 18 to 20 instead of the
                 ' product lookups.
                 If Utility.GlobalOptions.bItemAttributes = True Then
-                    rowAmount2 = GetAverageCostForProductAttributes(currentRow.Cells(2).Value, currentRow.Cells(17).Value, localDBConn) * quantity
+                    rowAmount2 = GetAverageCostForProductAttributes(currentRow.Cells(GridColumns.ProductCode).Value, currentRow.Cells(GridColumns.Attributes).Value, localDBConn) * quantity
                 End If
 
-                accountCode = IIf(Utility.GlobalOptions.bItemAttributes = True, currentRow.Cells(18).Value, GetProductInventoryAccount(currentRow.Cells(2).Value, True, localDBConn))
+                accountCode = IIf(Utility.GlobalOptions.bItemAttributes = True, currentRow.Cells(GridColumns.InventoryAccountCode).Value, GetProductInventoryAccount(currentRow.Cells(GridColumns.ProductCode).Value, True, localDBConn))
 
                 Dim rowAttributes As String
-                rowAttributes = If(currentRow.Cells(17).Value Is DBNull.Value Or currentRow.Cells(17).Value Is Nothing, "", currentRow.Cells(17).Value)
+                rowAttributes = If(currentRow.Cells(GridColumns.Attributes).Value Is DBNull.Value Or currentRow.Cells(GridColumns.Attributes).Value Is Nothing, "", currentRow.Cells(GridColumns.Attributes).Value)
 
-                rowItemCode = currentRow.Cells(2).Value
+                rowItemCode = currentRow.Cells(GridColumns.ProductCode).Value
                 rowItemQuantity = quantity
                 rowDebitAmount = 0
                 ' The inventory credit and the COGS debit below use the same rowAmount2, so they
@@ -450,12 +450,12 @@ Partial Public Class NewSalePharma
                                                     rowNarration, rowDebitAmount, rowCreditAmount))
 
                 'INCOME
-                accountCode = IIf(Utility.GlobalOptions.bItemAttributes = True, currentRow.Cells(19).Value, GetProductIncomeAccount(currentRow.Cells(2).Value, True, localDBConn))
+                accountCode = IIf(Utility.GlobalOptions.bItemAttributes = True, currentRow.Cells(GridColumns.IncomeAccountCode).Value, GetProductIncomeAccount(currentRow.Cells(GridColumns.ProductCode).Value, True, localDBConn))
 
-                rowItemCode = currentRow.Cells(2).Value
+                rowItemCode = currentRow.Cells(GridColumns.ProductCode).Value
                 rowItemQuantity = quantity
                 rowDebitAmount = 0
-                rowCreditAmount = currentRow.Cells(12).Value()
+                rowCreditAmount = currentRow.Cells(GridColumns.LineTotal).Value()
                 rowAccountType = AccountTypes.Creditor
                 g_AccountOpeningBalance = GetAccountClosingBalance(accountCode, g_SelectedCompanyCode, localDBConn)
                 g_DebitOrCreditAmount = DebitOrCreditAccount(accountCode, rowAccountType, g_SelectedCompanyCode, rowDebitAmount, rowCreditAmount, localDBConn)
@@ -474,9 +474,9 @@ Partial Public Class NewSalePharma
 
                 'COGS
                 'CODE TO RECORD COGS
-                accountCode = IIf(Utility.GlobalOptions.bItemAttributes = True, currentRow.Cells(20).Value, GetProductCOGSAccount(currentRow.Cells(2).Value, True, localDBConn))
+                accountCode = IIf(Utility.GlobalOptions.bItemAttributes = True, currentRow.Cells(GridColumns.COGSAccountCode).Value, GetProductCOGSAccount(currentRow.Cells(GridColumns.ProductCode).Value, True, localDBConn))
 
-                rowItemCode = currentRow.Cells(2).Value
+                rowItemCode = currentRow.Cells(GridColumns.ProductCode).Value
                 rowItemQuantity = quantity
                 rowDebitAmount = rowAmount2
                 rowCreditAmount = 0
