@@ -33,9 +33,9 @@ Partial Public Class NewSaleOrderPharma
             ' An existing row is reused only when product code, type (Loose if none is chosen),
             ' attributes and batch (empty if none) all match. Cells 5, 17 and 13 are the positions
             ' of those values in the Rows.Add call below.
-            If dr.Cells("ProductCode").Value = txtProductCode.Text.Trim And dr.Cells(5).Value.ToString = If(cmbType.SelectedIndex = -1, "Loose", cmbType.SelectedItem.ToString) And dr.Cells(17).Value.ToString = Attributes And dr.Cells(13).Value.ToString = If(cmbBatchNo.SelectedItem, "") And Not txtProductCode.Text.Trim = String.Empty Then
+            If dr.Cells("ProductCode").Value = txtProductCode.Text.Trim And dr.Cells(GridColumns.Type).Value.ToString = If(cmbType.SelectedIndex = -1, "Loose", cmbType.SelectedItem.ToString) And dr.Cells(GridColumns.Attributes).Value.ToString = Attributes And dr.Cells(GridColumns.BatchNo).Value.ToString = If(cmbBatchNo.SelectedItem, "") And Not txtProductCode.Text.Trim = String.Empty Then
 
-                dr.Cells(7).Value = CDbl(dr.Cells(7).Value) + CDbl(txtQuantity.Text)
+                dr.Cells(GridColumns.Quantity).Value = CDbl(dr.Cells(GridColumns.Quantity).Value) + CDbl(txtQuantity.Text)
                 bFound = True
 
             End If
@@ -91,7 +91,7 @@ Partial Public Class NewSaleOrderPharma
 
         ' At least one row always exists here, because a row was either matched or added.
         dgvNewSaleOrder.Rows(dgvNewSaleOrder.Rows.Count - 1).Selected = True
-        dgvNewSaleOrder.CurrentCell = dgvNewSaleOrder.Rows(dgvNewSaleOrder.Rows.Count - 1).Cells(0)
+        dgvNewSaleOrder.CurrentCell = dgvNewSaleOrder.Rows(dgvNewSaleOrder.Rows.Count - 1).Cells(GridColumns.SrNo)
         txtBarcode.Focus()
 
     End Sub
@@ -425,7 +425,7 @@ Partial Public Class NewSaleOrderPharma
                 dgvNewSaleOrder.ClearSelection()
                 ' Column 7 holds the quantity, so Ctrl+Q opens the last row's quantity for
                 ' editing.
-                dgvNewSaleOrder.CurrentCell = dgvNewSaleOrder.Item(7, dgvNewSaleOrder.Rows.Count - 1)
+                dgvNewSaleOrder.CurrentCell = dgvNewSaleOrder.Item(GridColumns.Quantity, dgvNewSaleOrder.Rows.Count - 1)
                 dgvNewSaleOrder.BeginEdit(True)
             End If
         End If

@@ -27,9 +27,9 @@ Partial Public Class NewSaleOrderPharma
             End If
 
             Dim Attributes As String
-            Attributes = row.Cells(17).Value.ToString
+            Attributes = row.Cells(GridColumns.Attributes).Value.ToString
             If GlobalOptions.bItemAttributes AndAlso GetStockForProductAttributesLocationWise(1, row.Cells("ProductCode").Value, Attributes) < CLng(row.Cells("Quantity").Value) Then
-                ShowMessageToast(Me, "The selected quantity for [" & row.Cells("ProductName").Value & "] with attributes [" & row.Cells(17).Value & "] exceeds its available stock.", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
+                ShowMessageToast(Me, "The selected quantity for [" & row.Cells("ProductName").Value & "] with attributes [" & row.Cells(GridColumns.Attributes).Value & "] exceeds its available stock.", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
                 Return False
             End If
 
@@ -68,16 +68,16 @@ Partial Public Class NewSaleOrderPharma
         For Each row1 As DataGridViewRow In dgvNewSaleOrder.Rows
             ' Non-numeric quantities are rejected before the greater-than-zero test. Checking
             ' stops at the first failing row.
-            If IsNumeric(row1.Cells(7).Value) Then
-                If row1.Cells(7).Value > 0 Then
+            If IsNumeric(row1.Cells(GridColumns.Quantity).Value) Then
+                If row1.Cells(GridColumns.Quantity).Value > 0 Then
                     Dim dbCon As New DBConn
                     Dim Qty As Double
                     Try
                         dbCon.Open()
                         ' A quantity may not exceed what was saved for the same sale and row in
                         ' SalesDetail. The row is matched by the RowID in column 0.
-                        Qty = dbCon.ExecuteScalar("Select Quantity from SalesDetail Where SaleID=" & CLng(Me.txtSaleOrderID.Text) & " And RowID=" & CLng(row1.Cells(0).Value))
-                        If row1.Cells(7).Value > Qty Then
+                        Qty = dbCon.ExecuteScalar("Select Quantity from SalesDetail Where SaleID=" & CLng(Me.txtSaleOrderID.Text) & " And RowID=" & CLng(row1.Cells(GridColumns.SrNo).Value))
+                        If row1.Cells(GridColumns.Quantity).Value > Qty Then
                             ShowMessageToast(Me, "Please enter quantities less than sold", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
                             Result = False
                             Exit For
@@ -92,8 +92,8 @@ Partial Public Class NewSaleOrderPharma
                     ' Line value is price times quantity, less the percentage discount in column
                     ' 10. An empty discount counts as 0. For example, 50 x 4 = 200, and at 10% the
                     ' value is 180.
-                    Dim Value As Double = ((CDbl(row1.Cells(6).Value) * CInt(row1.Cells(7).Value)) - ((CDbl(row1.Cells(6).Value) * CInt(row1.Cells(7).Value)) * CDbl(IIf(row1.Cells(10).Value.ToString = String.Empty, 0, row1.Cells(10).Value)) / 100))
-                    row1.Cells(12).Value = Value
+                    Dim Value As Double = ((CDbl(row1.Cells(GridColumns.RetailPrice).Value) * CInt(row1.Cells(GridColumns.Quantity).Value)) - ((CDbl(row1.Cells(GridColumns.RetailPrice).Value) * CInt(row1.Cells(GridColumns.Quantity).Value)) * CDbl(IIf(row1.Cells(GridColumns.Discount_Percentage).Value.ToString = String.Empty, 0, row1.Cells(GridColumns.Discount_Percentage).Value)) / 100))
+                    row1.Cells(GridColumns.LineTotal).Value = Value
                     UpdateTotals()
                 Else
                     ShowMessageToast(Me, "Please enter Quantity greater than zero", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
@@ -118,7 +118,7 @@ Partial Public Class NewSaleOrderPharma
             ' as loaded.
             For i As Integer = 0 To dgvNewSaleOrder.Rows.Count - 1
                 Dim dgvRow As DataGridViewRow = dgvNewSaleOrder.Rows(i)
-                dgvRow.Cells(0).Value = (i + 1).ToString
+                dgvRow.Cells(GridColumns.SrNo).Value = (i + 1).ToString
             Next
         End If
 
@@ -139,7 +139,7 @@ Partial Public Class NewSaleOrderPharma
         If Not bViewMode Then
             For i As Integer = 0 To dgvNewSaleOrder.Rows.Count - 1
                 Dim dgvRow As DataGridViewRow = dgvNewSaleOrder.Rows(i)
-                dgvRow.Cells(0).Value = (i + 1).ToString
+                dgvRow.Cells(GridColumns.SrNo).Value = (i + 1).ToString
             Next
         End If
     End Sub
@@ -316,32 +316,32 @@ Partial Public Class NewSaleOrderPharma
             For i = 0 To dgvNewSaleOrder.Rows.Count - 1
                 Dim dgvRow As DataGridViewRow = dgvNewSaleOrder.Rows(i)
                 Dim Attributes As String
-                Attributes = dgvRow.Cells(17).Value.ToString
+                Attributes = dgvRow.Cells(GridColumns.Attributes).Value.ToString
                 Dim AverageCost As Double = 0
-                If dgvRow.Cells(5).Value.ToString.ToUpper = "PACK" Then
-                    AverageCost = GetAverageCostForPack(dgvRow.Cells(2).Value.ToString, dbCon)
+                If dgvRow.Cells(GridColumns.Type).Value.ToString.ToUpper = "PACK" Then
+                    AverageCost = GetAverageCostForPack(dgvRow.Cells(GridColumns.ProductCode).Value.ToString, dbCon)
                 Else
-                    AverageCost = GetAverageCostForLoose(dgvRow.Cells(2).Value.ToString, dbCon)
+                    AverageCost = GetAverageCostForLoose(dgvRow.Cells(GridColumns.ProductCode).Value.ToString, dbCon)
                 End If
                 ' Cost of the line is the average cost per unit of the row's own unit (pack or
                 ' loose) times the quantity in column 7.
-                Dim TotalValue As Double = AverageCost * dgvRow.Cells(7).Value
+                Dim TotalValue As Double = AverageCost * dgvRow.Cells(GridColumns.Quantity).Value
                 ' The quantity saved on the detail line is expressed in loose units. A pack row is
                 ' converted using its pack size in column 4.
-                Dim LooseQtyToDeduct As Double = ConvertPackQuantityToLooseIfAny(dgvRow.Cells(5).Value.ToString, dgvRow.Cells(4).Value.ToString, CDbl(dgvRow.Cells(7).Value.ToString))
-                Dim qtyinStock As Double = GetStockForProduct(dgvRow.Cells(2).Value, dbCon)
+                Dim LooseQtyToDeduct As Double = ConvertPackQuantityToLooseIfAny(dgvRow.Cells(GridColumns.Type).Value.ToString, dgvRow.Cells(GridColumns.PackQuantity).Value.ToString, CDbl(dgvRow.Cells(GridColumns.Quantity).Value.ToString))
+                Dim qtyinStock As Double = GetStockForProduct(dgvRow.Cells(GridColumns.ProductCode).Value, dbCon)
                 Dim Balance As Double = qtyinStock - LooseQtyToDeduct
-                Dim Bonus As Double = If(dgvRow.Cells(8).Value.ToString = "", 0, dgvRow.Cells(8).Value)
-                Dim BonusInStock As Double = GetBonusForProduct(dgvRow.Cells(2).Value, dbCon)
+                Dim Bonus As Double = If(dgvRow.Cells(GridColumns.Bonus).Value.ToString = "", 0, dgvRow.Cells(GridColumns.Bonus).Value)
+                Dim BonusInStock As Double = GetBonusForProduct(dgvRow.Cells(GridColumns.ProductCode).Value, dbCon)
                 Dim BalanceBonus As Double = BonusInStock - Bonus
-                Dim CurrentValue As Double = GetCurrentValueForProduct(dgvRow.Cells(2).Value, dbCon)
+                Dim CurrentValue As Double = GetCurrentValueForProduct(dgvRow.Cells(GridColumns.ProductCode).Value, dbCon)
                 Dim CurrentValueBalance As Double = CurrentValue - TotalValue
                 ' Profit is the discounted line value in column 12 minus the average-cost value of
                 ' the quantity sold.
-                Dim Profit As Double = dgvRow.Cells(12).Value - TotalValue
+                Dim Profit As Double = dgvRow.Cells(GridColumns.LineTotal).Value - TotalValue
 
                 ' Row IDs are written as 1, 2, 3 in grid order, whatever column 0 currently holds.
-                dbCon.ExecuteNonQuery(cmd.GetCommand_SalesOrderDetail_Insert(txtSaleOrderID.Text, i + 1, dgvRow.Cells(2).Value, dgvRow.Cells(5).Value, dgvRow.Cells(6).Value, LooseQtyToDeduct, IIf(dgvRow.Cells(10).Value.ToString = String.Empty, 0, dgvRow.Cells(10).Value), dgvRow.Cells(12).Value, TotalValue, Profit, dgvRow.Cells(13).Value, CInt(g_SelectedCompanyCode), Bonus), True)
+                dbCon.ExecuteNonQuery(cmd.GetCommand_SalesOrderDetail_Insert(txtSaleOrderID.Text, i + 1, dgvRow.Cells(GridColumns.ProductCode).Value, dgvRow.Cells(GridColumns.Type).Value, dgvRow.Cells(GridColumns.RetailPrice).Value, LooseQtyToDeduct, IIf(dgvRow.Cells(GridColumns.Discount_Percentage).Value.ToString = String.Empty, 0, dgvRow.Cells(GridColumns.Discount_Percentage).Value), dgvRow.Cells(GridColumns.LineTotal).Value, TotalValue, Profit, dgvRow.Cells(GridColumns.BatchNo).Value, CInt(g_SelectedCompanyCode), Bonus), True)
             Next
             dbCon.CommitTransaction()
             ShowMessageToast(Me, "Sale Order Saved", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)

@@ -230,11 +230,11 @@ Partial Public Class NewSaleOrderPharma
         For Each row As DataGridViewRow In dgvNewSaleOrder.Rows
             ' The cells are name (3), quantity (7), price (6), discount amount (11) and line total
             ' (12). An empty discount prints as 0.
-            objsalesinvoice.Products.AddProductsRow(row.Cells(3).Value, _
-                                                    row.Cells(7).Value, _
-                                                    row.Cells(6).Value, _
-                                                    IIf(row.Cells(11).Value.ToString = String.Empty, 0, row.Cells(11).Value.ToString), _
-                                                    row.Cells(12).Value)
+            objsalesinvoice.Products.AddProductsRow(row.Cells(GridColumns.Name).Value, _
+                                                    row.Cells(GridColumns.Quantity).Value, _
+                                                    row.Cells(GridColumns.RetailPrice).Value, _
+                                                    IIf(row.Cells(GridColumns.Discount).Value.ToString = String.Empty, 0, row.Cells(GridColumns.Discount).Value.ToString), _
+                                                    row.Cells(GridColumns.LineTotal).Value)
         Next
 
         Dim MyConn2 As DBConn = New DBConn

@@ -63,17 +63,17 @@ Partial Public Class NewSaleOrderPharma
             For Each row As DataGridViewRow In dgvNewSaleOrder.Rows
                 ' Blank cells 8 and 10 are stored as 0, and a blank cell 15 is stored as Nothing.
                 ' The sixth value is the gross amount, price × quantity, for example 2.5 × 4 = 10.
-                PharmaData.Products.AddProductsRow(row.Cells(3).Value,
-                                                   row.Cells(7).Value,
-                                                   If(row.Cells(8).Value.ToString() = String.Empty, 0, row.Cells(8).Value),
-                                                   row.Cells(6).Value,
-                                                   row.Cells(11).Value,
-                                                   CDbl(row.Cells(6).Value) * CDbl(row.Cells(7).Value),
-                                                   row.Cells(12).Value,
-                                                   If(row.Cells(10).Value.ToString() = String.Empty, 0, row.Cells(10).Value),
-                                                   row.Cells(13).Value,
-                                                   IIf(row.Cells(15).Value.ToString() = String.Empty, Nothing, row.Cells(15).Value),
-                                                   row.Cells(16).Value)
+                PharmaData.Products.AddProductsRow(row.Cells(GridColumns.Name).Value,
+                                                   row.Cells(GridColumns.Quantity).Value,
+                                                   If(row.Cells(GridColumns.Bonus).Value.ToString() = String.Empty, 0, row.Cells(GridColumns.Bonus).Value),
+                                                   row.Cells(GridColumns.RetailPrice).Value,
+                                                   row.Cells(GridColumns.Discount).Value,
+                                                   CDbl(row.Cells(GridColumns.RetailPrice).Value) * CDbl(row.Cells(GridColumns.Quantity).Value),
+                                                   row.Cells(GridColumns.LineTotal).Value,
+                                                   If(row.Cells(GridColumns.Discount_Percentage).Value.ToString() = String.Empty, 0, row.Cells(GridColumns.Discount_Percentage).Value),
+                                                   row.Cells(GridColumns.BatchNo).Value,
+                                                   IIf(row.Cells(GridColumns.ExpiryDate).Value.ToString() = String.Empty, Nothing, row.Cells(GridColumns.ExpiryDate).Value),
+                                                   row.Cells(GridColumns.Company).Value)
             Next
             PharmaData.Options.AddOptionsRow(BusinessTitle, AddressLine1, AddressLine2, LicenseNo, Terms, Terms)
         Catch ex As Exception
@@ -299,12 +299,12 @@ Partial Public Class NewSaleOrderPharma
             Dim dSubTotal As Double
 
             'Update row total
-            dQuantity = dgvNewSaleOrder.Rows(e.RowIndex).Cells(7).Value
+            dQuantity = dgvNewSaleOrder.Rows(e.RowIndex).Cells(GridColumns.Quantity).Value
             ' Line total is price (cell 6) times quantity (cell 7), less quantity times the
             ' per-unit discount in cell 11, with a blank discount read as 0. For example, 50 × 3 −
             ' 3 × 5 = 135, which is written to cell 12.
-            dSubTotal = (CDbl(dgvNewSaleOrder.Rows(e.RowIndex).Cells(6).Value) * CDbl(dgvNewSaleOrder.Rows(e.RowIndex).Cells(7).Value)) - (CDbl(dgvNewSaleOrder.Rows(e.RowIndex).Cells(7).Value) * CDbl(IIf(dgvNewSaleOrder.Rows(e.RowIndex).Cells(11).Value.ToString() = String.Empty, 0, dgvNewSaleOrder.Rows(e.RowIndex).Cells(11).Value)))
-            SetCellValue(dgvNewSaleOrder.Rows(e.RowIndex).Cells(12), dSubTotal)
+            dSubTotal = (CDbl(dgvNewSaleOrder.Rows(e.RowIndex).Cells(GridColumns.RetailPrice).Value) * CDbl(dgvNewSaleOrder.Rows(e.RowIndex).Cells(GridColumns.Quantity).Value)) - (CDbl(dgvNewSaleOrder.Rows(e.RowIndex).Cells(GridColumns.Quantity).Value) * CDbl(IIf(dgvNewSaleOrder.Rows(e.RowIndex).Cells(GridColumns.Discount).Value.ToString() = String.Empty, 0, dgvNewSaleOrder.Rows(e.RowIndex).Cells(GridColumns.Discount).Value)))
+            SetCellValue(dgvNewSaleOrder.Rows(e.RowIndex).Cells(GridColumns.LineTotal), dSubTotal)
 
             If bViewMode Then
                 'Recalculate Discount
