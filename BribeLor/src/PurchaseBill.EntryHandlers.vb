@@ -340,12 +340,12 @@ Partial Public Class PurchaseBill
             Dim oRow As DataGridViewRow = dgvPurchase.Rows(I)
             ' Positions are fixed: 2 is Name, 9 SalePrice, 5 Quantity and 1 ProductCode in
             ' GridColumns order, so reordering the columns changes the labels.
-            Dim ProductName As String = oRow.Cells(2).Value
-            Dim nPrice As Double = CDbl(oRow.Cells(9).Value)
+            Dim ProductName As String = oRow.Cells(GridColumns.Name).Value
+            Dim nPrice As Double = CDbl(oRow.Cells(GridColumns.SalePrice).Value)
             ' One label holds three units, so copies round up: 7 units give 3 copies, and 9 units
             ' give 3.
-            Dim nCopies As Int16 = CType(IIf(CInt(oRow.Cells(5).Value) Mod 3 = 0, CShort(CInt(oRow.Cells(5).Value) / 3), CShort(CInt(oRow.Cells(5).Value) \ 3 + 1)), Int16)
-            PrintLabel(oRow.Cells(1).Value, ProductName, nPrice, nCopies)
+            Dim nCopies As Int16 = CType(IIf(CInt(oRow.Cells(GridColumns.Quantity).Value) Mod 3 = 0, CShort(CInt(oRow.Cells(GridColumns.Quantity).Value) / 3), CShort(CInt(oRow.Cells(GridColumns.Quantity).Value) \ 3 + 1)), Int16)
+            PrintLabel(oRow.Cells(GridColumns.ProductCode).Value, ProductName, nPrice, nCopies)
         Next
     End Sub
 

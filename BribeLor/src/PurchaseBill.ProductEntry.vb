@@ -111,12 +111,12 @@ Partial Public Class PurchaseBill
         ' below: 4 is type, 5 is quantity, 13 is batch and 15 is attributes.
         For Each dr As DataGridViewRow In dgvPurchase.Rows
             If dr.Cells("ProductCode").Value = txtProductCode.Text.Trim And _
-               dr.Cells(4).Value = If(cmbType.SelectedIndex = -1, "Loose", cmbType.SelectedItem.ToString) And _
-               (dr.Cells(15).Value.ToString = attributeString) And _
-               dr.Cells(13).Value = txtBatchNo.Text And txtProductCode.Text.Trim <> String.Empty Then
+               dr.Cells(GridColumns.Type).Value = If(cmbType.SelectedIndex = -1, "Loose", cmbType.SelectedItem.ToString) And _
+               (dr.Cells(GridColumns.Attributes).Value.ToString = attributeString) And _
+               dr.Cells(GridColumns.BatchNo).Value = txtBatchNo.Text And txtProductCode.Text.Trim <> String.Empty Then
                 ' On a merge only the quantity cell changes. CInt rounds fractional text that
                 ' IsNumeric accepted, so "2.5" adds 2, following banker's rounding.
-                dr.Cells(5).Value = CInt(dr.Cells(5).Value) + CInt(txtQuantity.Text)
+                dr.Cells(GridColumns.Quantity).Value = CInt(dr.Cells(GridColumns.Quantity).Value) + CInt(txtQuantity.Text)
 
                 bProductAlreadyAdded = True
             End If
@@ -160,7 +160,7 @@ Partial Public Class PurchaseBill
         ' The last row is selected after both an add and a merge. After a merge it may not be the
         ' row that changed.
         dgvPurchase.Rows(dgvPurchase.Rows.Count - 1).Selected = True
-        dgvPurchase.CurrentCell = dgvPurchase.Rows(dgvPurchase.Rows.Count - 1).Cells(0)
+        dgvPurchase.CurrentCell = dgvPurchase.Rows(dgvPurchase.Rows.Count - 1).Cells(GridColumns.BarCode)
 
         txtBarcode.Focus()
 

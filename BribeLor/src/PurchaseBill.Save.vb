@@ -58,103 +58,103 @@ Partial Public Class PurchaseBill
                 Dim dgvRow As DataGridViewRow = dgvPurchase.Rows(intRow)
                 ' A null or DBNull attribute cell becomes an empty string, which is the key used
                 ' for products without attributes.
-                Dim AttributesValue As String = If(dgvRow.Cells(15).Value Is DBNull.Value Or dgvRow.Cells(15).Value Is Nothing, "", dgvRow.Cells(15).Value)
+                Dim AttributesValue As String = If(dgvRow.Cells(GridColumns.Attributes).Value Is DBNull.Value Or dgvRow.Cells(GridColumns.Attributes).Value Is Nothing, "", dgvRow.Cells(GridColumns.Attributes).Value)
 
                 ' An empty expiry cell becomes the default Date value. The line number starts at
                 ' 1.
-                objDBConn.ExecuteNonQuery(cmd.GetCommand_PurchaseBillDetail_Insert(txtPONo.Text, intRow + 1, dgvRow.Cells(1).Value, CDbl(dgvRow.Cells(5).Value), CDbl(dgvRow.Cells(9).Value), CDbl(dgvRow.Cells(8).Value), CDbl(dgvRow.Cells(10).Value), 0, CDbl(dgvRow.Cells(12).Value), dgvRow.Cells(4).Value.ToString, dgvRow.Cells(13).Value, CDate(IIf(dgvRow.Cells(14).Value.ToString = String.Empty, Nothing, dgvRow.Cells(14).Value)), g_SelectedCompanyCode, dgvRow.Cells(6).Value), True)
+                objDBConn.ExecuteNonQuery(cmd.GetCommand_PurchaseBillDetail_Insert(txtPONo.Text, intRow + 1, dgvRow.Cells(GridColumns.ProductCode).Value, CDbl(dgvRow.Cells(GridColumns.Quantity).Value), CDbl(dgvRow.Cells(GridColumns.SalePrice).Value), CDbl(dgvRow.Cells(GridColumns.PurchasePrice).Value), CDbl(dgvRow.Cells(GridColumns.Profit).Value), 0, CDbl(dgvRow.Cells(GridColumns.LineTotal).Value), dgvRow.Cells(GridColumns.Type).Value.ToString, dgvRow.Cells(GridColumns.BatchNo).Value, CDate(IIf(dgvRow.Cells(GridColumns.ExpiryDate).Value.ToString = String.Empty, Nothing, dgvRow.Cells(GridColumns.ExpiryDate).Value)), g_SelectedCompanyCode, dgvRow.Cells(GridColumns.Bonus).Value), True)
 
                 Dim PackSeparators As Char() = {"x"c, "X"c}
                 ' Cell 3 holds the pack size as two numbers joined by "x" or "X"; "12x10" gives
                 ' 120 loose units per pack. Any other form throws here and rolls back the whole
                 ' bill.
-                Dim LooseUnitsPerPack As Integer = (CInt(dgvRow.Cells(3).Value.ToString.Split(PackSeparators)(0)) * CInt(dgvRow.Cells(3).Value.ToString.Split(PackSeparators)(1)))
+                Dim LooseUnitsPerPack As Integer = (CInt(dgvRow.Cells(GridColumns.PackQuantity).Value.ToString.Split(PackSeparators)(0)) * CInt(dgvRow.Cells(GridColumns.PackQuantity).Value.ToString.Split(PackSeparators)(1)))
                 ' IIf evaluates both branches, so this division runs even for loose rows. With a
                 ' zero pack size it yields Infinity rather than an error, and that result is
                 ' discarded.
-                Dim PurchasePriceLoose As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(8).Value) / LooseUnitsPerPack, CDbl(dgvRow.Cells(8).Value))
-                Dim SalePriceLoose As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(9).Value) / LooseUnitsPerPack, CDbl(dgvRow.Cells(9).Value))
-                Dim PurchasePricePack As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(8).Value), CDbl(dgvRow.Cells(8).Value) * LooseUnitsPerPack)
-                Dim SalePricePack As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(9).Value), CDbl(dgvRow.Cells(9).Value) * LooseUnitsPerPack)
+                Dim PurchasePriceLoose As Double = IIf(dgvRow.Cells(GridColumns.Type).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(GridColumns.PurchasePrice).Value) / LooseUnitsPerPack, CDbl(dgvRow.Cells(GridColumns.PurchasePrice).Value))
+                Dim SalePriceLoose As Double = IIf(dgvRow.Cells(GridColumns.Type).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(GridColumns.SalePrice).Value) / LooseUnitsPerPack, CDbl(dgvRow.Cells(GridColumns.SalePrice).Value))
+                Dim PurchasePricePack As Double = IIf(dgvRow.Cells(GridColumns.Type).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(GridColumns.PurchasePrice).Value), CDbl(dgvRow.Cells(GridColumns.PurchasePrice).Value) * LooseUnitsPerPack)
+                Dim SalePricePack As Double = IIf(dgvRow.Cells(GridColumns.Type).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(GridColumns.SalePrice).Value), CDbl(dgvRow.Cells(GridColumns.SalePrice).Value) * LooseUnitsPerPack)
                 ' Stock is always kept in loose units. For example, 3 packs of "12x10" add 360 to
                 ' stock.
-                Dim PurchaseQty As Double = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(5).Value) * LooseUnitsPerPack, CDbl(dgvRow.Cells(5).Value))
+                Dim PurchaseQty As Double = IIf(dgvRow.Cells(GridColumns.Type).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(GridColumns.Quantity).Value) * LooseUnitsPerPack, CDbl(dgvRow.Cells(GridColumns.Quantity).Value))
                 ' Stock, bonus and value are read before the ProductsManager update below, so the
                 ' inventory ledger row can record both the before and after figures. Moving the
                 ' update above these reads would make both figures equal.
-                Dim StockQty As Double = GetStockForProduct(dgvRow.Cells(1).Value, objDBConn)
+                Dim StockQty As Double = GetStockForProduct(dgvRow.Cells(GridColumns.ProductCode).Value, objDBConn)
                 Dim StockAfter As Double = PurchaseQty + StockQty
                 ' An empty bonus cell is written back as "0", so the expiry calls below, which
                 ' read the cell directly, get a number.
-                If dgvRow.Cells(6).Value.ToString = "" Then dgvRow.Cells(6).Value = "0"
-                Dim BonusQty As Double = CDbl(dgvRow.Cells(6).Value)
-                Dim CurrentBonus As Double = GetBonusForProduct(dgvRow.Cells(1).Value, objDBConn)
+                If dgvRow.Cells(GridColumns.Bonus).Value.ToString = "" Then dgvRow.Cells(GridColumns.Bonus).Value = "0"
+                Dim BonusQty As Double = CDbl(dgvRow.Cells(GridColumns.Bonus).Value)
+                Dim CurrentBonus As Double = GetBonusForProduct(dgvRow.Cells(GridColumns.ProductCode).Value, objDBConn)
                 Dim BonusAfter As Double = BonusQty + CurrentBonus
-                Dim CurrentValue As Double = GetCurrentValueForProduct(dgvRow.Cells(1).Value, objDBConn)
-                Dim NewValue As Double = CDbl(dgvRow.Cells(12).Value)
+                Dim CurrentValue As Double = GetCurrentValueForProduct(dgvRow.Cells(GridColumns.ProductCode).Value, objDBConn)
+                Dim NewValue As Double = CDbl(dgvRow.Cells(GridColumns.LineTotal).Value)
                 Dim ValueAfter As Double = CurrentValue + NewValue
 
                 Dim strUpdateLastPurchaseAndSaleReg As String = "UPDATE ProductsManager SET LastPurchasePriceLoose=" & PurchasePriceLoose & ", " & _
                                                             "LastSalePriceLoose=" & SalePriceLoose & ", " & _
                                                             "LastPurchasePricePack=" & PurchasePricePack & ", " & _
                                                             "LastSalePricePack=" & SalePricePack & ", " & _
-                                                            "CurrentValue = CurrentValue + " & CDbl(dgvRow.Cells(12).Value) & ", " & _
+                                                            "CurrentValue = CurrentValue + " & CDbl(dgvRow.Cells(GridColumns.LineTotal).Value) & ", " & _
                                                             "CurrentStockLoose = CurrentStockLoose + " & PurchaseQty & ", " & _
                                                             "Bonus = Bonus + " & BonusQty & " " & _
-                                                            "WHERE Code='" & Replace(CStr(dgvRow.Cells(1).Value), "'", "''") & "'"
+                                                            "WHERE Code='" & Replace(CStr(dgvRow.Cells(GridColumns.ProductCode).Value), "'", "''") & "'"
 
                 objDBConn.ExecuteNonQuery(strUpdateLastPurchaseAndSaleReg)
 
-                objDBConn.ExecuteNonQuery(cmd.GetCommand_InventoryLedger_Insert(dtpDate.Value, dgvRow.Cells(1).Value, txtPONo.Text, GetSourceName(Sources.Purchase_Bill), StockQty, StockAfter, CurrentValue, ValueAfter, g_SelectedCompanyCode, CurrentBonus, BonusAfter, AttributesValue), True)
+                objDBConn.ExecuteNonQuery(cmd.GetCommand_InventoryLedger_Insert(dtpDate.Value, dgvRow.Cells(GridColumns.ProductCode).Value, txtPONo.Text, GetSourceName(Sources.Purchase_Bill), StockQty, StockAfter, CurrentValue, ValueAfter, g_SelectedCompanyCode, CurrentBonus, BonusAfter, AttributesValue), True)
 
-                If Expires(dgvRow.Cells(1).Value, objDBConn) Then
+                If Expires(dgvRow.Cells(GridColumns.ProductCode).Value, objDBConn) Then
                     ' Expiry stock is kept per product and batch number. A batch already on file
                     ' only has its stock and bonus incremented, and its stored expiry date is left
                     ' as it was.
-                    If objDBConn.ExecuteScalar("Select 1 From ExpiryManager Where ProductCode='" & Replace(CStr(dgvRow.Cells(1).Value), "'", "''") & "' And BatchNo='" & Replace(CStr(dgvRow.Cells(13).Value), "'", "''") & "'") Is Nothing = False Then
-                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ExpiryManager_Update_IncrementStock(dgvRow.Cells(1).Value, dgvRow.Cells(13).Value, PurchaseQty, dgvRow.Cells(6).Value), True)
+                    If objDBConn.ExecuteScalar("Select 1 From ExpiryManager Where ProductCode='" & Replace(CStr(dgvRow.Cells(GridColumns.ProductCode).Value), "'", "''") & "' And BatchNo='" & Replace(CStr(dgvRow.Cells(GridColumns.BatchNo).Value), "'", "''") & "'") Is Nothing = False Then
+                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ExpiryManager_Update_IncrementStock(dgvRow.Cells(GridColumns.ProductCode).Value, dgvRow.Cells(GridColumns.BatchNo).Value, PurchaseQty, dgvRow.Cells(GridColumns.Bonus).Value), True)
                     Else
-                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ExpiryManager_Insert(dgvRow.Cells(1).Value, dgvRow.Cells(13).Value, PurchaseQty, dgvRow.Cells(14).Value, dgvRow.Cells(6).Value, g_SelectedCompanyCode), True)
+                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ExpiryManager_Insert(dgvRow.Cells(GridColumns.ProductCode).Value, dgvRow.Cells(GridColumns.BatchNo).Value, PurchaseQty, dgvRow.Cells(GridColumns.ExpiryDate).Value, dgvRow.Cells(GridColumns.Bonus).Value, g_SelectedCompanyCode), True)
                     End If
                 End If
                 If True Then 'product attributes
 
-                    Dim InventoryAccount As String = dgvRow.Cells(16).Value
-                    Dim IncomeAccount As String = dgvRow.Cells(17).Value
-                    Dim COGSAccount As String = dgvRow.Cells(18).Value
+                    Dim InventoryAccount As String = dgvRow.Cells(GridColumns.InventoryAccountCode).Value
+                    Dim IncomeAccount As String = dgvRow.Cells(GridColumns.IncomeAccountCode).Value
+                    Dim COGSAccount As String = dgvRow.Cells(GridColumns.COGSAccountCode).Value
 
-                    Dim StockQtyAttribute As Double = GetStockForProductAttributes(dgvRow.Cells(1).Value, AttributesValue, objDBConn)
+                    Dim StockQtyAttribute As Double = GetStockForProductAttributes(dgvRow.Cells(GridColumns.ProductCode).Value, AttributesValue, objDBConn)
                     Dim StockAfterAttribute As Double = PurchaseQty + StockQtyAttribute
-                    Dim CurrentValueAttribute As Double = GetCurrentValueForProductAttributes(dgvRow.Cells(1).Value, AttributesValue, objDBConn)
-                    Dim NewValueAttribute As Double = CDbl(dgvRow.Cells(12).Value)
+                    Dim CurrentValueAttribute As Double = GetCurrentValueForProductAttributes(dgvRow.Cells(GridColumns.ProductCode).Value, AttributesValue, objDBConn)
+                    Dim NewValueAttribute As Double = CDbl(dgvRow.Cells(GridColumns.LineTotal).Value)
                     Dim ValueAfterAttribute As Double = CurrentValueAttribute + NewValueAttribute
 
                     Dim BonusQtyAttribute As Double = 0
                     Dim BonusAfterAttribute As Double = 0
 
-                    objDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesStockDetail_Insert(dgvRow.Cells(1).Value, intRow + 1, AttributesValue, txtPONo.Text, GetSourceName(Sources.Purchase_Bill)), True)
+                    objDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesStockDetail_Insert(dgvRow.Cells(GridColumns.ProductCode).Value, intRow + 1, AttributesValue, txtPONo.Text, GetSourceName(Sources.Purchase_Bill)), True)
                     ' Attribute stock is keyed by product plus attribute string, and an empty
                     ' string stands for "no attributes". An existing row also has its three
                     ' control accounts overwritten with this row's values.
-                    If objDBConn.ExecuteScalar("Select 1 From [ItemAttributesCurrentStock] Where ProductCode='" & Replace(CStr(dgvRow.Cells(1).Value), "'", "''") & "' And Attributes='" & Replace(AttributesValue, "'", "''") & "'") Is Nothing = True Then
-                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_Insert(dgvRow.Cells(1).Value, AttributesValue, PurchaseQty, NewValueAttribute, InventoryAccount, COGSAccount, IncomeAccount), True)
+                    If objDBConn.ExecuteScalar("Select 1 From [ItemAttributesCurrentStock] Where ProductCode='" & Replace(CStr(dgvRow.Cells(GridColumns.ProductCode).Value), "'", "''") & "' And Attributes='" & Replace(AttributesValue, "'", "''") & "'") Is Nothing = True Then
+                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_Insert(dgvRow.Cells(GridColumns.ProductCode).Value, AttributesValue, PurchaseQty, NewValueAttribute, InventoryAccount, COGSAccount, IncomeAccount), True)
                     Else
-                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateIncrementStock(dgvRow.Cells(1).Value, AttributesValue, PurchaseQty, NewValueAttribute), True)
-                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateAccounts(dgvRow.Cells(1).Value, AttributesValue, InventoryAccount, COGSAccount, IncomeAccount), True)
+                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateIncrementStock(dgvRow.Cells(GridColumns.ProductCode).Value, AttributesValue, PurchaseQty, NewValueAttribute), True)
+                        objDBConn.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateAccounts(dgvRow.Cells(GridColumns.ProductCode).Value, AttributesValue, InventoryAccount, COGSAccount, IncomeAccount), True)
                     End If
                 End If
 
-                AttributesValue = If(dgvRow.Cells(15).Value Is DBNull.Value Or dgvRow.Cells(15).Value Is Nothing, "", dgvRow.Cells(15).Value)
+                AttributesValue = If(dgvRow.Cells(GridColumns.Attributes).Value Is DBNull.Value Or dgvRow.Cells(GridColumns.Attributes).Value Is Nothing, "", dgvRow.Cells(GridColumns.Attributes).Value)
 
-                objDBConn.ExecuteNonQuery(cmd.GetCommand_StockTransfers_Insert(TransNo, intRow + 1, dtpDate.Value, GetSourceName(Sources.Purchase_Bill), 1, dgvRow.Cells(1).Value, AttributesValue, PurchaseQty, LoginedUserName), True)
+                objDBConn.ExecuteNonQuery(cmd.GetCommand_StockTransfers_Insert(TransNo, intRow + 1, dtpDate.Value, GetSourceName(Sources.Purchase_Bill), 1, dgvRow.Cells(GridColumns.ProductCode).Value, AttributesValue, PurchaseQty, LoginedUserName), True)
 
 
                 ' All purchased stock goes to location 1, the same location written to
                 ' StockTransfers above. Rows are keyed by location, product and attribute string.
-                If objDBConn.ExecuteScalar("Select 1 From [StockByLocation] Where LocationCode='" & 1 & "' And ProductCode='" & Replace(CStr(dgvRow.Cells(1).Value), "'", "''") & "' And Attributes='" & Replace(AttributesValue, "'", "''") & "'") Is Nothing = True Then
-                    objDBConn.ExecuteNonQuery(cmd.GetCommand_StockByLocation_Insert(1, dgvRow.Cells(1).Value, AttributesValue, PurchaseQty, NewValue), True)
+                If objDBConn.ExecuteScalar("Select 1 From [StockByLocation] Where LocationCode='" & 1 & "' And ProductCode='" & Replace(CStr(dgvRow.Cells(GridColumns.ProductCode).Value), "'", "''") & "' And Attributes='" & Replace(AttributesValue, "'", "''") & "'") Is Nothing = True Then
+                    objDBConn.ExecuteNonQuery(cmd.GetCommand_StockByLocation_Insert(1, dgvRow.Cells(GridColumns.ProductCode).Value, AttributesValue, PurchaseQty, NewValue), True)
                 Else
-                    objDBConn.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateIncrementStock(1, dgvRow.Cells(1).Value, AttributesValue, PurchaseQty, NewValue), True)
+                    objDBConn.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateIncrementStock(1, dgvRow.Cells(GridColumns.ProductCode).Value, AttributesValue, PurchaseQty, NewValue), True)
                 End If
 
             Next
@@ -278,17 +278,17 @@ Partial Public Class PurchaseBill
                 Dim dgvRow As DataGridViewRow = dgvPurchase.Rows(intRow)
 
                 Dim PackSeparators As Char() = {"x"c, "X"c}
-                Dim LooseUnitsPerPack As Integer = (CInt(dgvRow.Cells(3).Value.ToString.Split(PackSeparators)(0)) * CInt(dgvRow.Cells(3).Value.ToString.Split(PackSeparators)(1)))
+                Dim LooseUnitsPerPack As Integer = (CInt(dgvRow.Cells(GridColumns.PackQuantity).Value.ToString.Split(PackSeparators)(0)) * CInt(dgvRow.Cells(GridColumns.PackQuantity).Value.ToString.Split(PackSeparators)(1)))
 
                 ' IIf evaluates both arguments, so GetProductInventoryAccount runs even when item
                 ' attributes are on and cell 16 is used.
-                AccountCode = IIf(Utility.GlobalOptions.bItemAttributes, dgvRow.Cells(16).Value, GetProductInventoryAccount(dgvRow.Cells(1).Value, True, objDBConn))
-                Dim AttributesValue As String = If(dgvRow.Cells(15).Value Is DBNull.Value Or dgvRow.Cells(15).Value Is Nothing, "", dgvRow.Cells(15).Value)
-                ItemID = dgvRow.Cells(1).Value
-                ItemQuantity = IIf(dgvRow.Cells(4).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(5).Value) * LooseUnitsPerPack, CDbl(dgvRow.Cells(5).Value))
+                AccountCode = IIf(Utility.GlobalOptions.bItemAttributes, dgvRow.Cells(GridColumns.InventoryAccountCode).Value, GetProductInventoryAccount(dgvRow.Cells(GridColumns.ProductCode).Value, True, objDBConn))
+                Dim AttributesValue As String = If(dgvRow.Cells(GridColumns.Attributes).Value Is DBNull.Value Or dgvRow.Cells(GridColumns.Attributes).Value Is Nothing, "", dgvRow.Cells(GridColumns.Attributes).Value)
+                ItemID = dgvRow.Cells(GridColumns.ProductCode).Value
+                ItemQuantity = IIf(dgvRow.Cells(GridColumns.Type).Value.ToString.ToUpper = "PACK", CDbl(dgvRow.Cells(GridColumns.Quantity).Value) * LooseUnitsPerPack, CDbl(dgvRow.Cells(GridColumns.Quantity).Value))
                 ' Each row debits its line value from cell 12 to the row's inventory account. The
                 ' quantity is in loose units, as for stock.
-                DebitAmount = CDbl(dgvRow.Cells(12).Value)
+                DebitAmount = CDbl(dgvRow.Cells(GridColumns.LineTotal).Value)
                 CreditAmount = 0
                 AccountType = AccountTypes.Debitor
 

@@ -168,10 +168,10 @@ Partial Public Class PurchaseBill
             ' These indexes follow the order of the Columns.Add calls above: 3 is PackQuantity, 4
             ' is Type, 11 is ExtraDiscount and 10 is Profit. Inserting or reordering a column
             ' there silently hides or relabels the wrong one.
-            Me.dgvPurchase.Columns(3).Visible = False
-            Me.dgvPurchase.Columns(4).Visible = False
-            Me.dgvPurchase.Columns(11).Visible = False
-        Else : Me.dgvPurchase.Columns(10).HeaderText = "Discount"
+            Me.dgvPurchase.Columns(GridColumns.PackQuantity).Visible = False
+            Me.dgvPurchase.Columns(GridColumns.Type).Visible = False
+            Me.dgvPurchase.Columns(GridColumns.ExtraDiscount).Visible = False
+        Else : Me.dgvPurchase.Columns(GridColumns.Profit).HeaderText = "Discount"
         End If
 
         ' The options are compared as strings, so only a value whose text is "0" hides the field.
