@@ -21,8 +21,7 @@ Partial Public Class NewSaleOrderPharma
         ' 135.
         Dim LineTotal = txtRetailPrice.Text * txtQuantity.Text - (txtQuantity.Text * txtDiscRs.Text)
 
-        Dim SelectedRows As String = GetSelectedAttributesFromGrid(GridViewAttributes, 0)
-        Dim Item2 As String = SelectedRows
+        Dim Attributes As String = GetSelectedAttributesFromGrid(GridViewAttributes, 0)
 
         ' Null accounts become empty strings so the grid never holds DBNull in these cells.
         Dim Inventory As String = If(GridViewAttributes.GetRowCellValue(0, "InventoryAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "InventoryAccount"))
@@ -34,9 +33,9 @@ Partial Public Class NewSaleOrderPharma
             ' An existing row is reused only when product code, type (Loose if none is chosen),
             ' attributes and batch (empty if none) all match. Cells 5, 17 and 13 are the positions
             ' of those values in the Rows.Add call below.
-            If dr.Cells("ProductCode").Value = txtProductCode.Text.Trim And dr.Cells(5).Value.ToString = If(cmbType.SelectedIndex = -1, "Loose", cmbType.SelectedItem.ToString) And dr.Cells(17).Value.ToString = Item2 And dr.Cells(13).Value.ToString = If(cmbBatchNo.SelectedItem, "") And Not txtProductCode.Text.Trim = String.Empty Then
+            If dr.Cells("ProductCode").Value = txtProductCode.Text.Trim And dr.Cells(GridColumns.Type).Value.ToString = If(cmbType.SelectedIndex = -1, "Loose", cmbType.SelectedItem.ToString) And dr.Cells(GridColumns.Attributes).Value.ToString = Attributes And dr.Cells(GridColumns.BatchNo).Value.ToString = If(cmbBatchNo.SelectedItem, "") And Not txtProductCode.Text.Trim = String.Empty Then
 
-                dr.Cells(7).Value = CDbl(dr.Cells(7).Value) + CDbl(txtQuantity.Text)
+                dr.Cells(GridColumns.Quantity).Value = CDbl(dr.Cells(GridColumns.Quantity).Value) + CDbl(txtQuantity.Text)
                 bFound = True
 
             End If
@@ -48,24 +47,24 @@ Partial Public Class NewSaleOrderPharma
         If Not bFound Then
             ' Argument order must follow the grid's column order. The merge check above reads Type
             ' at 5, quantity at 7, Batch No at 13 and attributes at 17.
-            dgvNewSaleOrder.Rows.Add((dgvNewSaleOrder.Rows.Count + 1).ToString,      '"Supplier
+            dgvNewSaleOrder.Rows.Add((dgvNewSaleOrder.Rows.Count + 1).ToString,      '"SR#
                                   txtBarcode.Text,    '"Barcode
-                                  txtProductCode.Text,     '"ID
+                                  txtProductCode.Text,     '"Product Code
                                   SearchLookUpEditProducts.Properties.GetDisplayTextByKeyValue(SearchLookUpEditProducts.EditValue),     '"Name
                                   txtPackQuantity.Text,
                                   cmbType.SelectedItem, '"Type
                                   txtRetailPrice.Text,     '"Retail Price
-                                  txtQuantity.Text, '"New Stock
+                                  txtQuantity.Text, '"Quantity
                                   txtBonus.Text, '"Bonus
                                   txtStockOnHand.Text, '"Stock On Hand
-                                  txtDiscount.Text, '"Discount
+                                  txtDiscount.Text, '"Discount %
                                   txtDiscRs.Text * txtQuantity.Text, '"Discount (Rs)
                                   LineTotal, '"Line total
                                   IIf(cmbBatchNo.Enabled, cmbBatchNo.SelectedItem, ""), '"Batch No
                                   txtQuantity.Text,
                                   IIf(Not ExpiryDate = Nothing, CStandardDate(ExpiryDate), ""), '"Expiry
                                   sCompany, '"Company
-                                  Item2,
+                                  Attributes,
                                   Inventory,
                                   Income, COGS)
         End If
@@ -92,7 +91,7 @@ Partial Public Class NewSaleOrderPharma
 
         ' At least one row always exists here, because a row was either matched or added.
         dgvNewSaleOrder.Rows(dgvNewSaleOrder.Rows.Count - 1).Selected = True
-        dgvNewSaleOrder.CurrentCell = dgvNewSaleOrder.Rows(dgvNewSaleOrder.Rows.Count - 1).Cells(0)
+        dgvNewSaleOrder.CurrentCell = dgvNewSaleOrder.Rows(dgvNewSaleOrder.Rows.Count - 1).Cells(GridColumns.SrNo)
         txtBarcode.Focus()
 
     End Sub
@@ -400,7 +399,7 @@ Partial Public Class NewSaleOrderPharma
         SaveSale()
     End Sub
 
-    Private Sub NewSalePharma_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
+    Private Sub NewSaleOrderPharma_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
         ' Ctrl+B moves focus to the barcode box only for general retail.
         If e.Control And e.KeyCode = Keys.B And BusinessType = BusinessTypes.GeneralRetail Then
             SetFocusWithTextSelected(Me.txtBarcode)
@@ -426,7 +425,7 @@ Partial Public Class NewSaleOrderPharma
                 dgvNewSaleOrder.ClearSelection()
                 ' Column 7 holds the quantity, so Ctrl+Q opens the last row's quantity for
                 ' editing.
-                dgvNewSaleOrder.CurrentCell = dgvNewSaleOrder.Item(7, dgvNewSaleOrder.Rows.Count - 1)
+                dgvNewSaleOrder.CurrentCell = dgvNewSaleOrder.Item(GridColumns.Quantity, dgvNewSaleOrder.Rows.Count - 1)
                 dgvNewSaleOrder.BeginEdit(True)
             End If
         End If
@@ -463,7 +462,7 @@ Partial Public Class NewSaleOrderPharma
         Dim strSql As String = "select Code, Name, Company, Description as Shelf, Specification AS Formulation,case when IsService = 1 then 0 else CurrentStockLoose end as [StockOnHand], '' as BatchNo From ProductsManager Where IsActive = 1"
 
         Dim dt As DataTable = ExecuteDataTable(strSql, Nothing)
-        SearchLookupEdit(SearchLookUpEditProducts, dt, 8, CInt(1000), "Code", "Name", "Code,Name,Company,Shelf,Formulation,StockOnHand", "100,300,300,100,100,100", "Code,Name,Company,Shelf,Formulation,StockOnHand", "Name", "")
+        SearchLookupEdit(SearchLookUpEditProducts, dt, 8, 1000, "Code", "Name", "Code,Name,Company,Shelf,Formulation,StockOnHand", "100,300,300,100,100,100", "Code,Name,Company,Shelf,Formulation,StockOnHand", "Name", "")
 
     End Sub
 
@@ -475,10 +474,9 @@ Partial Public Class NewSaleOrderPharma
     Private Sub btnConvertToSale_Click(sender As Object, e As EventArgs) Handles btnConvertToSale.Click
         ' The new sale form is opened with this order's ID as its invoice ID and bConvertToSale
         ' set.
-        Dim InvoiceID = txtSaleOrderID.Text
         Dim frmSale As New NewSalePharma
         frmSale.bConvertToSale = True
-        frmSale.InvoiceID = InvoiceID
+        frmSale.InvoiceID = txtSaleOrderID.Text
 
         frmSale.MdiParent = My.Forms.MDIMain
         frmSale.Show()

@@ -37,9 +37,9 @@ Partial Public Class NewSalePharma
 
         Dim strAttributesSelected As String = GetSelectedAttributesFromGrid(GridViewAttributes, 0)
 
-        Dim IncomeAccountCode As String = If(GridViewAttributes.GetRowCellValue(0, "InventoryAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "InventoryAccount"))
-        Dim COGSAccountCode As String = If(GridViewAttributes.GetRowCellValue(0, "IncomeAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "IncomeAccount"))
-        Dim InventoryAccountCode As String = If(GridViewAttributes.GetRowCellValue(0, "COGSAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "COGSAccount"))
+        Dim InventoryAccountCode As String = If(GridViewAttributes.GetRowCellValue(0, "InventoryAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "InventoryAccount"))
+        Dim IncomeAccountCode As String = If(GridViewAttributes.GetRowCellValue(0, "IncomeAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "IncomeAccount"))
+        Dim COGSAccountCode As String = If(GridViewAttributes.GetRowCellValue(0, "COGSAccount") Is DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "COGSAccount"))
         'Validate Row
 
         Dim bItemexist As Boolean = False
@@ -81,9 +81,9 @@ Partial Public Class NewSalePharma
                            IIf(dtExpiry <> Nothing, CStandardDate(dtExpiry), ""),
                               strCompany,
                               strAttributesSelected,
+                              InventoryAccountCode,
                               IncomeAccountCode,
-                              COGSAccountCode,
-                              InventoryAccountCode
+                              COGSAccountCode
                               )
         End If
 
@@ -382,7 +382,7 @@ Partial Public Class NewSalePharma
                 dgvNewSale.ClearSelection()
                 ' Column 7 is GridColumns.Quantity, so Ctrl+Q opens the last row's quantity for
                 ' editing.
-                dgvNewSale.CurrentCell = dgvNewSale.Item(7, dgvNewSale.Rows.Count - 1)
+                dgvNewSale.CurrentCell = dgvNewSale.Item(GridColumns.Quantity, dgvNewSale.Rows.Count - 1)
                 dgvNewSale.BeginEdit(True)
             End If
         End If
