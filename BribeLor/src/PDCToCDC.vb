@@ -137,20 +137,20 @@ Public Class PDCToCDC
                 Dim SourceName As String = GetSourceName(Sources.Close_PDC_Payable)
                 Dim SourceID As Long = PDCID
                 Narration = CardName & "; Cheque No: " & txtChequeNo.Text & ", Bank Name: " & txtBank.Text
-                Dim GroupItemId As Long = -1, ItemId As Long = -1, Rate As Double = -1, TransNo As Long, CardID As Long = -1, BankCashID As Long = -1, WarehouseID As Long = -1
+                Dim CardID As Long = -1, ItemID As Long = -1, ItemQuantity As Double = -1, SupplierPurchaseID As Long, CustomerPurchaseID As Long = -1, PDCPayableID As Long = -1, PDCReceivableID As Long = -1
                 ' The opening balance is read before posting and the closing balance after. All
                 ' three calls use DBConn, so they see the uncommitted change. Moving the reads
                 ' around the post would record the wrong balances.
                 g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
                 g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Creditor, g_SelectedCompanyCode, Me.Amount, 0, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
-                InsertJournalEntry(JournalID, EntryDate, SourceName, SourceID, Account, GroupItemId, ItemId, Rate, TransNo, CardID, BankCashID, WarehouseID, Narration, Me.Amount, 0, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+                InsertJournalEntry(JournalID, EntryDate, SourceName, SourceID, Account, CardID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, Me.Amount, 0, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
                 Account = AccountCode
                 g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
                 g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Debitor, g_SelectedCompanyCode, 0, Me.Amount, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
-                InsertJournalEntry(JournalID, EntryDate, SourceName, SourceID, Account, GroupItemId, ItemId, Rate, TransNo, CardID, BankCashID, WarehouseID, Narration, 0, Me.Amount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+                InsertJournalEntry(JournalID, EntryDate, SourceName, SourceID, Account, CardID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, 0, Me.Amount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
 
             Else
@@ -160,18 +160,18 @@ Public Class PDCToCDC
                 Dim SourceName As String = GetSourceName(Sources.Close_PDC_Receivable)
                 Dim SourceID As Long = PDCID
                 Narration = CardName & "; Cheque No: " & txtChequeNo.Text & ", Bank Name: " & txtBank.Text
-                Dim GroupItemId As Long = -1, ItemId As Long = -1, Rate As Double = -1, TransNo As Long, CardID As Long = -1, BankCashID As Long = -1, WarehouseID As Long = -1
+                Dim CardID As Long = -1, ItemID As Long = -1, ItemQuantity As Double = -1, SupplierPurchaseID As Long, CustomerPurchaseID As Long = -1, PDCPayableID As Long = -1, PDCReceivableID As Long = -1
                 Account = Account2
                 g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
                 g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Debitor, g_SelectedCompanyCode, 0, Me.Amount, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
-                InsertJournalEntry(JournalID, EntryDate, SourceName, SourceID, Account, GroupItemId, ItemId, Rate, TransNo, CardID, BankCashID, WarehouseID, Narration, 0, Me.Amount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+                InsertJournalEntry(JournalID, EntryDate, SourceName, SourceID, Account, CardID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, 0, Me.Amount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
                 Account = AccountCode
                 g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
                 g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Debitor, g_SelectedCompanyCode, Me.Amount, 0, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
-                InsertJournalEntry(JournalID, EntryDate, SourceName, SourceID, Account, GroupItemId, ItemId, Rate, TransNo, CardID, BankCashID, WarehouseID, Narration, Me.Amount, 0, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+                InsertJournalEntry(JournalID, EntryDate, SourceName, SourceID, Account, CardID, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, Me.Amount, 0, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
             End If
             DBConn.CommitTransaction()

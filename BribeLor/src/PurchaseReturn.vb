@@ -804,19 +804,19 @@ AttributeValidationSkip:
 
             Dim ItemID As Long = -1
             Dim Quantity As Double = -1
-            Dim DebitAmount As Long = -1
-            Dim LocationID As Long = -1
-            Dim SalespersonCode As Long = -1
+            Dim CustomerPurchaseID As Long = -1
+            Dim PDCPayableID As Long = -1
+            Dim PDCReceivableID As Long = -1
 
 
             'Credit Account
             Dim VoucherDate As String = CStandardDate(dtpDate.Value)
             Dim Reference As String = GetSourceName(Sources.Purchase_Return)
-            ' SourceID, PartyID and InvoiceID are Long, so a non-numeric PRID or supplier code
+            ' SourceID, PartyID and SupplierPurchaseID are Long, so a non-numeric PRID or supplier code
             ' throws here and rolls back the save.
             Dim SourceID As Long = txtPRID.Text
             Dim PartyID As Long = Me.lkpSuppliers.EditValue
-            Dim InvoiceID As Long = txtPRID.Text
+            Dim SupplierPurchaseID As Long = txtPRID.Text
             Dim AccountCode As String = PaidAccount
             Dim AccountDescription As String = "Purchase Return # " & txtPRID.Text
             Dim CreditAmount As Double = PurchaseTotal
@@ -825,7 +825,7 @@ AttributeValidationSkip:
             g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, dbCon)
             g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, CreditAmount, DebitCreditAmount, dbCon)
             g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, dbCon)
-            InsertJournalEntry(VoucherNo, VoucherDate, Reference, SourceID, AccountCode, PartyID, ItemID, Quantity, InvoiceID, DebitAmount, LocationID, SalespersonCode, AccountDescription, CreditAmount, DebitCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon)
+            InsertJournalEntry(VoucherNo, VoucherDate, Reference, SourceID, AccountCode, PartyID, ItemID, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, AccountDescription, CreditAmount, DebitCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon)
             'populate voucher accounts data here
             g_AccountsListForVoucher.Add(New AccountInfoForVoucher(AccountCode, GetAccountNameForCode(AccountCode, dbCon), AccountDescription, CreditAmount, DebitCreditAmount))
 
@@ -846,7 +846,7 @@ AttributeValidationSkip:
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, CreditAmount, DebitCreditAmount, dbCon)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, dbCon)
 
-                InsertJournalEntry(VoucherNo, VoucherDate, Reference, SourceID, AccountCode, PartyID, ItemID, Quantity, InvoiceID, DebitAmount, LocationID, SalespersonCode, AccountDescription, CreditAmount, DebitCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, selected_attributes_ids)
+                InsertJournalEntry(VoucherNo, VoucherDate, Reference, SourceID, AccountCode, PartyID, ItemID, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, AccountDescription, CreditAmount, DebitCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, selected_attributes_ids)
 
                 'populate voucher accounts data here
                 g_AccountsListForVoucher.Add(New AccountInfoForVoucher(AccountCode, GetAccountNameForCode(AccountCode, dbCon), AccountDescription, CreditAmount, DebitCreditAmount))

@@ -435,11 +435,11 @@ Public Class Recovery
                 VoucherID = LastRVID
                 Narration = "Receipt Voucher # " & LastRVID
                 PersonId = CLng(lkpCustomers.EditValue)
-                Dim OperationID As Long = -1
-                Dim Amount As Double = -1
-                Dim RefPersonID As Long = -1
-                Dim SaleAccountCode As Long = -1
-                Dim CommissionAmount As Long = -1
+                Dim ItemID As Long = -1
+                Dim ItemQuantity As Double = -1
+                Dim SupplierPurchaseID As Long = -1
+                Dim CustomerPurchaseID As Long = -1
+                Dim PDCPayableID As Long = -1
                 Dim InstrumentID As Long = -1
 
 
@@ -456,7 +456,7 @@ Public Class Recovery
                     InstrumentID = -1
                 End If
 
-                RefPersonID = -1
+                SupplierPurchaseID = -1
 
                 Dim DebitAmount As Double = OrdersTotalRecovered
 
@@ -468,7 +468,7 @@ Public Class Recovery
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
 
-                InsertJournalEntry(CollectionJournalID, TransactionDate, VoucherType, VoucherID, AccountCode, PersonId, OperationID, Amount, RefPersonID, SaleAccountCode, CommissionAmount, InstrumentID, Narration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+                InsertJournalEntry(CollectionJournalID, TransactionDate, VoucherType, VoucherID, AccountCode, PersonId, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, InstrumentID, Narration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
 
                 Dim TotalAmount As String
@@ -483,7 +483,7 @@ Public Class Recovery
                 ' The second entry credits the customer's receivable account by the same amount
                 ' under the same journal ID, so the voucher balances.
                 AccountCode = CustomerReceivableAccount
-                SaleAccountCode = OrderId
+                CustomerPurchaseID = OrderId
                 DebitAmount = 0
                 CreditAmount = OrdersTotalRecovered
                 AccountType = AccountTypes.Debitor
@@ -492,7 +492,7 @@ Public Class Recovery
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
 
-                InsertJournalEntry(CollectionJournalID, TransactionDate, VoucherType, VoucherID, AccountCode, PersonId, OperationID, Amount, RefPersonID, SaleAccountCode, CommissionAmount, InstrumentID, Narration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+                InsertJournalEntry(CollectionJournalID, TransactionDate, VoucherType, VoucherID, AccountCode, PersonId, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, InstrumentID, Narration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
 
                 DBConn.CommitTransaction()

@@ -811,17 +811,17 @@ Public Class SaleReturn
             ' The receivable line carries no product, so prodID and prodQty stay -1 for it.
             Dim prodID As Int64 = -1
             Dim prodQty As Double = -1
-            Dim empID As Int64 = -1
-            Dim refID As Int64 = -1
-            Dim refType As Int64 = -1
-            Dim vendorID As Int64
+            Dim customerPurchaseID As Int64 = -1
+            Dim pdcPayableID As Int64 = -1
+            Dim pdcReceivableID As Int64 = -1
+            Dim supplierPurchaseID As Int64
             Dim strTransactionDate As String = CStandardDate(dtpDate.Value)
             Dim strSourceName As String = CStr(GetSourceName(Sources.Sale_Return))
             Dim iSourceID As Int64 = CLng(txtSRID.Text)
             Dim iCustomerCode As Int64 = CLng(If(lkpCustomers.EditValue Is Nothing, -1, lkpCustomers.EditValue))
 
-            ' empID is given the return ID for every journal line of this return.
-            empID = CLng(txtSRID.Text)
+            ' customerPurchaseID is given the return ID for every journal line of this return.
+            customerPurchaseID = CLng(txtSRID.Text)
 
             ' The customer's receivable account, or petty cash when no customer is chosen, is
             ' credited with the whole total after the deduction percentage. The per-row postings
@@ -837,7 +837,7 @@ Public Class SaleReturn
             g_AccountOpeningBalance = GetAccountClosingBalance(strDebitAccount, g_SelectedCompanyCode, dbCon)
             g_DebitOrCreditAmount = DebitOrCreditAccount(strDebitAccount, AccountType, g_SelectedCompanyCode, dDebitAmount, dCreditAmount, dbCon)
             g_AccountClosingBalance = GetAccountClosingBalance(strDebitAccount, g_SelectedCompanyCode, dbCon)
-            InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strDebitAccount, iCustomerCode, prodID, prodQty, vendorID, empID, refID, refType, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, "")
+            InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strDebitAccount, iCustomerCode, prodID, prodQty, supplierPurchaseID, customerPurchaseID, pdcPayableID, pdcReceivableID, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, "")
             g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(strDebitAccount, GetAccountNameForCode(strDebitAccount, dbCon), strNarration, dDebitAmount, dCreditAmount))
 
             ' For each row, inventory is debited at cost, income is debited with the line total,
@@ -868,7 +868,7 @@ Public Class SaleReturn
                 g_DebitOrCreditAmount = DebitOrCreditAccount(strDebitAccount, AccountType, g_SelectedCompanyCode, dDebitAmount, dCreditAmount, dbCon)
                 g_AccountClosingBalance = GetAccountClosingBalance(strDebitAccount, g_SelectedCompanyCode, dbCon)
 
-                InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strDebitAccount, iCustomerCode, prodID, prodQty, vendorID, empID, refID, refType, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, strAttributes)
+                InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strDebitAccount, iCustomerCode, prodID, prodQty, supplierPurchaseID, customerPurchaseID, pdcPayableID, pdcReceivableID, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, strAttributes)
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(strDebitAccount, GetAccountNameForCode(strDebitAccount, dbCon), strNarration, dDebitAmount, dCreditAmount))
 
                 '   Income
@@ -883,7 +883,7 @@ Public Class SaleReturn
                 g_DebitOrCreditAmount = DebitOrCreditAccount(strDebitAccount, AccountType, g_SelectedCompanyCode, dDebitAmount, dCreditAmount, dbCon)
                 g_AccountClosingBalance = GetAccountClosingBalance(strDebitAccount, g_SelectedCompanyCode, dbCon)
 
-                InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strDebitAccount, iCustomerCode, prodID, prodQty, vendorID, empID, refID, refType, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, strAttributes)
+                InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strDebitAccount, iCustomerCode, prodID, prodQty, supplierPurchaseID, customerPurchaseID, pdcPayableID, pdcReceivableID, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, strAttributes)
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(strDebitAccount, GetAccountNameForCode(strDebitAccount, dbCon), strNarration, dDebitAmount, dCreditAmount))
 
                 '   COGS
@@ -899,7 +899,7 @@ Public Class SaleReturn
                 g_DebitOrCreditAmount = DebitOrCreditAccount(strDebitAccount, AccountType, g_SelectedCompanyCode, dDebitAmount, dCreditAmount, dbCon)
                 g_AccountClosingBalance = GetAccountClosingBalance(strDebitAccount, g_SelectedCompanyCode, dbCon)
 
-                InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strDebitAccount, iCustomerCode, prodID, prodQty, vendorID, empID, refID, refType, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, strAttributes)
+                InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strDebitAccount, iCustomerCode, prodID, prodQty, supplierPurchaseID, customerPurchaseID, pdcPayableID, pdcReceivableID, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, strAttributes)
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(strDebitAccount, GetAccountNameForCode(strDebitAccount, dbCon), strNarration, dDebitAmount, dCreditAmount))
 
             Next

@@ -174,10 +174,10 @@ Public Class TransferStock
                         g_AccountsListForVoucher.Clear()
                         Dim Account As String
                         Dim Product As Long = -1
-                        Dim Loose As Double = -1
-                        Dim Supplier As Long = -1
-                        Dim Location As Long = -1
-                        Dim Bank As Long = -1
+                        Dim Quantity As Double = -1
+                        Dim CustomerPurchaseID As Long = -1
+                        Dim PDCPayableID As Long = -1
+                        Dim PDCReceivableID As Long = -1
                         Dim TransactionDate As String = CStandardDate(dtpDate.Value)
                         Dim AccountType As AccountTypes
                         Dim Credit As Double
@@ -185,8 +185,8 @@ Public Class TransferStock
                         Dim SourceName As String = GetSourceName(Sources.Stock_Transfer)
                         ' A non-numeric transfer number throws here and rolls back the whole save.
                         Dim DocNo As Long = CLng(txtTransferNo.Text)
-                        Dim Attribute As Long = -1
-                        Dim CostPriceAttributeID As Long = -1
+                        Dim CardID As Long = -1
+                        Dim SupplierPurchaseID As Long = -1
                         Dim Narration As String = "Stock Transfer # " + txtTransferNo.Text
 
                         ' The two entries carry totalAmount on opposite sides, so each line's
@@ -195,7 +195,7 @@ Public Class TransferStock
                         ' The item code is converted to Long. A non-numeric code throws and rolls
                         ' back every line.
                         Product = Itemnumber
-                        Loose = QuantityTransfer
+                        Quantity = QuantityTransfer
                         Credit = 0
                         Debit = totalAmount
                         AccountType = AccountTypes.Debitor
@@ -205,19 +205,19 @@ Public Class TransferStock
                         g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
                         g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountType, g_SelectedCompanyCode, Credit, Debit, d_cmd)
                         g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
-                        InsertJournalEntry(cashTransactionID, TransactionDate, SourceName, DocNo, Account, Attribute, Product, Loose, CostPriceAttributeID, Supplier, Location, Bank, Narration, Credit, Debit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, d_cmd, AttributesSelected)
+                        InsertJournalEntry(cashTransactionID, TransactionDate, SourceName, DocNo, Account, CardID, Product, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, Credit, Debit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, d_cmd, AttributesSelected)
                         g_AccountsListForVoucher.Add(New AccountInfoForVoucher(Account, GetAccountNameForCode(Account, d_cmd), Narration, Credit, Debit))
 
                         Account = GridViewInventory.GetRowCellValue(LoopI, "InventoryDebitAccount")
                         Product = Itemnumber
-                        Loose = QuantityTransfer
+                        Quantity = QuantityTransfer
                         Credit = totalAmount
                         Debit = 0
                         AccountType = AccountTypes.Debitor
                         g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
                         g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountType, g_SelectedCompanyCode, Credit, Debit, d_cmd)
                         g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
-                        InsertJournalEntry(cashTransactionID, TransactionDate, SourceName, DocNo, Account, Attribute, Product, Loose, CostPriceAttributeID, Supplier, Location, Bank, Narration, Credit, Debit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, d_cmd, AttributesSelected)
+                        InsertJournalEntry(cashTransactionID, TransactionDate, SourceName, DocNo, Account, CardID, Product, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, Credit, Debit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, d_cmd, AttributesSelected)
                         g_AccountsListForVoucher.Add(New AccountInfoForVoucher(Account, GetAccountNameForCode(Account, d_cmd), Narration, Credit, Debit))
 
 

@@ -172,18 +172,18 @@ Public Class ViewPDCs
             ' One journal ID groups the header line and every per-bill line of this reversal.
             Dim TransactionJournal As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
 
-            Dim tempHighestPayableID As Long
-            Dim tempHighestIssuedStockID As Double
-            Dim tempHighestPaymentID As Long
-            Dim tempHighestSaleID As Long
-            Dim tempHighRecoveryID As Long
+            Dim ItemID As Long
+            Dim ItemQuantity As Double
+            Dim PDCReceivableID As Long
+            Dim SupplierPurchaseID As Long
+            Dim PDCPayableID As Long
             Dim TransactionDetail As String
             Dim SourceName As String
             Dim SourceID As Long
             Dim AccountCode As String
             Dim AccountType As AccountTypes
             Dim PartyCode As Long
-            Dim CashBook_BankBookID As Long
+            Dim CustomerPurchaseID As Long
             Dim DebitAmount As Double
             Dim CreditAmount As Double
             Dim InsertDate As String
@@ -206,12 +206,11 @@ Public Class ViewPDCs
             PartyCode = SupplierCode
             ' All linked-ID arguments start at -1. Only those set afterwards carry a value into
             ' InsertJournalEntry.
-            tempHighestPayableID = -1 : tempHighestIssuedStockID = -1 : tempHighestSaleID = -1 : CashBook_BankBookID = -1 : tempHighRecoveryID = -1 : tempHighestPaymentID = -1
+            ItemID = -1 : ItemQuantity = -1 : SupplierPurchaseID = -1 : CustomerPurchaseID = -1 : PDCPayableID = -1 : PDCReceivableID = -1
             AccountCode = ReceiveFromAccount
             AccountType = AccountTypes.Creditor
-            ' The PDC ID travels in the tempHighRecoveryID argument.
-            tempHighRecoveryID = pdcID
-            tempHighestSaleID = -1
+            PDCPayableID = pdcID
+            SupplierPurchaseID = -1
             ' One debit of the whole cheque goes to the PDC payables account, then the loop posts
             ' one credit per bill, all under the same TransactionJournal. Example: a 500 cheque
             ' applied as 300 and 200 gives a debit of 500 and credits of 300 and 200.
@@ -222,7 +221,7 @@ Public Class ViewPDCs
             g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
             g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBConn)
             g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
-            InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, tempHighestPayableID, tempHighestIssuedStockID, tempHighestSaleID, CashBook_BankBookID, tempHighRecoveryID, tempHighestPaymentID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+            InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
             'Now Update the Main table (Paid to Supplier) Record
             For Each drPayment As DataRow In dtPayment.Rows
@@ -236,9 +235,7 @@ Public Class ViewPDCs
 
                 TransactionDetail = "Reversal Payment Voucher # " & PVID
                 AccountCode = PayFromAccount
-                ' The bill's POID travels in the tempHighestSaleID argument and is replaced on
-                ' each pass.
-                tempHighestSaleID = POID
+                SupplierPurchaseID = POID
                 DebitAmount = 0
                 CreditAmount = AppliedAmount
                 AccountType = AccountTypes.Creditor
@@ -246,7 +243,7 @@ Public Class ViewPDCs
                 g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
-                InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, tempHighestPayableID, tempHighestIssuedStockID, tempHighestSaleID, CashBook_BankBookID, tempHighRecoveryID, tempHighestPaymentID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+                InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
             Next
 
@@ -300,18 +297,18 @@ Public Class ViewPDCs
 
             Dim TransactionJournal As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
 
-            Dim tempHighestPayableID As Long
-            Dim tempHighestIssuedStockID As Double
-            Dim tempHighestPaymentID As Long
-            Dim tempHighestSaleID As Long
-            Dim tempHighRecoveryID As Long
+            Dim ItemID As Long
+            Dim ItemQuantity As Double
+            Dim PDCReceivableID As Long
+            Dim SupplierPurchaseID As Long
+            Dim PDCPayableID As Long
             Dim TransactionDetail As String
             Dim SourceName As String
             Dim SourceID As Long
             Dim AccountCode As String
             Dim AccountType As AccountTypes
             Dim PartyCode As Long
-            Dim CashBook_BankBookID As Long
+            Dim CustomerPurchaseID As Long
             Dim DebitAmount As Double
             Dim CreditAmount As Double
             Dim InsertDate As String
@@ -328,17 +325,17 @@ Public Class ViewPDCs
             SourceID = PVID
             TransactionDetail = "Reversal Payment Voucher # " & PVID
             PartyCode = CustomerCode
-            tempHighestPayableID = -1 : tempHighestIssuedStockID = -1 : tempHighestSaleID = -1 : CashBook_BankBookID = -1 : tempHighRecoveryID = -1 : tempHighestPaymentID = -1
+            ItemID = -1 : ItemQuantity = -1 : SupplierPurchaseID = -1 : CustomerPurchaseID = -1 : PDCPayableID = -1 : PDCReceivableID = -1
             AccountCode = ReceiveFromAccount
             AccountType = AccountTypes.Creditor
-            tempHighRecoveryID = pdcID
-            tempHighestSaleID = -1
+            PDCPayableID = pdcID
+            SupplierPurchaseID = -1
             DebitAmount = TotalAmount
             CreditAmount = 0
             g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
             g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBConn)
             g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
-            InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, tempHighestPayableID, tempHighestIssuedStockID, tempHighestSaleID, CashBook_BankBookID, tempHighRecoveryID, tempHighestPaymentID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+            InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
             'Now Update the Main table (Paid to Customer) Record
             For Each drPayment As DataRow In dtPayment.Rows
@@ -352,7 +349,7 @@ Public Class ViewPDCs
 
                 TransactionDetail = "Reversal Payment Voucher # " & PVID
                 AccountCode = PayFromAccount
-                tempHighestSaleID = POID
+                SupplierPurchaseID = POID
                 DebitAmount = 0
                 CreditAmount = AppliedAmount
                 ' The customer account is posted as Debitor, while the header posting to the PDC
@@ -362,7 +359,7 @@ Public Class ViewPDCs
                 g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
-                InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, tempHighestPayableID, tempHighestIssuedStockID, tempHighestSaleID, CashBook_BankBookID, tempHighRecoveryID, tempHighestPaymentID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+                InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
             Next
 
@@ -415,18 +412,18 @@ Public Class ViewPDCs
 
             Dim TransactionJournal As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
 
-            Dim tempHighestPayableID As Long
-            Dim tempHighestIssuedStockID As Double
-            Dim tempHighestPaymentID As Long
-            Dim tempHighestSaleID As Long
-            Dim tempHighRecoveryID As Long
+            Dim ItemID As Long
+            Dim ItemQuantity As Double
+            Dim PDCReceivableID As Long
+            Dim SupplierPurchaseID As Long
+            Dim PDCPayableID As Long
             Dim TransactionDetail As String
             Dim SourceName As String
             Dim SourceID As Long
             Dim AccountCode As String
             Dim AccountType As AccountTypes
             Dim PartyCode As Long
-            Dim CashBook_BankBookID As Long
+            Dim CustomerPurchaseID As Long
             Dim DebitAmount As Double
             Dim CreditAmount As Double
             Dim InsertDate As String
@@ -444,20 +441,19 @@ Public Class ViewPDCs
             SourceID = RVID
             TransactionDetail = "Reversal Receipt Voucher # " & RVID
             PartyCode = CustomerCode
-            tempHighestPayableID = -1 : tempHighestIssuedStockID = -1 : tempHighestSaleID = -1 : CashBook_BankBookID = -1 : tempHighRecoveryID = -1 : tempHighestPaymentID = -1
+            ItemID = -1 : ItemQuantity = -1 : SupplierPurchaseID = -1 : CustomerPurchaseID = -1 : PDCPayableID = -1 : PDCReceivableID = -1
             AccountCode = PayFromAccount
             AccountType = AccountTypes.Debitor
-            ' Here the PDC ID travels in the tempHighestPaymentID argument. The whole cheque is
-            ' credited to the PDC receivables account, and the loop debits the party account per
-            ' sale.
-            tempHighestPaymentID = pdcID
-            tempHighestSaleID = -1
+            ' The whole cheque is credited to the PDC receivables account, and the loop debits
+            ' the party account per sale.
+            PDCReceivableID = pdcID
+            SupplierPurchaseID = -1
             DebitAmount = 0
             CreditAmount = TotalAmount
             g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
             g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBConn)
             g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
-            InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, tempHighestPayableID, tempHighestIssuedStockID, tempHighestSaleID, CashBook_BankBookID, tempHighRecoveryID, tempHighestPaymentID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+            InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
             'Now Update the Main table (Receive from Customer) Record
             For Each drRecovery As DataRow In dtRecovery.Rows
@@ -471,9 +467,7 @@ Public Class ViewPDCs
 
                 TransactionDetail = "Reversal Receipt Voucher # " & RVID
                 AccountCode = ReceiveFromAccount
-                ' SaleID travels in the CashBook_BankBookID argument; tempHighestSaleID stays -1
-                ' for these lines.
-                CashBook_BankBookID = SaleID
+                CustomerPurchaseID = SaleID
                 DebitAmount = AppliedAmount
                 CreditAmount = 0
                 AccountType = AccountTypes.Debitor
@@ -481,7 +475,7 @@ Public Class ViewPDCs
                 g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
-                InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, tempHighestPayableID, tempHighestIssuedStockID, tempHighestSaleID, CashBook_BankBookID, tempHighRecoveryID, tempHighestPaymentID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+                InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
             Next
 
@@ -532,18 +526,18 @@ Public Class ViewPDCs
 
             Dim TransactionJournal As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
 
-            Dim tempHighestPayableID As Long
-            Dim tempHighestIssuedStockID As Double
-            Dim tempHighestPaymentID As Long
-            Dim tempHighestSaleID As Long
-            Dim tempHighRecoveryID As Long
+            Dim ItemID As Long
+            Dim ItemQuantity As Double
+            Dim PDCReceivableID As Long
+            Dim SupplierPurchaseID As Long
+            Dim PDCPayableID As Long
             Dim TransactionDetail As String
             Dim SourceName As String
             Dim SourceID As Long
             Dim AccountCode As String
             Dim AccountType As AccountTypes
             Dim PartyCode As Long
-            Dim CashBook_BankBookID As Long
+            Dim CustomerPurchaseID As Long
             Dim DebitAmount As Double
             Dim CreditAmount As Double
             Dim InsertDate As String
@@ -560,17 +554,17 @@ Public Class ViewPDCs
             SourceID = RVID
             TransactionDetail = "Reversal Receipt Voucher # " & RVID
             PartyCode = SupplierCode
-            tempHighestPayableID = -1 : tempHighestIssuedStockID = -1 : tempHighestSaleID = -1 : CashBook_BankBookID = -1 : tempHighRecoveryID = -1 : tempHighestPaymentID = -1
+            ItemID = -1 : ItemQuantity = -1 : SupplierPurchaseID = -1 : CustomerPurchaseID = -1 : PDCPayableID = -1 : PDCReceivableID = -1
             AccountCode = PayFromAccount
             AccountType = AccountTypes.Debitor
-            tempHighestPaymentID = pdcID
-            tempHighestSaleID = -1
+            PDCReceivableID = pdcID
+            SupplierPurchaseID = -1
             DebitAmount = 0
             CreditAmount = TotalAmount
             g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
             g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBConn)
             g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
-            InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, tempHighestPayableID, tempHighestIssuedStockID, tempHighestSaleID, CashBook_BankBookID, tempHighRecoveryID, tempHighestPaymentID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+            InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
             'Now Update the Main table (Receive From Supplier) Record
             For Each drRecovery As DataRow In dtRecovery.Rows
@@ -581,7 +575,7 @@ Public Class ViewPDCs
 
                 TransactionDetail = "Reversal Receipt Voucher # " & RVID
                 AccountCode = ReceiveFromAccount
-                CashBook_BankBookID = SaleID
+                CustomerPurchaseID = SaleID
                 DebitAmount = AppliedAmount
                 CreditAmount = 0
                 ' The supplier account is posted as Creditor here, unlike the customer receipt
@@ -591,7 +585,7 @@ Public Class ViewPDCs
                 g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
-                InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, tempHighestPayableID, tempHighestIssuedStockID, tempHighestSaleID, CashBook_BankBookID, tempHighRecoveryID, tempHighestPaymentID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+                InsertJournalEntry(TransactionJournal, InsertDate, SourceName, SourceID, AccountCode, PartyCode, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, TransactionDetail, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
             Next
 
