@@ -809,7 +809,7 @@ AttributeValidationSkip:
             Dim PDCReceivableID As Long = -1
 
 
-            'Credit Account
+            'Debit Account
             Dim VoucherDate As String = CStandardDate(dtpDate.Value)
             Dim Reference As String = GetSourceName(Sources.Purchase_Return)
             ' SourceID, PartyID and SupplierPurchaseID are Long, so a non-numeric PRID or supplier code
@@ -819,17 +819,17 @@ AttributeValidationSkip:
             Dim SupplierPurchaseID As Long = txtPRID.Text
             Dim AccountCode As String = PaidAccount
             Dim AccountDescription As String = "Purchase Return # " & txtPRID.Text
-            Dim CreditAmount As Double = PurchaseTotal
-            Dim DebitCreditAmount As Double = 0    'this is actual amount to be placed in either debit or credit column for this account
+            Dim DebitAmount As Double = PurchaseTotal
+            Dim CreditAmount As Double = 0
             Dim AccountType As AccountTypes = AccountTypes.Creditor
             g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, dbCon)
-            g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, CreditAmount, DebitCreditAmount, dbCon)
+            g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, dbCon)
             g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, dbCon)
-            InsertJournalEntry(VoucherNo, VoucherDate, Reference, SourceID, AccountCode, PartyID, ItemID, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, AccountDescription, CreditAmount, DebitCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon)
+            InsertJournalEntry(VoucherNo, VoucherDate, Reference, SourceID, AccountCode, PartyID, ItemID, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, AccountDescription, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon)
             'populate voucher accounts data here
-            g_AccountsListForVoucher.Add(New AccountInfoForVoucher(AccountCode, GetAccountNameForCode(AccountCode, dbCon), AccountDescription, CreditAmount, DebitCreditAmount))
+            g_AccountsListForVoucher.Add(New AccountInfoForVoucher(AccountCode, GetAccountNameForCode(AccountCode, dbCon), AccountDescription, DebitAmount, CreditAmount))
 
-            'Debit Accounts
+            'Credit Accounts
             For row As Integer = 0 To dgvPR.Rows.Count - 1
                 Dim drow As DataGridViewRow = dgvPR.Rows(row)
 
@@ -838,18 +838,18 @@ AttributeValidationSkip:
                 Dim selected_attributes_ids As String = drow.Cells(11).Value
                 ItemID = drow.Cells(2).Value
                 Quantity = drow.Cells(7).Value
-                CreditAmount = 0
-                DebitCreditAmount = drow.Cells(9).Value
+                DebitAmount = 0
+                CreditAmount = drow.Cells(9).Value
                 AccountType = AccountTypes.Debitor
                 'g_DebitOrCreditAmount has actual amount to be placed in either debit or credit column for this account which is returned by this method
                 g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, dbCon)
-                g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, CreditAmount, DebitCreditAmount, dbCon)
+                g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, dbCon)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, dbCon)
 
-                InsertJournalEntry(VoucherNo, VoucherDate, Reference, SourceID, AccountCode, PartyID, ItemID, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, AccountDescription, CreditAmount, DebitCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, selected_attributes_ids)
+                InsertJournalEntry(VoucherNo, VoucherDate, Reference, SourceID, AccountCode, PartyID, ItemID, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, AccountDescription, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, selected_attributes_ids)
 
                 'populate voucher accounts data here
-                g_AccountsListForVoucher.Add(New AccountInfoForVoucher(AccountCode, GetAccountNameForCode(AccountCode, dbCon), AccountDescription, CreditAmount, DebitCreditAmount))
+                g_AccountsListForVoucher.Add(New AccountInfoForVoucher(AccountCode, GetAccountNameForCode(AccountCode, dbCon), AccountDescription, DebitAmount, CreditAmount))
             Next
 
             dbCon.CommitTransaction()

@@ -386,12 +386,11 @@ Public Class Recovery
                 Dim LastRVID As Long = CLng(txtRVID.Text)
 
                 Dim CustomerReceivableAccount As String = GetCustomerReceivableAccount(lkpCustomers.EditValue, True)
-                Dim CreditAccount, DebitAccount As String
+                Dim PDCReceivablesAccount, DebitAccount As String
 
                 DebitAccount = lkpPaymentAccount.EditValue
-                ' CreditAccount holds the default PDC receivables account. It is only debited, and
-                ' only for a post-dated cheque.
-                CreditAccount = GetDefaultPDCReceivablesAccount()
+                ' The PDC receivables account is only debited, and only for a post-dated cheque.
+                PDCReceivablesAccount = GetDefaultPDCReceivablesAccount()
 
 
                 Dim CollectionJournalID As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
@@ -447,7 +446,7 @@ Public Class Recovery
                 ' PaymentMethodDetail ID as instrument. Otherwise the chosen receive account is
                 ' debited with no instrument.
                 If IsPDC Then
-                    AccountCode = CreditAccount
+                    AccountCode = PDCReceivablesAccount
                     AccountType = AccountTypes.Debitor
                     InstrumentID = LastPMId
                 Else

@@ -602,7 +602,7 @@ Public Class SaleReturn
 
             VoucherID = iNewTransactionJournalID
 
-            Dim strDebitAccount As String
+            Dim strPostingAccount As String
             '****     VOUCHER DEFINITION   ****
             '
             ' Sale Return:  (Sale Returns) Dr.  ,  (Receivable) Cr. 
@@ -826,7 +826,7 @@ Public Class SaleReturn
             ' The customer's receivable account, or petty cash when no customer is chosen, is
             ' credited with the whole total after the deduction percentage. The per-row postings
             ' below use undeducted line totals.
-            strDebitAccount = strCreditAccount
+            strPostingAccount = strCreditAccount
             Dim strNarration As String = "Sale Return # " & txtSRID.Text
             Dim dDebitAmount As Double = 0
             Dim dCreditAmount As Double = dTotalAmount
@@ -834,11 +834,11 @@ Public Class SaleReturn
 
             ' Balances are read before and after DebitOrCreditAccount, so each journal line
             ' records the account as it stood around this posting.
-            g_AccountOpeningBalance = GetAccountClosingBalance(strDebitAccount, g_SelectedCompanyCode, dbCon)
-            g_DebitOrCreditAmount = DebitOrCreditAccount(strDebitAccount, AccountType, g_SelectedCompanyCode, dDebitAmount, dCreditAmount, dbCon)
-            g_AccountClosingBalance = GetAccountClosingBalance(strDebitAccount, g_SelectedCompanyCode, dbCon)
-            InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strDebitAccount, iCustomerCode, prodID, prodQty, supplierPurchaseID, customerPurchaseID, pdcPayableID, pdcReceivableID, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, "")
-            g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(strDebitAccount, GetAccountNameForCode(strDebitAccount, dbCon), strNarration, dDebitAmount, dCreditAmount))
+            g_AccountOpeningBalance = GetAccountClosingBalance(strPostingAccount, g_SelectedCompanyCode, dbCon)
+            g_DebitOrCreditAmount = DebitOrCreditAccount(strPostingAccount, AccountType, g_SelectedCompanyCode, dDebitAmount, dCreditAmount, dbCon)
+            g_AccountClosingBalance = GetAccountClosingBalance(strPostingAccount, g_SelectedCompanyCode, dbCon)
+            InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strPostingAccount, iCustomerCode, prodID, prodQty, supplierPurchaseID, customerPurchaseID, pdcPayableID, pdcReceivableID, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, "")
+            g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(strPostingAccount, GetAccountNameForCode(strPostingAccount, dbCon), strNarration, dDebitAmount, dCreditAmount))
 
             ' For each row, inventory is debited at cost, income is debited with the line total,
             ' and COGS is credited at cost. Cost is recomputed here after ProductsManager was
@@ -856,7 +856,7 @@ Public Class SaleReturn
                 ' With item attributes on, accounts come from the row's hidden columns 12 to 14,
                 ' which were copied from the attribute grid. Otherwise they come from the
                 ' product's own accounts.
-                strDebitAccount = IIf(Utility.GlobalOptions.bItemAttributes, dr.Cells(12).Value, GetProductInventoryAccount(dr.Cells(2).Value, True, dbCon))
+                strPostingAccount = IIf(Utility.GlobalOptions.bItemAttributes, dr.Cells(12).Value, GetProductInventoryAccount(dr.Cells(2).Value, True, dbCon))
                 Dim strAttributes As String = dr.Cells(11).Value
                 prodID = CLng(dr.Cells(2).Value)
                 prodQty = CDbl(dr.Cells(7).Value)
@@ -864,43 +864,43 @@ Public Class SaleReturn
                 dCreditAmount = 0
                 AccountType = AccountTypes.Debitor
                 '
-                g_AccountOpeningBalance = GetAccountClosingBalance(strDebitAccount, g_SelectedCompanyCode, dbCon)
-                g_DebitOrCreditAmount = DebitOrCreditAccount(strDebitAccount, AccountType, g_SelectedCompanyCode, dDebitAmount, dCreditAmount, dbCon)
-                g_AccountClosingBalance = GetAccountClosingBalance(strDebitAccount, g_SelectedCompanyCode, dbCon)
+                g_AccountOpeningBalance = GetAccountClosingBalance(strPostingAccount, g_SelectedCompanyCode, dbCon)
+                g_DebitOrCreditAmount = DebitOrCreditAccount(strPostingAccount, AccountType, g_SelectedCompanyCode, dDebitAmount, dCreditAmount, dbCon)
+                g_AccountClosingBalance = GetAccountClosingBalance(strPostingAccount, g_SelectedCompanyCode, dbCon)
 
-                InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strDebitAccount, iCustomerCode, prodID, prodQty, supplierPurchaseID, customerPurchaseID, pdcPayableID, pdcReceivableID, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, strAttributes)
-                g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(strDebitAccount, GetAccountNameForCode(strDebitAccount, dbCon), strNarration, dDebitAmount, dCreditAmount))
+                InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strPostingAccount, iCustomerCode, prodID, prodQty, supplierPurchaseID, customerPurchaseID, pdcPayableID, pdcReceivableID, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, strAttributes)
+                g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(strPostingAccount, GetAccountNameForCode(strPostingAccount, dbCon), strNarration, dDebitAmount, dCreditAmount))
 
                 '   Income
-                strDebitAccount = IIf(Utility.GlobalOptions.bItemAttributes, dr.Cells(13).Value, GetProductIncomeAccount(dr.Cells(2).Value, True, dbCon))
+                strPostingAccount = IIf(Utility.GlobalOptions.bItemAttributes, dr.Cells(13).Value, GetProductIncomeAccount(dr.Cells(2).Value, True, dbCon))
                 prodID = CLng(dr.Cells(2).Value)
                 prodQty = CDbl(dr.Cells(7).Value)
                 dDebitAmount = CDbl(dr.Cells(9).Value)
                 dCreditAmount = 0
                 AccountType = AccountTypes.Creditor
                 '
-                g_AccountOpeningBalance = GetAccountClosingBalance(strDebitAccount, g_SelectedCompanyCode, dbCon)
-                g_DebitOrCreditAmount = DebitOrCreditAccount(strDebitAccount, AccountType, g_SelectedCompanyCode, dDebitAmount, dCreditAmount, dbCon)
-                g_AccountClosingBalance = GetAccountClosingBalance(strDebitAccount, g_SelectedCompanyCode, dbCon)
+                g_AccountOpeningBalance = GetAccountClosingBalance(strPostingAccount, g_SelectedCompanyCode, dbCon)
+                g_DebitOrCreditAmount = DebitOrCreditAccount(strPostingAccount, AccountType, g_SelectedCompanyCode, dDebitAmount, dCreditAmount, dbCon)
+                g_AccountClosingBalance = GetAccountClosingBalance(strPostingAccount, g_SelectedCompanyCode, dbCon)
 
-                InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strDebitAccount, iCustomerCode, prodID, prodQty, supplierPurchaseID, customerPurchaseID, pdcPayableID, pdcReceivableID, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, strAttributes)
-                g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(strDebitAccount, GetAccountNameForCode(strDebitAccount, dbCon), strNarration, dDebitAmount, dCreditAmount))
+                InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strPostingAccount, iCustomerCode, prodID, prodQty, supplierPurchaseID, customerPurchaseID, pdcPayableID, pdcReceivableID, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, strAttributes)
+                g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(strPostingAccount, GetAccountNameForCode(strPostingAccount, dbCon), strNarration, dDebitAmount, dCreditAmount))
 
                 '   COGS
 
-                strDebitAccount = IIf(Utility.GlobalOptions.bItemAttributes, dr.Cells(14).Value, GetProductCOGSAccount(dr.Cells(2).Value, True, dbCon))
+                strPostingAccount = IIf(Utility.GlobalOptions.bItemAttributes, dr.Cells(14).Value, GetProductCOGSAccount(dr.Cells(2).Value, True, dbCon))
                 prodID = CLng(dr.Cells(2).Value)
                 prodQty = CDbl(dr.Cells(7).Value)
                 dDebitAmount = 0
                 dCreditAmount = dThisRowValue
                 AccountType = AccountTypes.Debitor
                 '
-                g_AccountOpeningBalance = GetAccountClosingBalance(strDebitAccount, g_SelectedCompanyCode, dbCon)
-                g_DebitOrCreditAmount = DebitOrCreditAccount(strDebitAccount, AccountType, g_SelectedCompanyCode, dDebitAmount, dCreditAmount, dbCon)
-                g_AccountClosingBalance = GetAccountClosingBalance(strDebitAccount, g_SelectedCompanyCode, dbCon)
+                g_AccountOpeningBalance = GetAccountClosingBalance(strPostingAccount, g_SelectedCompanyCode, dbCon)
+                g_DebitOrCreditAmount = DebitOrCreditAccount(strPostingAccount, AccountType, g_SelectedCompanyCode, dDebitAmount, dCreditAmount, dbCon)
+                g_AccountClosingBalance = GetAccountClosingBalance(strPostingAccount, g_SelectedCompanyCode, dbCon)
 
-                InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strDebitAccount, iCustomerCode, prodID, prodQty, supplierPurchaseID, customerPurchaseID, pdcPayableID, pdcReceivableID, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, strAttributes)
-                g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(strDebitAccount, GetAccountNameForCode(strDebitAccount, dbCon), strNarration, dDebitAmount, dCreditAmount))
+                InsertJournalEntry(iNewTransactionJournalID, strTransactionDate, strSourceName, iSourceID, strPostingAccount, iCustomerCode, prodID, prodQty, supplierPurchaseID, customerPurchaseID, pdcPayableID, pdcReceivableID, strNarration, dDebitAmount, dCreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, strAttributes)
+                g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(strPostingAccount, GetAccountNameForCode(strPostingAccount, dbCon), strNarration, dDebitAmount, dCreditAmount))
 
             Next
 

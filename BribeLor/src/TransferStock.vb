@@ -180,8 +180,8 @@ Public Class TransferStock
                         Dim PDCReceivableID As Long = -1
                         Dim TransactionDate As String = CStandardDate(dtpDate.Value)
                         Dim AccountType As AccountTypes
-                        Dim Credit As Double
                         Dim Debit As Double
+                        Dim Credit As Double
                         Dim SourceName As String = GetSourceName(Sources.Stock_Transfer)
                         ' A non-numeric transfer number throws here and rolls back the whole save.
                         Dim DocNo As Long = CLng(txtTransferNo.Text)
@@ -196,29 +196,29 @@ Public Class TransferStock
                         ' back every line.
                         Product = Itemnumber
                         Quantity = QuantityTransfer
-                        Credit = 0
-                        Debit = totalAmount
+                        Debit = 0
+                        Credit = totalAmount
                         AccountType = AccountTypes.Debitor
                         ' The opening balance must be read before DebitOrCreditAccount and the
                         ' closing balance after it. Reading both on the same side would record the
                         ' same value twice.
                         g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
-                        g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountType, g_SelectedCompanyCode, Credit, Debit, d_cmd)
+                        g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountType, g_SelectedCompanyCode, Debit, Credit, d_cmd)
                         g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
-                        InsertJournalEntry(cashTransactionID, TransactionDate, SourceName, DocNo, Account, CardID, Product, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, Credit, Debit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, d_cmd, AttributesSelected)
-                        g_AccountsListForVoucher.Add(New AccountInfoForVoucher(Account, GetAccountNameForCode(Account, d_cmd), Narration, Credit, Debit))
+                        InsertJournalEntry(cashTransactionID, TransactionDate, SourceName, DocNo, Account, CardID, Product, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, Debit, Credit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, d_cmd, AttributesSelected)
+                        g_AccountsListForVoucher.Add(New AccountInfoForVoucher(Account, GetAccountNameForCode(Account, d_cmd), Narration, Debit, Credit))
 
                         Account = GridViewInventory.GetRowCellValue(LoopI, "InventoryDebitAccount")
                         Product = Itemnumber
                         Quantity = QuantityTransfer
-                        Credit = totalAmount
-                        Debit = 0
+                        Debit = totalAmount
+                        Credit = 0
                         AccountType = AccountTypes.Debitor
                         g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
-                        g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountType, g_SelectedCompanyCode, Credit, Debit, d_cmd)
+                        g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountType, g_SelectedCompanyCode, Debit, Credit, d_cmd)
                         g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
-                        InsertJournalEntry(cashTransactionID, TransactionDate, SourceName, DocNo, Account, CardID, Product, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, Credit, Debit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, d_cmd, AttributesSelected)
-                        g_AccountsListForVoucher.Add(New AccountInfoForVoucher(Account, GetAccountNameForCode(Account, d_cmd), Narration, Credit, Debit))
+                        InsertJournalEntry(cashTransactionID, TransactionDate, SourceName, DocNo, Account, CardID, Product, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, Debit, Credit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, d_cmd, AttributesSelected)
+                        g_AccountsListForVoucher.Add(New AccountInfoForVoucher(Account, GetAccountNameForCode(Account, d_cmd), Narration, Debit, Credit))
 
 
                     End If

@@ -153,8 +153,8 @@ Public Class ViewPDCs
             Dim dtPayment As DataTable = ExecuteDataTable(sSql, Nothing)
 
             Dim SupplierCode As Integer
-            Dim ReceiveFromAccount As String
-            Dim PayFromAccount As String
+            Dim PDCAccount As String
+            Dim PartyAccount As String
             Dim TotalAmount As Double
             Dim PVID As Long
 
@@ -166,8 +166,8 @@ Public Class ViewPDCs
             TotalAmount = dtPayment.Rows(0)("TotalAmount")
             PVID = dtPayment.Rows(0)("PVID")
 
-            PayFromAccount = GetSupplierPaymentAccount(SupplierCode, True)
-            ReceiveFromAccount = GetDefaultPDCPayablesAccount()
+            PartyAccount = GetSupplierPaymentAccount(SupplierCode, True)
+            PDCAccount = GetDefaultPDCPayablesAccount()
 
             ' One journal ID groups the header line and every per-bill line of this reversal.
             Dim TransactionJournal As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
@@ -207,7 +207,7 @@ Public Class ViewPDCs
             ' All linked-ID arguments start at -1. Only those set afterwards carry a value into
             ' InsertJournalEntry.
             ItemID = -1 : ItemQuantity = -1 : SupplierPurchaseID = -1 : CustomerPurchaseID = -1 : PDCPayableID = -1 : PDCReceivableID = -1
-            AccountCode = ReceiveFromAccount
+            AccountCode = PDCAccount
             AccountType = AccountTypes.Creditor
             PDCPayableID = pdcID
             SupplierPurchaseID = -1
@@ -234,7 +234,7 @@ Public Class ViewPDCs
                 'Bring back the supplier Amount (which is further Paid to customer via PDC)
 
                 TransactionDetail = "Reversal Payment Voucher # " & PVID
-                AccountCode = PayFromAccount
+                AccountCode = PartyAccount
                 SupplierPurchaseID = POID
                 DebitAmount = 0
                 CreditAmount = AppliedAmount
@@ -282,8 +282,8 @@ Public Class ViewPDCs
             Dim dtPayment As DataTable = ExecuteDataTable(sSql, Nothing)
 
             Dim CustomerCode As Integer
-            Dim ReceiveFromAccount As String
-            Dim PayFromAccount As String
+            Dim PDCAccount As String
+            Dim PartyAccount As String
             Dim TotalAmount As Double
             Dim PVID As Long
 
@@ -292,8 +292,8 @@ Public Class ViewPDCs
             TotalAmount = dtPayment.Rows(0)("TotalAmount")
             PVID = dtPayment.Rows(0)("PVID")
 
-            PayFromAccount = GetCustomerReceivableAccount(CustomerCode, True)
-            ReceiveFromAccount = GetDefaultPDCPayablesAccount()
+            PartyAccount = GetCustomerReceivableAccount(CustomerCode, True)
+            PDCAccount = GetDefaultPDCPayablesAccount()
 
             Dim TransactionJournal As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
 
@@ -326,7 +326,7 @@ Public Class ViewPDCs
             TransactionDetail = "Reversal Payment Voucher # " & PVID
             PartyCode = CustomerCode
             ItemID = -1 : ItemQuantity = -1 : SupplierPurchaseID = -1 : CustomerPurchaseID = -1 : PDCPayableID = -1 : PDCReceivableID = -1
-            AccountCode = ReceiveFromAccount
+            AccountCode = PDCAccount
             AccountType = AccountTypes.Creditor
             PDCPayableID = pdcID
             SupplierPurchaseID = -1
@@ -348,7 +348,7 @@ Public Class ViewPDCs
                 'Bring back the Customer Amount (which is further Paid to Customer via PDC)
 
                 TransactionDetail = "Reversal Payment Voucher # " & PVID
-                AccountCode = PayFromAccount
+                AccountCode = PartyAccount
                 SupplierPurchaseID = POID
                 DebitAmount = 0
                 CreditAmount = AppliedAmount
@@ -396,8 +396,8 @@ Public Class ViewPDCs
             Dim dtRecovery As DataTable = ExecuteDataTable(sSql, Nothing)
 
             Dim CustomerCode As Integer
-            Dim ReceiveFromAccount As String
-            Dim PayFromAccount As String
+            Dim PartyAccount As String
+            Dim PDCAccount As String
             Dim TotalAmount As Double
             Dim RVID As Long
 
@@ -407,8 +407,8 @@ Public Class ViewPDCs
             TotalAmount = dtRecovery.Rows(0)("TotalAmount")
             RVID = dtRecovery.Rows(0)("RVID")
 
-            ReceiveFromAccount = GetCustomerReceivableAccount(CustomerCode, True)
-            PayFromAccount = GetDefaultPDCReceivablesAccount()
+            PartyAccount = GetCustomerReceivableAccount(CustomerCode, True)
+            PDCAccount = GetDefaultPDCReceivablesAccount()
 
             Dim TransactionJournal As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
 
@@ -442,7 +442,7 @@ Public Class ViewPDCs
             TransactionDetail = "Reversal Receipt Voucher # " & RVID
             PartyCode = CustomerCode
             ItemID = -1 : ItemQuantity = -1 : SupplierPurchaseID = -1 : CustomerPurchaseID = -1 : PDCPayableID = -1 : PDCReceivableID = -1
-            AccountCode = PayFromAccount
+            AccountCode = PDCAccount
             AccountType = AccountTypes.Debitor
             ' The whole cheque is credited to the PDC receivables account, and the loop debits
             ' the party account per sale.
@@ -466,7 +466,7 @@ Public Class ViewPDCs
                 'Receive back the Receivable Amount (which is further Received from Customer via PDC)
 
                 TransactionDetail = "Reversal Receipt Voucher # " & RVID
-                AccountCode = ReceiveFromAccount
+                AccountCode = PartyAccount
                 CustomerPurchaseID = SaleID
                 DebitAmount = AppliedAmount
                 CreditAmount = 0
@@ -511,8 +511,8 @@ Public Class ViewPDCs
             Dim dtRecovery As DataTable = ExecuteDataTable(sSql, Nothing)
 
             Dim SupplierCode As Integer
-            Dim ReceiveFromAccount As String
-            Dim PayFromAccount As String
+            Dim PartyAccount As String
+            Dim PDCAccount As String
             Dim TotalAmount As Double
             Dim RVID As Long
 
@@ -521,8 +521,8 @@ Public Class ViewPDCs
             TotalAmount = dtRecovery.Rows(0)("TotalAmount")
             RVID = dtRecovery.Rows(0)("RVID")
 
-            ReceiveFromAccount = GetSupplierPaymentAccount(SupplierCode, True)
-            PayFromAccount = GetDefaultPDCReceivablesAccount()
+            PartyAccount = GetSupplierPaymentAccount(SupplierCode, True)
+            PDCAccount = GetDefaultPDCReceivablesAccount()
 
             Dim TransactionJournal As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
 
@@ -555,7 +555,7 @@ Public Class ViewPDCs
             TransactionDetail = "Reversal Receipt Voucher # " & RVID
             PartyCode = SupplierCode
             ItemID = -1 : ItemQuantity = -1 : SupplierPurchaseID = -1 : CustomerPurchaseID = -1 : PDCPayableID = -1 : PDCReceivableID = -1
-            AccountCode = PayFromAccount
+            AccountCode = PDCAccount
             AccountType = AccountTypes.Debitor
             PDCReceivableID = pdcID
             SupplierPurchaseID = -1
@@ -574,7 +574,7 @@ Public Class ViewPDCs
                 DBConn.ExecuteNonQuery("Update [Sales] Set PaidAmount=PaidAmount-" & CDbl(AppliedAmount) & " Where SaleID=" & SaleID)
 
                 TransactionDetail = "Reversal Receipt Voucher # " & RVID
-                AccountCode = ReceiveFromAccount
+                AccountCode = PartyAccount
                 CustomerPurchaseID = SaleID
                 DebitAmount = AppliedAmount
                 CreditAmount = 0
