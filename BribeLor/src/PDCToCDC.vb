@@ -117,7 +117,7 @@ Public Class PDCToCDC
 
             Dim AccountCode As String = Me.lkpPaymentAccount.EditValue
             Dim Account As String = GetDefaultPDCPayablesAccount()
-            Dim Account2 As String = GetDefaultPDCReceivablesAccount()
+            Dim PDCReceivablesAccount As String = GetDefaultPDCReceivablesAccount()
             ' The journal ID is taken before the transaction opens. Both entries of either branch
             ' share it, so they post as one journal.
             Dim JournalID As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
@@ -161,7 +161,7 @@ Public Class PDCToCDC
                 Dim SourceID As Long = PDCID
                 Narration = CardName & "; Cheque No: " & txtChequeNo.Text & ", Bank Name: " & txtBank.Text
                 Dim CardID As Long = -1, ItemID As Long = -1, ItemQuantity As Double = -1, SupplierPurchaseID As Long, CustomerPurchaseID As Long = -1, PDCPayableID As Long = -1, PDCReceivableID As Long = -1
-                Account = Account2
+                Account = PDCReceivablesAccount
                 g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)
                 g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Debitor, g_SelectedCompanyCode, 0, Me.Amount, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, DBConn)

@@ -754,11 +754,11 @@ AttributeValidationSkip:
 
                 'update in expiry too if expiry is enabled
                 If Expires(drow.Cells(2).Value, dbCon) Then
-                    Dim rown As Integer = dbCon.ExecuteNonQuery(GetCommand_ExpiryManager_Update_DecrementStock(drow.Cells(2).Value, drow.Cells(10).Value, ConvertPackQuantityToLooseIfAny(drow.Cells(5).Value, drow.Cells(4).Value, CLng(drow.Cells(7).Value)), drow.Cells(8).Value))
+                    Dim rowsUpdated As Integer = dbCon.ExecuteNonQuery(GetCommand_ExpiryManager_Update_DecrementStock(drow.Cells(2).Value, drow.Cells(10).Value, ConvertPackQuantityToLooseIfAny(drow.Cells(5).Value, drow.Cells(4).Value, CLng(drow.Cells(7).Value)), drow.Cells(8).Value))
                     ' A count other than 1 only raises a toast. No exception is thrown, so the
                     ' save carries on and commits.
-                    If rown <> 1 Then
-                        ShowMessageToast(Me, "Rows Updated:(" & rown.ToString & ") Expiry Information was not updated properly. Invalid Purchase Return")
+                    If rowsUpdated <> 1 Then
+                        ShowMessageToast(Me, "Rows Updated:(" & rowsUpdated.ToString & ") Expiry Information was not updated properly. Invalid Purchase Return")
                     End If
                 End If
 

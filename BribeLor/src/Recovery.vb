@@ -381,7 +381,7 @@ Public Class Recovery
 
                 ' These IDs are read before BeginTransaction. The voucher ID is whatever txtRVID
                 ' shows.
-                Dim LastPMId As Long = GetNewIDFromTable("PaymentMethodDetail", "ID", Nothing)
+                Dim NewPMID As Long = GetNewIDFromTable("PaymentMethodDetail", "ID", Nothing)
 
                 Dim LastRVID As Long = CLng(txtRVID.Text)
 
@@ -403,22 +403,22 @@ Public Class Recovery
                     IsPDC = .Item("PDC")
 
 
-                    ExecuteCommand(cmd.GetCommand_PaymentMethodDetail_Insert(LastPMId, .Item("PaymentMethod"), lkpCustomers.EditValue, .Item("ChequeNo"), .Item("BankName"), .Item("BankAccountNumber"), .Item("BankAccountName"), IIf(.Item("PaymentMethod").ToString.ToUpper = "CHEQUE", .Item("ChequeDate"), Nothing), IIf(IsPDC, 1, 0), 0, .Item("CreditOrDebitCardNo"), .Item("CreditOrDebitCardType"), .Item("CardExpiryDate"), OrdersTotalRecovered, .Item("Notes"), "Receipt"), DBConn)
+                    ExecuteCommand(cmd.GetCommand_PaymentMethodDetail_Insert(NewPMID, .Item("PaymentMethod"), lkpCustomers.EditValue, .Item("ChequeNo"), .Item("BankName"), .Item("BankAccountNumber"), .Item("BankAccountName"), IIf(.Item("PaymentMethod").ToString.ToUpper = "CHEQUE", .Item("ChequeDate"), Nothing), IIf(IsPDC, 1, 0), 0, .Item("CreditOrDebitCardNo"), .Item("CreditOrDebitCardType"), .Item("CardExpiryDate"), OrdersTotalRecovered, .Item("Notes"), "Receipt"), DBConn)
                 End With
 
 
-                Dim NewVendorBalance As Double
-                Dim VendorCode As String = CStr(lkpCustomers.EditValue)
+                Dim NewCustomerBalance As Double
+                Dim SelectedCustomerCode As String = CStr(lkpCustomers.EditValue)
 
                 ' The balance is lowered and then read back on the same connection inside the
                 ' transaction, so the Recovery row stores the balance after this receipt. Example:
                 ' 1000 owed and 250 received stores 750.
                 DBConn.ExecuteNonQuery("Update Customers Set " _
-                & "Balance = Balance - " & OrdersTotalRecovered & " Where Code='" & VendorCode.Replace("'", "''") & "'")
+                & "Balance = Balance - " & OrdersTotalRecovered & " Where Code='" & SelectedCustomerCode.Replace("'", "''") & "'")
 
-                NewVendorBalance = GetCustomerBalance(VendorCode, DBConn)
+                NewCustomerBalance = GetCustomerBalance(SelectedCustomerCode, DBConn)
 
-                DBConn.ExecuteNonQuery(cmd.GetCommand_Recovery_Insert(VendorCode, txtRVID.Text, dtpDate.Value, New Decimal(OrdersTotalRecovered), New Decimal(NewVendorBalance), txtRemarks.Text, LastPMId, DebitAccount, CustomerReceivableAccount, txtAmountInWords.Text, g_SelectedCompanyCode, GetSourceName(Sources.Customer_Receipt_Voucher), LoginedUserName, "Customer"), True)
+                DBConn.ExecuteNonQuery(cmd.GetCommand_Recovery_Insert(SelectedCustomerCode, txtRVID.Text, dtpDate.Value, New Decimal(OrdersTotalRecovered), New Decimal(NewCustomerBalance), txtRemarks.Text, NewPMID, DebitAccount, CustomerReceivableAccount, txtAmountInWords.Text, g_SelectedCompanyCode, GetSourceName(Sources.Customer_Receipt_Voucher), LoginedUserName, "Customer"), True)
 
 
                 Dim TransactionDate As String
@@ -448,7 +448,7 @@ Public Class Recovery
                 If IsPDC Then
                     AccountCode = PDCReceivablesAccount
                     AccountType = AccountTypes.Debitor
-                    InstrumentID = LastPMId
+                    InstrumentID = NewPMID
                 Else
                     AccountCode = DebitAccount
                     AccountType = AccountTypes.Debitor

@@ -1016,7 +1016,7 @@ Public Class SaleReturn
             Dim strCOGSAccount As String = CStr(If(GridViewAttributes.GetRowCellValue(0, "COGSAccount") Is System.DBNull.Value, "", GridViewAttributes.GetRowCellValue(0, "COGSAccount")))
 
             ' For example, price 12.5 and quantity 4 give 50.
-            Dim dPrice As Double = CDbl(txtReturnPrice.Text) * CDbl(txtQuantity.Text)
+            Dim dLineTotal As Double = CDbl(txtReturnPrice.Text) * CDbl(txtQuantity.Text)
             Dim add As Boolean = False
             Dim dr As DataGridViewRow
             For Each dr In dgvSR.Rows
@@ -1032,7 +1032,7 @@ Public Class SaleReturn
             If add = False Then
                 ' Cell 0 gets the row's number (Mono raises RowsAdded before it fills the cells). The batch is stored as "" when the
                 ' batch box is disabled, and the merge check above compares against that.
-                dgvSR.Rows.Add((dgvSR.Rows.Count + 1).ToString, txtBarcode.Text, txtProductCode.Text, SearchLookUpEditProducts.Properties.GetDisplayTextByKeyValue(SearchLookUpEditProducts.EditValue), txtPackQuantity.Text, Me.cmbType.SelectedItem, txtReturnPrice.Text, txtQuantity.Text, txtBonus.Text, dPrice, IIf(Me.cmbBatchNo.Enabled = True, Me.cmbBatchNo.SelectedItem, ""), strAttributes, strInventoryAccount, strIncomeAccount, strCOGSAccount)
+                dgvSR.Rows.Add((dgvSR.Rows.Count + 1).ToString, txtBarcode.Text, txtProductCode.Text, SearchLookUpEditProducts.Properties.GetDisplayTextByKeyValue(SearchLookUpEditProducts.EditValue), txtPackQuantity.Text, Me.cmbType.SelectedItem, txtReturnPrice.Text, txtQuantity.Text, txtBonus.Text, dLineTotal, IIf(Me.cmbBatchNo.Enabled = True, Me.cmbBatchNo.SelectedItem, ""), strAttributes, strInventoryAccount, strIncomeAccount, strCOGSAccount)
             End If
             txtProductCode.Text = String.Empty
             SearchLookUpEditProducts.EditValue = Nothing
@@ -1061,9 +1061,9 @@ Public Class SaleReturn
     ''' </summary>
     Private Sub dgvPurchase_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvSR.CellValueChanged
         Try
-            Dim iQuantity As Double = CDbl(dgvSR.Rows(e.RowIndex).Cells("Quantity").Value)
-            Dim dLineTotal As Double = CDbl(dgvSR.Rows(e.RowIndex).Cells(6).Value) * iQuantity
-            SetCellValue(dgvSR.Rows(e.RowIndex).Cells(7), iQuantity)
+            Dim dQuantity As Double = CDbl(dgvSR.Rows(e.RowIndex).Cells("Quantity").Value)
+            Dim dLineTotal As Double = CDbl(dgvSR.Rows(e.RowIndex).Cells(6).Value) * dQuantity
+            SetCellValue(dgvSR.Rows(e.RowIndex).Cells(7), dQuantity)
             SetCellValue(dgvSR.Rows(e.RowIndex).Cells(9), dLineTotal)
             UpdateTotals()
         Catch ex As Exception

@@ -2,8 +2,8 @@ Public Class SelectCompany
 
     Private Sub SelectCompany_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim lSQL As String = ""
-        Dim ds As DataTable = ExecuteDataTable(lSQL, Nothing)
-        For Each dr As DataRow In ds.Rows
+        Dim dt As DataTable = ExecuteDataTable(lSQL, Nothing)
+        For Each dr As DataRow In dt.Rows
             MDIMain.RepositoryItemComboBox1.Items.Add(dr("Company"))
         Next
         LookupEdit_AddNewAndRefreshButtons(lkpCompanies)

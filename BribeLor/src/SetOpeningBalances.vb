@@ -12,13 +12,13 @@ Public Class SetOpeningBalances
     End Sub
 
     Public Sub PopulateData()
-        Dim dsAccountsUnbound As New DataSet
+        Dim dsGridAccounts As New DataSet
         ' Only leaf accounts are listed: an account that is any account's parent is excluded. The
         ' ClosingBalance column already adds the stored opening balance.
         Dim SQL As String = "Select AccountCode, Name, OpeningBalance, ClosingBalance+OpeningBalance as ClosingBalance, AccountType, DebitorOrCreditor " &
                 "From ChartOfAccounts Where CompanyCode= " & g_SelectedCompanyCode & " And accountcode not in (select distinct parentaccountcode from chartofaccounts) " &
                 " Order By AccountCode"
-        FillDevexGrid(GridControl1, GridView1, SQL, "", "", False, False, dsAccountsUnbound)
+        FillDevexGrid(GridControl1, GridView1, SQL, "", "", False, False, dsGridAccounts)
 
         ' A second copy of the same rows, kept apart from the grid's data, serves as the baseline
         ' closing balances while opening balances are edited.
@@ -46,20 +46,20 @@ Public Class SetOpeningBalances
         Dim TotalClosingDebitEquity As Double = 0
         Dim TotalLiabilities As Double = 0
 
-        Dim Atype As String, ADC As String, ClosingBalanceThisAccount As Double
+        Dim AccountType As String, DebitorOrCreditor As String, ClosingBalanceThisAccount As Double
         For rowhandle As Integer = 0 To GridView1.RowCount - 1
-            Atype = GridView1.GetRowCellValue(rowhandle, "AccountType")
-            ADC = GridView1.GetRowCellValue(rowhandle, "DebitorOrCreditor")
+            AccountType = GridView1.GetRowCellValue(rowhandle, "AccountType")
+            DebitorOrCreditor = GridView1.GetRowCellValue(rowhandle, "DebitorOrCreditor")
             ClosingBalanceThisAccount = GridView1.GetRowCellValue(rowhandle, "ClosingBalance")
-            If Atype.ToUpper = "ASSETS" And ADC.ToUpper = "CREDITOR" Then
+            If AccountType.ToUpper = "ASSETS" And DebitorOrCreditor.ToUpper = "CREDITOR" Then
                 TotalClosingCreditAssets += ClosingBalanceThisAccount
-            ElseIf Atype.ToUpper = "ASSETS" And ADC.ToUpper = "DEBITOR" Then
+            ElseIf AccountType.ToUpper = "ASSETS" And DebitorOrCreditor.ToUpper = "DEBITOR" Then
                 TotalClosingDebitAssets += ClosingBalanceThisAccount
-            ElseIf Atype.ToUpper = "LIABILITIES" Then
+            ElseIf AccountType.ToUpper = "LIABILITIES" Then
                 TotalLiabilities += ClosingBalanceThisAccount
-            ElseIf Atype.ToUpper = "EQUITY" And ADC.ToUpper = "CREDITOR" Then
+            ElseIf AccountType.ToUpper = "EQUITY" And DebitorOrCreditor.ToUpper = "CREDITOR" Then
                 TotalClosingCreditEquity += ClosingBalanceThisAccount
-            ElseIf Atype.ToUpper = "EQUITY" And ADC.ToUpper = "DEBITOR" Then
+            ElseIf AccountType.ToUpper = "EQUITY" And DebitorOrCreditor.ToUpper = "DEBITOR" Then
                 TotalClosingDebitEquity += ClosingBalanceThisAccount
             End If
         Next

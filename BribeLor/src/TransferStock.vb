@@ -66,15 +66,15 @@ Public Class TransferStock
             Next
         End If
 
-        Dim CDTAccountName As String = "InventoryCreditAccount"
-        GridView_Column_Setup(GridViewInventory, CDTAccountName, -1, True, True, True, True, DTGrid.Columns.IndexOf(CDTAccountName))
+        Dim AccountColumnName As String = "InventoryCreditAccount"
+        GridView_Column_Setup(GridViewInventory, AccountColumnName, -1, True, True, True, True, DTGrid.Columns.IndexOf(AccountColumnName))
         ' Both account columns offer only leaf accounts under Assets for the selected company and
         ' store the AccountCode.
-        GridViewInventory.Columns(CDTAccountName).ColumnEdit = GridView_LookupEdit(GetLeafNodeAccountsList(g_SelectedCompanyCode, AccountHeaders.Assets), 8, 100, "AccountCode", "AccountCodeName", "AccountCode,AccountName,AccountType", "150,150,150", "AccountCode,AccountName,AccountType")
+        GridViewInventory.Columns(AccountColumnName).ColumnEdit = GridView_LookupEdit(GetLeafNodeAccountsList(g_SelectedCompanyCode, AccountHeaders.Assets), 8, 100, "AccountCode", "AccountCodeName", "AccountCode,AccountName,AccountType", "150,150,150", "AccountCode,AccountName,AccountType")
 
-        CDTAccountName = "InventoryDebitAccount"
-        GridView_Column_Setup(GridViewInventory, CDTAccountName, -1, True, True, True, True, DTGrid.Columns.IndexOf(CDTAccountName))
-        GridViewInventory.Columns(CDTAccountName).ColumnEdit = GridView_LookupEdit(GetLeafNodeAccountsList(g_SelectedCompanyCode, AccountHeaders.Assets), 8, 100, "AccountCode", "AccountCodeName", "AccountCode,AccountName,AccountType", "150,150,150", "AccountCode,AccountName,AccountType")
+        AccountColumnName = "InventoryDebitAccount"
+        GridView_Column_Setup(GridViewInventory, AccountColumnName, -1, True, True, True, True, DTGrid.Columns.IndexOf(AccountColumnName))
+        GridViewInventory.Columns(AccountColumnName).ColumnEdit = GridView_LookupEdit(GetLeafNodeAccountsList(g_SelectedCompanyCode, AccountHeaders.Assets), 8, 100, "AccountCode", "AccountCodeName", "AccountCode,AccountName,AccountType", "150,150,150", "AccountCode,AccountName,AccountType")
 
         GridView_Detail_Custom(GridViewInventory)
 
@@ -97,7 +97,7 @@ Public Class TransferStock
         ' lines.
         DTGrid.AcceptChanges()
 
-        Dim d_cmd As DBConn
+        Dim dbCon As DBConn
         ' The checks run in order and the first failure returns with a message. Nothing is written
         ' unless all of them pass.
         If Me.txtTransferNo.Text = String.Empty Then
@@ -119,14 +119,14 @@ Public Class TransferStock
         ElseIf (GlobalOptions.bItemAttributes = True AndAlso ValidateGridForAttributes(GridViewInventory) = False) Then
             ShowMessageToast(Me, "Please provide all values or no values for attributes", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
         Else
-            d_cmd = New DBConn()
+            dbCon = New DBConn()
             Try
-                d_cmd.Open()
+                dbCon.Open()
                 ' Taken before the transaction begins, and reused for the journal entries of every
                 ' line.
-                Dim cashTransactionID As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
-                VoucherID = cashTransactionID
-                d_cmd.BeginTransaction(IsolationLevel.ReadCommitted)
+                Dim journalID As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
+                VoucherID = journalID
+                dbCon.BeginTransaction(IsolationLevel.ReadCommitted)
                 ' Walks rows in view order. Line numbers come from the loop index, so a skipped
                 ' row without an Item leaves a gap in the numbering.
                 For LoopI As Integer = 0 To GridViewInventory.RowCount - 1
@@ -139,11 +139,11 @@ Public Class TransferStock
                             Exit Sub
                         End If
                         Dim AttributesSelected As String = GetSelectedAttributesFromGrid(GridViewInventory, LoopI)
-                        If GetStockForProductAttributesLocationWise(lkpFromLocation.EditValue, Itemnumber, AttributesSelected, d_cmd) < QuantityTransfer Then
+                        If GetStockForProductAttributesLocationWise(lkpFromLocation.EditValue, Itemnumber, AttributesSelected, dbCon) < QuantityTransfer Then
                             ShowMessageToast(Me, "The selected from location doesn't have sufficient stock to be transferred.", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
                             Exit Sub
                         End If
-                        d_cmd.ExecuteNonQuery(cmd.GetCommand_StockTransfers_Insert(Me.txtTransferNo.Text, (LoopI + 1), dtpDate.Value, lkpFromLocation.EditValue, lkpToLocation.EditValue, Itemnumber, AttributesSelected, QuantityTransfer, LoginedUserName), True)
+                        dbCon.ExecuteNonQuery(cmd.GetCommand_StockTransfers_Insert(Me.txtTransferNo.Text, (LoopI + 1), dtpDate.Value, lkpFromLocation.EditValue, lkpToLocation.EditValue, Itemnumber, AttributesSelected, QuantityTransfer, LoginedUserName), True)
 
                         ' Cost is read before this line's stock moves, so the source and
                         ' destination change by the same amount. For example, an average cost of
@@ -151,23 +151,23 @@ Public Class TransferStock
                         ' at the source.
                         Dim AverageCost As Double
                         If GlobalOptions.bItemAttributes = True Then
-                            AverageCost = GetAverageCostForProductAttributes(Itemnumber, AttributesSelected, d_cmd)
+                            AverageCost = GetAverageCostForProductAttributes(Itemnumber, AttributesSelected, dbCon)
                         Else
-                            AverageCost = GetAverageCostForLoose(Itemnumber, d_cmd)
+                            AverageCost = GetAverageCostForLoose(Itemnumber, dbCon)
                         End If
 
                         Dim totalAmount As Double = AverageCost * QuantityTransfer
                         ' Adds to an existing destination row for this location, product and
                         ' attribute string, otherwise inserts one. The attribute string must match
                         ' exactly for the row to be found.
-                        If RowExists("StockByLocation", "LocationCode='" & lkpToLocation.EditValue & "' And ProductCode='" + Replace(Itemnumber, "'", "''") + "' And Attributes='" + Replace(AttributesSelected, "'", "''") + "'", d_cmd) = True Then
-                            d_cmd.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateIncrementStock(CLng(lkpToLocation.EditValue), Itemnumber, AttributesSelected, QuantityTransfer, totalAmount), True)
+                        If RowExists("StockByLocation", "LocationCode='" & lkpToLocation.EditValue & "' And ProductCode='" + Replace(Itemnumber, "'", "''") + "' And Attributes='" + Replace(AttributesSelected, "'", "''") + "'", dbCon) = True Then
+                            dbCon.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateIncrementStock(CLng(lkpToLocation.EditValue), Itemnumber, AttributesSelected, QuantityTransfer, totalAmount), True)
                         Else
-                            d_cmd.ExecuteNonQuery(cmd.GetCommand_StockByLocation_Insert(CLng(lkpToLocation.EditValue), Itemnumber, AttributesSelected, QuantityTransfer, totalAmount), True)
+                            dbCon.ExecuteNonQuery(cmd.GetCommand_StockByLocation_Insert(CLng(lkpToLocation.EditValue), Itemnumber, AttributesSelected, QuantityTransfer, totalAmount), True)
                         End If
 
-                        d_cmd.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateDecrementStock(CLng(lkpFromLocation.EditValue), Itemnumber, AttributesSelected, QuantityTransfer, totalAmount), True)
-                        d_cmd.ExecuteNonQuery(cmd.GetCommand_ItemAttributesStockDetail_Insert(Itemnumber, (LoopI + 1), AttributesSelected, Me.txtTransferNo.Text, GetSourceName(Sources.Stock_Transfer)), True)
+                        dbCon.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateDecrementStock(CLng(lkpFromLocation.EditValue), Itemnumber, AttributesSelected, QuantityTransfer, totalAmount), True)
+                        dbCon.ExecuteNonQuery(cmd.GetCommand_ItemAttributesStockDetail_Insert(Itemnumber, (LoopI + 1), AttributesSelected, Me.txtTransferNo.Text, GetSourceName(Sources.Stock_Transfer)), True)
 
 
                         ' Insert Journal Entries
@@ -202,11 +202,11 @@ Public Class TransferStock
                         ' The opening balance must be read before DebitOrCreditAccount and the
                         ' closing balance after it. Reading both on the same side would record the
                         ' same value twice.
-                        g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
-                        g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountType, g_SelectedCompanyCode, Debit, Credit, d_cmd)
-                        g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
-                        InsertJournalEntry(cashTransactionID, TransactionDate, SourceName, DocNo, Account, CardID, Product, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, Debit, Credit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, d_cmd, AttributesSelected)
-                        g_AccountsListForVoucher.Add(New AccountInfoForVoucher(Account, GetAccountNameForCode(Account, d_cmd), Narration, Debit, Credit))
+                        g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, dbCon)
+                        g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountType, g_SelectedCompanyCode, Debit, Credit, dbCon)
+                        g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, dbCon)
+                        InsertJournalEntry(journalID, TransactionDate, SourceName, DocNo, Account, CardID, Product, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, Debit, Credit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, AttributesSelected)
+                        g_AccountsListForVoucher.Add(New AccountInfoForVoucher(Account, GetAccountNameForCode(Account, dbCon), Narration, Debit, Credit))
 
                         Account = GridViewInventory.GetRowCellValue(LoopI, "InventoryDebitAccount")
                         Product = Itemnumber
@@ -214,26 +214,26 @@ Public Class TransferStock
                         Debit = totalAmount
                         Credit = 0
                         AccountType = AccountTypes.Debitor
-                        g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
-                        g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountType, g_SelectedCompanyCode, Debit, Credit, d_cmd)
-                        g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
-                        InsertJournalEntry(cashTransactionID, TransactionDate, SourceName, DocNo, Account, CardID, Product, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, Debit, Credit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, d_cmd, AttributesSelected)
-                        g_AccountsListForVoucher.Add(New AccountInfoForVoucher(Account, GetAccountNameForCode(Account, d_cmd), Narration, Debit, Credit))
+                        g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, dbCon)
+                        g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountType, g_SelectedCompanyCode, Debit, Credit, dbCon)
+                        g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, dbCon)
+                        InsertJournalEntry(journalID, TransactionDate, SourceName, DocNo, Account, CardID, Product, Quantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, PDCReceivableID, Narration, Debit, Credit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, AttributesSelected)
+                        g_AccountsListForVoucher.Add(New AccountInfoForVoucher(Account, GetAccountNameForCode(Account, dbCon), Narration, Debit, Credit))
 
 
                     End If
                 Next
                 ' Committed only after every line succeeds. Any exception rolls back all lines of
                 ' this save.
-                d_cmd.CommitTransaction()
+                dbCon.CommitTransaction()
                 ShowMessageToast(Me, "Stock Transferred.", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
                 ' Clears the form and draws a new transfer number for the next entry.
                 ResetControls()
             Catch ex As Exception
-                d_cmd.RollbackTransaction()
+                dbCon.RollbackTransaction()
                 MsgBox(ex.Message)
             Finally
-                d_cmd.Close()
+                dbCon.Close()
             End Try
         End If
     End Sub

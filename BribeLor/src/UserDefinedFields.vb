@@ -48,19 +48,19 @@ Public Class UserDefinedFields
         cmbLists.SelectedIndex = 0
 
         Dim dt As DataTable = ExecuteDataTable("Select * from ItemAttributes Order By ListBox, Value", Nothing)
-        For Each removeItem In cmbLists.Items
+        For Each listName In cmbLists.Items
             ' This clears the placeholder items set in the designer before the stored values load.
-            CType(Me.Controls(removeItem), ListBox).Items.Clear()
+            CType(Me.Controls(listName), ListBox).Items.Clear()
             For Each attribute As DataRow In dt.Rows
                 ' The query is ordered by ListBox and Value, so values load sorted. Each matching
                 ' row overwrites the title, so the last row's name is the one kept.
-                If removeItem = attribute("ListBox") Then
+                If listName = attribute("ListBox") Then
                     CType(Me.Controls(attribute("ListBox")), ListBox).Items.Add(attribute("Value"))
                     CType(Me.Controls(attribute("ListBox").ToString.Replace("ListBox", "TextBox")), TextBox).Text = attribute("Name")
                 End If
             Next
             ' A list with no stored rows gets its placeholder back.
-            AddDefaultItemIfEmpty(CType(Me.Controls(removeItem), ListBox))
+            AddDefaultItemIfEmpty(CType(Me.Controls(listName), ListBox))
         Next
 
     End Sub
@@ -85,24 +85,24 @@ Public Class UserDefinedFields
     End Sub
 
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
-        For Each removeItem In cmbLists.Items
+        For Each listName In cmbLists.Items
             ' The loop runs backwards because each Remove shrinks SelectedItems. It acts on the
             ' selections in every list, not only the one chosen in cmbLists.
-            For i As Integer = CType(Me.Controls(removeItem), ListBox).SelectedItems.Count - 1 To 0 Step -1
-                CType(Me.Controls(removeItem), ListBox).Items.Remove(CType(Me.Controls(removeItem), ListBox).SelectedItems(i))
+            For i As Integer = CType(Me.Controls(listName), ListBox).SelectedItems.Count - 1 To 0 Step -1
+                CType(Me.Controls(listName), ListBox).Items.Remove(CType(Me.Controls(listName), ListBox).SelectedItems(i))
             Next
             ' Removing the last value puts the placeholder back, so the list never ends up with
             ' zero items.
-            AddDefaultItemIfEmpty(CType(Me.Controls(removeItem), ListBox))
+            AddDefaultItemIfEmpty(CType(Me.Controls(listName), ListBox))
         Next
     End Sub
 
     Private Sub btnClearAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearAll.Click
-        For Each removeItem In cmbLists.Items
-            CType(Me.Controls(removeItem), ListBox).Items.Clear()
+        For Each listName In cmbLists.Items
+            CType(Me.Controls(listName), ListBox).Items.Clear()
             ' After clearing, each list holds just its placeholder, the same state as a fresh load
             ' with no rows.
-            AddDefaultItemIfEmpty(CType(Me.Controls(removeItem), ListBox))
+            AddDefaultItemIfEmpty(CType(Me.Controls(listName), ListBox))
         Next
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGenerateCombinations.Click
@@ -354,18 +354,18 @@ Public Class UserDefinedFields
             ' inside the transaction, a failed insert rolls back and the old rows stay.
             DB.ExecuteNonQuery("Delete From ItemAttributes")
 
-            For Each removeItem In cmbLists.Items
+            For Each listName In cmbLists.Items
 
                 ' The title is stored on every value row of its list. Load reads it back from
                 ' those rows.
-                Dim txtText As String = CType(Me.Controls(removeItem.ToString.Replace("ListBox", "TextBox")), TextBox).Text
-                For Each lstboxItem As String In CType(Me.Controls(removeItem), ListBox).Items
+                Dim title As String = CType(Me.Controls(listName.ToString.Replace("ListBox", "TextBox")), TextBox).Text
+                For Each lstboxItem As String In CType(Me.Controls(listName), ListBox).Items
                     ' The placeholder item equals the list's name, so this skips it. Any user
                     ' value that contains "ListBox" is skipped as well.
                     If lstboxItem.ToString.Contains("ListBox") = False Then
                         ' Doubling single quotes keeps each value inside its SQL literal. The
                         ' columns are given by position: title, value, list name.
-                        DB.ExecuteNonQuery("Insert Into ItemAttributes Values('" + txtText.Replace("'", "''") + "','" + lstboxItem.Replace("'", "''") + "','" + removeItem + "')")
+                        DB.ExecuteNonQuery("Insert Into ItemAttributes Values('" + title.Replace("'", "''") + "','" + lstboxItem.Replace("'", "''") + "','" + listName + "')")
                     End If
                 Next
             Next

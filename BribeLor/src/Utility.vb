@@ -72,7 +72,7 @@ Public Class Utility
         ''' <remarks></remarks>
         Public Shared Sub LoadOptions()
 
-            Dim SqlState As String
+            Dim Sql As String
             Dim oValue As Object
             Dim db As New DBConn
 
@@ -80,31 +80,31 @@ Public Class Utility
             Try
                 db.Open()
 
-                SqlState = "Select Value From Options Where Name='BusinessTitle' "
-                BusinessTitle = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='BusinessTitle' "
+                BusinessTitle = db.ExecuteScalar(Sql)
 
 
-                SqlState = "Select Value From Options Where Name='AddressLine1' "
-                AddressLine1 = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='AddressLine1' "
+                AddressLine1 = db.ExecuteScalar(Sql)
 
-                SqlState = "Select Value From Options Where Name='AddressLine2' "
-                AddressLine2 = db.ExecuteScalar(SqlState)
-                SqlState = "Select Value From Options Where Name='LicenseNo' "
-                LicenseNumber = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='AddressLine2' "
+                AddressLine2 = db.ExecuteScalar(Sql)
+                Sql = "Select Value From Options Where Name='LicenseNo' "
+                LicenseNumber = db.ExecuteScalar(Sql)
 
 
-                SqlState = "Select Value From Options Where Name='Terms' "
-                Terms = db.ExecuteScalar(SqlState)
-                SqlState = "Select Value From Options Where Name='LeftMargin' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='Terms' "
+                Terms = db.ExecuteScalar(Sql)
+                Sql = "Select Value From Options Where Name='LeftMargin' "
+                oValue = db.ExecuteScalar(Sql)
                 ' No row gives Nothing, so the margin falls back to 0.
                 LeftMargins = If(oValue, 0)
-                SqlState = "Select Value From Options Where Name='TopMargin' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='TopMargin' "
+                oValue = db.ExecuteScalar(Sql)
                 TopMargins = If(oValue, 0)
 
-                SqlState = "Select Value From Options Where Name='SaleReturnDeductionPercentage' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='SaleReturnDeductionPercentage' "
+                oValue = db.ExecuteScalar(Sql)
                 SaleReturnDeductionPercentage = If(oValue, 0)
 
                 ExpiryDays = db.ExecuteScalar("Select Value From Options Where Name='ExpiryDays'")
@@ -122,8 +122,8 @@ Public Class Utility
                     Logo = Nothing
                 End If
 
-                SqlState = "Select Value From Options Where Name='InvoicePageSize' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='InvoicePageSize' "
+                oValue = db.ExecuteScalar(Sql)
 
                 ' These are exact text comparisons, so a stored "3" does not match "3.0". No row
                 ' means 2.5 inch.
@@ -140,8 +140,8 @@ Public Class Utility
                 ' This block always assigns InvoicePageType, so it sets the final value whatever
                 ' the size block above did. Moving it above that block would change which value
                 ' wins.
-                SqlState = "Select Value From Options Where Name='InvoicePageType' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='InvoicePageType' "
+                oValue = db.ExecuteScalar(Sql)
 
                 If oValue Is Nothing OrElse oValue.ToString = "Thermal" Then
                     InvoicePageType = InvoiceType.Thermal
@@ -149,8 +149,8 @@ Public Class Utility
                     InvoicePageType = InvoiceType.A4
                 End If
 
-                SqlState = "Select Value From Options Where Name='StickerSize' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='StickerSize' "
+                oValue = db.ExecuteScalar(Sql)
 
                 ' A value that matches none of these leaves LabelPrinterType unchanged. No row
                 ' means a thermal label printer.
@@ -164,8 +164,8 @@ Public Class Utility
                     LabelPrinterType = LabelPrinters.ThreeStickers
                 End If
 
-                SqlState = "Select Value From Options Where Name='BusinessCategory' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='BusinessCategory' "
+                oValue = db.ExecuteScalar(Sql)
 
                 ' An unrecognised category leaves BusinessType unchanged. No row means general
                 ' retail.
@@ -177,8 +177,8 @@ Public Class Utility
                     BusinessType = BusinessTypes.Distribution
                 End If
 
-                SqlState = "Select Value From Options Where Name='AutomaticPartyLedgers'"
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='AutomaticPartyLedgers'"
+                oValue = db.ExecuteScalar(Sql)
 
                 ' This is on by default. Only a stored value other than "1" turns it off; for
                 ' example, "0" or "yes" gives False.
@@ -188,8 +188,8 @@ Public Class Utility
                     g_bAutomaticPartyLedgers = False
                 End If
 
-                SqlState = "Select Value From Options Where Name='AutomaticBankLedgers' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='AutomaticBankLedgers' "
+                oValue = db.ExecuteScalar(Sql)
 
                 If oValue Is Nothing OrElse oValue.ToString = "1" Then
                     g_bAutomaticBankLedgers = True
@@ -198,8 +198,8 @@ Public Class Utility
                 End If
 
 
-                SqlState = "Select Value From Options Where Name='EnableAttributes' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='EnableAttributes' "
+                oValue = db.ExecuteScalar(Sql)
 
                 ' This is off by default. Any stored value other than "0" turns it on; for
                 ' example, "1" or "yes" gives True.
@@ -209,8 +209,8 @@ Public Class Utility
                     g_bItemAttributes = True
                 End If
 
-                SqlState = "Select Value From Options Where Name='EnableManufacturing' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='EnableManufacturing' "
+                oValue = db.ExecuteScalar(Sql)
 
                 If oValue Is Nothing OrElse oValue.ToString = "0" Then
                     g_bManufacturing = False
@@ -218,8 +218,8 @@ Public Class Utility
                     g_bManufacturing = True
                 End If
 
-                SqlState = "Select Value From Options Where Name='EnableAccounting' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='EnableAccounting' "
+                oValue = db.ExecuteScalar(Sql)
 
                 If oValue Is Nothing OrElse oValue.ToString = "0" Then
                     g_bAccountingModule = False
@@ -227,8 +227,8 @@ Public Class Utility
                     g_bAccountingModule = True
                 End If
 
-                SqlState = "Select Value From Options Where Name='EnableMultiLocation' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='EnableMultiLocation' "
+                oValue = db.ExecuteScalar(Sql)
 
                 If oValue Is Nothing OrElse oValue.ToString = "0" Then
                     g_bMultiLocation = False
@@ -236,8 +236,8 @@ Public Class Utility
                     g_bMultiLocation = True
                 End If
 
-                SqlState = "Select Value From Options Where Name='AutomaticInventoryLedgers' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='AutomaticInventoryLedgers' "
+                oValue = db.ExecuteScalar(Sql)
 
                 If oValue Is Nothing OrElse oValue.ToString = "1" Then
                     g_bAutomaticInventoryLedgers = True
@@ -251,8 +251,8 @@ Public Class Utility
                     ' The inner Try stops a failed count from aborting the remaining options. A
                     ' failed count reads as no attributes.
                     Try
-                        Dim CountState As String = "Select Count(*) From ItemAttributes"
-                        Dim nItemAttributesCount As Integer = ExecuteScalarQuery(CountState, Nothing)
+                        Dim CountSql As String = "Select Count(*) From ItemAttributes"
+                        Dim nItemAttributesCount As Integer = ExecuteScalarQuery(CountSql, Nothing)
                         If nItemAttributesCount > 0 Then
                             bItemAttributes = True
                         Else
@@ -263,8 +263,8 @@ Public Class Utility
                     End Try
                 End If
 
-                SqlState = "Select Value From Options Where Name='BarcodeField' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='BarcodeField' "
+                oValue = db.ExecuteScalar(Sql)
                 ' No row means "1". The stored text is otherwise used as it stands.
                 If oValue Is Nothing Then
                     BarcodeField = "1"
@@ -272,8 +272,8 @@ Public Class Utility
                     BarcodeField = oValue
                 End If
 
-                SqlState = "Select Value From Options Where Name='ProductCodeField' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='ProductCodeField' "
+                oValue = db.ExecuteScalar(Sql)
                 If oValue Is Nothing Then
                     ProductCodeField = "1"
                 Else
@@ -281,8 +281,8 @@ Public Class Utility
                 End If
 
 
-                SqlState = "Select Value From Options Where Name='StickerHight'"
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='StickerHight'"
+                oValue = db.ExecuteScalar(Sql)
                 If oValue Is Nothing Then
                     ' No row means a sticker height of 81.5.
                     StickerHeight = 81.5
@@ -291,16 +291,16 @@ Public Class Utility
                 End If
 
 
-                SqlState = "Select Value From Options Where Name='DiscountDisableOnNewSale' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='DiscountDisableOnNewSale' "
+                oValue = db.ExecuteScalar(Sql)
                 If oValue Is Nothing Then
                     DiscountDisableOnNewSale = "0"
                 Else
                     DiscountDisableOnNewSale = oValue
                 End If
 
-                SqlState = "Select Value From Options Where Name='AttributesSequence' "
-                oValue = db.ExecuteScalar(SqlState)
+                Sql = "Select Value From Options Where Name='AttributesSequence' "
+                oValue = db.ExecuteScalar(Sql)
                 ' No row keeps the current sequence, which is empty on first load.
                 If oValue IsNot Nothing Then
                     AttributesSequence = oValue.ToString

@@ -89,8 +89,8 @@ Public Class ViewPDCs
         Dim SelectedRow As DataRow = GridView.GetDataRow(GridView.GetSelectedRows(0))
         Dim PDCID As Long = SelectedRow("ID")
 
-        Dim objPDCPayable As PDCToCDC = New PDCToCDC
-        With objPDCPayable
+        Dim frmPDCToCDC As PDCToCDC = New PDCToCDC
+        With frmPDCToCDC
             .PDCID = PDCID
             ' Any title other than "PDC Payables" is treated as receivable.
             .Type = IIf(Title = "PDC Payables", "Payable", "Receivable")
