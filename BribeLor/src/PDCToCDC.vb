@@ -36,7 +36,7 @@ Public Class PDCToCDC
 
     Private Shared m_InitializingDefInstance As Boolean
 
-    Private Sub PDCPayableToCDC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub PDCToCDC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         XtraSuiteFunctions.LookupEdit_AddRefreshButton(lkpPaymentAccount)
         PopulatePaymentAccountsCombo()
         LoadData()

@@ -25,7 +25,7 @@ Public Class PurchaseReturn
     Dim DS As DataSet
     Private VoucherID As Long = -1
 
-    Private Sub NewSale_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub PurchaseReturn_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         txtBonus.Text = "0"
         If g_bShowVoucherButtons = False Or bViewMode = True Then
             btnShowVoucher.Visible = False
@@ -441,7 +441,7 @@ SkipNonAttributesError:
     ''' Totals are updated before renumbering. In view mode SR# keeps the stored RowID from
     ''' PopulateGrid.
     ''' </summary>
-    Private Sub dgvPurchase_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgvPR.RowsAdded
+    Private Sub dgvPR_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgvPR.RowsAdded
         UpdateTotals()
 
         If Not bViewMode Then
@@ -456,7 +456,7 @@ SkipNonAttributesError:
 
     End Sub
 
-    Private Sub dgvPurchase_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles dgvPR.RowsRemoved
+    Private Sub dgvPR_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles dgvPR.RowsRemoved
         UpdateTotals()
 
         If Not bViewMode Then
@@ -1003,7 +1003,7 @@ AttributeValidationSkip:
     Private Sub cmbProducts_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub dgvPurchase_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvPR.CellValueChanged
+    Private Sub dgvPR_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvPR.CellValueChanged
         Try
             'on update of an existing row
             Dim lineQuantity As Double = dgvPR.Rows(e.RowIndex).Cells("Quantity").Value

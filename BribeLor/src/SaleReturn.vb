@@ -36,7 +36,7 @@ Public Class SaleReturn
     Private DS As DataSet
     Private VoucherID As Int64 = -1
 
-    Private Sub NewSale_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SaleReturn_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If g_bShowVoucherButtons = False Or bViewMode = True Then
             Me.btnShowVoucher.Visible = False
         End If
@@ -419,7 +419,7 @@ Public Class SaleReturn
     ''' Column 0 is renumbered 1..n after every add or remove, and the save writes it as the detail
     ''' row number.
     ''' </summary>
-    Private Sub dgvPurchase_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgvSR.RowsAdded
+    Private Sub dgvSR_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgvSR.RowsAdded
         UpdateTotals()
         If bViewMode = False Then
             Dim rowCount As Integer
@@ -430,7 +430,7 @@ Public Class SaleReturn
         End If
     End Sub
 
-    Private Sub dgvPurchase_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles dgvSR.RowsRemoved
+    Private Sub dgvSR_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles dgvSR.RowsRemoved
         UpdateTotals()
         If bViewMode = False Then
             Dim rowCount As Integer
@@ -1059,7 +1059,7 @@ Public Class SaleReturn
     ''' <summary>
     ''' A non-numeric quantity throws here and is ignored, leaving the previous line total.
     ''' </summary>
-    Private Sub dgvPurchase_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvSR.CellValueChanged
+    Private Sub dgvSR_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvSR.CellValueChanged
         Try
             Dim dQuantity As Double = CDbl(dgvSR.Rows(e.RowIndex).Cells("Quantity").Value)
             Dim dLineTotal As Double = CDbl(dgvSR.Rows(e.RowIndex).Cells(6).Value) * dQuantity

@@ -27,7 +27,7 @@ Public Class SelectAccount
         End Set
     End Property
 
-    Private Sub SelectRecord_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SelectAccount_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Setting Checked raises CheckedChanged, which is what first loads the data.
         If LookFor = LookForEnums.Code Then
             rbCode.Checked = True

@@ -38,7 +38,7 @@ Public Class TrialBalance
             "          To Date: " & mdlGeneral.CStandardDatePrinting(dtpTo.EditValue)
     End Sub
 
-    Private Sub DevexGridReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub TrialBalance_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         UpdateQuery()
         Me.Text = Me.Title

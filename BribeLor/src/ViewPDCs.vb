@@ -15,7 +15,7 @@ Public Class ViewPDCs
     ''' Passed to FillDevexGrid on every load and refresh, and written out by the Excel export.
     ''' </summary>
     Dim dsReport As DataSet = New DataSet
-    Private Sub DevexGridReport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub ViewPDCs_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Text = Title
         Call FillGrid()
     End Sub
@@ -79,7 +79,7 @@ Public Class ViewPDCs
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         FillGrid()
     End Sub
-    Private Sub btnPrintVoucher_Click(sender As System.Object, e As System.EventArgs) Handles btnClosePDC.Click
+    Private Sub btnClosePDC_Click(sender As System.Object, e As System.EventArgs) Handles btnClosePDC.Click
         If GridView.SelectedRowsCount = 0 Then
             ShowMessageToast(Me, "Please select some record.", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
             Exit Sub
