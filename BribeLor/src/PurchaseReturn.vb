@@ -252,9 +252,8 @@ Public Class PurchaseReturn
     End Sub
 
     Public Sub PopulateSuppliers()
-        Dim dbCon As DBConn = Nothing
         Dim Q As String = "Select Suppliers.Code, Suppliers.Name, COA.AccountCode + ' --- ' + COA.Name as [Payment Account], Terms.[Description] as [Payment Terms] From Suppliers Left Join Terms on Suppliers.TermsCode=Terms.Code Left Join ChartOfAccounts COA on Suppliers.PayableAccountCode=COA.AccountCode Where Suppliers.IsActive=1 Order By Name"
-        Dim dt As DataTable = ExecuteDataTable(Q, dbCon)
+        Dim dt As DataTable = ExecuteDataTable(Q, Nothing)
         XtraSuiteFunctions.SearchLookupEdit(lkpSuppliers, dt, 8, 490, "Code", "Name", "Code,Name,Payment Account,Payment Terms", "100,130,130,130", "Code,Name,Payment Account,Payment Terms", "Name")
     End Sub
 
@@ -554,7 +553,6 @@ SkipNonAttributesError:
 
     Public Function ValidateGrid() As Boolean
         'check if batch no-wise qty is entered higher then available for that batchno or product
-        Dim b As Boolean = True
         For Each row As DataGridViewRow In dgvPR.Rows
             ' Cell 7 is Quantity. It must be numeric and above zero; the first row that fails
             ' stops validation with a toast.
@@ -619,12 +617,10 @@ AttributeValidationSkip:
                     End Try
 
                     'update line total for ech row
-                    Dim LineTotal As Double
                     ' The line total is recomputed as price times CInt(quantity), so 12.50 and 4
                     ' give 50. CInt rounds to the nearest whole number with halves to even, so 2.5
                     ' counts as 2.
-                    LineTotal = CDbl(row.Cells(6).Value) * CInt(row.Cells(7).Value)
-                    row.Cells(9).Value = LineTotal
+                    row.Cells(9).Value = CDbl(row.Cells(6).Value) * CInt(row.Cells(7).Value)
                     UpdateTotals()
                 Else
                     ShowMessageToast(Me, "Please enter Quantity greater than zero")
@@ -635,7 +631,7 @@ AttributeValidationSkip:
                 Return False
             End If
         Next
-        Return b
+        Return True
     End Function
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
@@ -1068,8 +1064,7 @@ AttributeValidationSkip:
 
     Public Sub PopulateProductsSearchLookupEdit()
         Dim Q As String = "select Code, Name, Company, Description as Shelf, Specification AS Formulation, CurrentStockLoose as [StockOnHand], '' as BatchNo From ProductsManager Where IsService = 0 and  IsActive = 1"
-        Dim dbCon As DBConn = Nothing
-        Dim dt As DataTable = ExecuteDataTable(Q, dbCon)
+        Dim dt As DataTable = ExecuteDataTable(Q, Nothing)
         XtraSuiteFunctions.SearchLookupEdit(SearchLookUpEditProducts, dt, 8, 1000, "Code", "Name", "Code,Name,Company,Shelf,Formulation,StockOnHand", "100,300,300,100,100,100", "Code,Name,Company,Shelf,Formulation,StockOnHand", "Name")
     End Sub
 

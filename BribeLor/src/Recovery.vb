@@ -128,13 +128,13 @@ Public Class Recovery
                     ' A NULL balance fails this conversion and ends in the Catch below.
                     Dim DBNetRecvbles As Double = rslt
                     If DBNetRecvbles >= 0 Then
-                        txtBalance.Text = CDbl(DBNetRecvbles).ToString("N2")
+                        txtBalance.Text = DBNetRecvbles.ToString("N2")
                         lblNet.Text = "Net Receivables"
                     Else
                         ' Negatives are shown as positive under "Net Payables". Example: -1250.5
                         ' becomes "-1,250.50", then 1250.5, and is shown as "1250.5" without the
                         ' grouping used for positive values.
-                        txtBalance.Text = CDbl(CDbl(DBNetRecvbles).ToString("N2")) * (-1)
+                        txtBalance.Text = CDbl(DBNetRecvbles.ToString("N2")) * (-1)
                         lblNet.Text = "Net Payables"
                     End If
                 Else

@@ -493,7 +493,7 @@ Public Class SaleReturn
             ' example, value 5000, 1000 loose and 100 per pack give 5000 / 10 = 500. IIf evaluates
             ' both branches, but Double division by zero gives infinity rather than an error, so
             ' zero or negative stock still returns 0.
-            GetAverageCostForPack = CDbl(IIf(iLooseStock <= 0, 0, CDbl(dCurrentValue / (iLooseStock / iTotalLooseInPack))))
+            GetAverageCostForPack = CDbl(IIf(iLooseStock <= 0, 0, dCurrentValue / (iLooseStock / iTotalLooseInPack)))
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -512,7 +512,7 @@ Public Class SaleReturn
 
             ' The cost of one loose unit is value over loose stock, e.g. 5000 / 1000 = 5. It is 0
             ' when stock is zero or negative.
-            GetAverageCostForLoose = CDbl(IIf(iLooseStock <= 0, 0, CDbl(dCurrentValue / iLooseStock)))
+            GetAverageCostForLoose = CDbl(IIf(iLooseStock <= 0, 0, dCurrentValue / iLooseStock))
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -561,8 +561,7 @@ Public Class SaleReturn
                     ValidateGrid = False
                     Exit For
                 End If
-                Dim dLineTotal As Double = CDbl(dr.Cells(6).Value) * CInt(dr.Cells(7).Value)
-                dr.Cells(9).Value = dLineTotal
+                dr.Cells(9).Value = CDbl(dr.Cells(6).Value) * CInt(dr.Cells(7).Value)
                 UpdateTotals()
             Else
                 ShowMessageToast(Me, "Please enter Quantity in proper format", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
@@ -785,7 +784,7 @@ Public Class SaleReturn
                     ' incremented.
                     dbCon.ExecuteNonQuery(cmd.GetCommand_StockByLocation_Insert(1, CLng(dr.Cells(2).Value), strAttributes, CLng(dr.Cells(7).Value), CDec(dThisRowValue)), True)
                 Else
-                    dbCon.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateIncrementStock(CInt(1), CLng(dr.Cells(2).Value), strAttributes, CLng(dr.Cells(7).Value), CDec(dThisRowValue)), True)
+                    dbCon.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateIncrementStock(1, CLng(dr.Cells(2).Value), strAttributes, CLng(dr.Cells(7).Value), CDec(dThisRowValue)), True)
                 End If
                 '
                 '   END: Insert product in the stock transfers table

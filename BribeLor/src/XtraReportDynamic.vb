@@ -52,7 +52,7 @@ Public Class XtraReportDynamic
         For i As Integer = Bands.Count - 1 To 0 Step -1
             Band = Bands.Item(i)
             If Band.GetType().Name = "ReportFooterBand" Or Band.GetType().Name = "GroupHeaderBand" Or Band.GetType().Name = "GroupFooterBand" Then
-                CType(Band, Band).Controls.Clear()
+                Band.Controls.Clear()
                 Me.Bands.Remove(Band)
             End If
         Next
@@ -227,7 +227,7 @@ Public Class XtraReportDynamic
         Dim dataRow As XRTableRow = New XRTableRow
         For i As Integer = 0 To VarColumnsCount - 1
             Dim cell As XRTableCell = New XRTableCell()
-            cell.Width = Fix(VarWidth)
+            cell.Width = VarWidth
             cell.Borders = BorderSide.Bottom Or BorderSide.Right Or BorderSide.Top
             cell.Text = AddSpacesToSentence(columns.Item(i).ToString, False)
             headerRow.Cells.Add(cell)
@@ -246,7 +246,7 @@ Public Class XtraReportDynamic
                 cell2.DataBindings.Add("Text", Nothing, columns.Item(i).ToString)
             End If
 
-            cell2.Width = Fix(VarWidth)
+            cell2.Width = VarWidth
             dataRow.Cells.Add(cell2)
 
         Next
