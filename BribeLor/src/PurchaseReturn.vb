@@ -2,8 +2,8 @@ Public Class PurchaseReturn
     Public bViewMode As Boolean = False
     Public bShowSaleReturnButton As Boolean = True
     ''' <summary>
-    ''' Member order mirrors the column order added to dgvPR in the Load handler. Cells are read by
-    ''' number elsewhere, so any column added or moved must keep both in step.
+    ''' Member order mirrors the column order added to dgvPR in the Load handler. Cells are read
+    ''' through these members elsewhere, so any column added or moved must keep both in step.
     ''' </summary>
     Private Enum GridColumns
         SrNo
@@ -449,7 +449,7 @@ SkipNonAttributesError:
             'rows are added or deleted
             For i As Integer = 0 To dgvPR.Rows.Count - 1
                 Dim row As DataGridViewRow = dgvPR.Rows(i)
-                row.Cells(0).Value = (i + 1).ToString
+                row.Cells(GridColumns.SrNo).Value = (i + 1).ToString
             Next
         End If
 
@@ -464,7 +464,7 @@ SkipNonAttributesError:
             'rows are added or deleted
             For i As Integer = 0 To dgvPR.Rows.Count - 1
                 Dim row As DataGridViewRow = dgvPR.Rows(i)
-                row.Cells(0).Value = (i + 1).ToString
+                row.Cells(GridColumns.SrNo).Value = (i + 1).ToString
             Next
         End If
 
@@ -556,30 +556,30 @@ SkipNonAttributesError:
         For Each row As DataGridViewRow In dgvPR.Rows
             ' Cell 7 is Quantity. It must be numeric and above zero; the first row that fails
             ' stops validation with a toast.
-            If IsNumeric(row.Cells(7).Value) Then
-                If row.Cells(7).Value > 0 Then
+            If IsNumeric(row.Cells(GridColumns.Quantity).Value) Then
+                If row.Cells(GridColumns.Quantity).Value > 0 Then
                     Dim dbCon As New DBConn
                     ' A Return inside this Try still runs Finally, so the per-row connection is
                     ' closed on every exit.
                     Try
                         dbCon.Open()
                         Dim QtyAvailable As Double = 0
-                        If Expires(row.Cells(2).Value, dbCon) Then
-                            QtyAvailable = GetStockForProductBatchNo(row.Cells(2).Value, row.Cells(10).Value)
+                        If Expires(row.Cells(GridColumns.ProductCode).Value, dbCon) Then
+                            QtyAvailable = GetStockForProductBatchNo(row.Cells(GridColumns.ProductCode).Value, row.Cells(GridColumns.BatchNo).Value)
                         Else
-                            QtyAvailable = GetStockForProduct(row.Cells(2).Value)
+                            QtyAvailable = GetStockForProduct(row.Cells(GridColumns.ProductCode).Value)
                         End If
                         ' Without attributes, stock is checked per batch for expiring products and
                         ' per product otherwise. With attributes, only the attribute stock at
                         ' location 1 is checked.
                         If Not GlobalOptions.bItemAttributes Then
-                            If row.Cells(7).Value > QtyAvailable Then
+                            If row.Cells(GridColumns.Quantity).Value > QtyAvailable Then
                                 ShowMessageToast(Me, "Please enter quantities less than available stock for selected batch number")
                                 Return False
                             End If
                         End If
                         'check if attribute-wise stock for this return is available or not
-                        Dim sAttributes As String = row.Cells(11).Value
+                        Dim sAttributes As String = row.Cells(GridColumns.Attributes).Value
                         If GlobalOptions.bItemAttributes Then
                             If (GetStockForProductAttributesLocationWise(1, row.Cells("ProductCode").Value, sAttributes)) < CLng(row.Cells("Quantity").Value) Then
                                 GoTo AttributesNotValid
@@ -587,25 +587,25 @@ SkipNonAttributesError:
                         End If
                         GoTo AttributeValidationSkip
 AttributesNotValid:
-                        ShowMessageToast(Me, "The selected quantity for [" + row.Cells("ProductName").Value + "] with attributes [" + row.Cells(11).Value + "] exceeds its available stock.")
+                        ShowMessageToast(Me, "The selected quantity for [" + row.Cells("ProductName").Value + "] with attributes [" + row.Cells(GridColumns.Attributes).Value + "] exceeds its available stock.")
                         Return False
 AttributeValidationSkip:
 
                         'bonus
                         Dim QtyBonusAvailable As Integer = 0
-                        If Expires(row.Cells(2).Value, dbCon) Then
-                            QtyBonusAvailable = GetBonusForProduct(row.Cells(2).Value, row.Cells(10).Value)
+                        If Expires(row.Cells(GridColumns.ProductCode).Value, dbCon) Then
+                            QtyBonusAvailable = GetBonusForProduct(row.Cells(GridColumns.ProductCode).Value, row.Cells(GridColumns.BatchNo).Value)
                         Else
-                            QtyBonusAvailable = GetBonusForProduct(row.Cells(2).Value)
+                            QtyBonusAvailable = GetBonusForProduct(row.Cells(GridColumns.ProductCode).Value)
                         End If
                         ' A blank bonus becomes "0" so the numeric comparison below does not
                         ' throw.
-                        If row.Cells(8).Value.ToString = "" Then
-                            row.Cells(8).Value = "0"
+                        If row.Cells(GridColumns.Bonus).Value.ToString = "" Then
+                            row.Cells(GridColumns.Bonus).Value = "0"
                         Else
-                            row.Cells(8).Value = row.Cells(8).Value
+                            row.Cells(GridColumns.Bonus).Value = row.Cells(GridColumns.Bonus).Value
                         End If
-                        If row.Cells(8).Value > QtyBonusAvailable Then
+                        If row.Cells(GridColumns.Bonus).Value > QtyBonusAvailable Then
                             ShowMessageToast(Me, "Please enter bonus less than available bonus for selected batch number or product")
                             Return False
                         End If
@@ -620,7 +620,7 @@ AttributeValidationSkip:
                     ' The line total is recomputed as price times CInt(quantity), so 12.50 and 4
                     ' give 50. CInt rounds to the nearest whole number with halves to even, so 2.5
                     ' counts as 2.
-                    row.Cells(9).Value = CDbl(row.Cells(6).Value) * CInt(row.Cells(7).Value)
+                    row.Cells(GridColumns.LineTotal).Value = CDbl(row.Cells(GridColumns.ReturnPrice).Value) * CInt(row.Cells(GridColumns.Quantity).Value)
                     UpdateTotals()
                 Else
                     ShowMessageToast(Me, "Please enter Quantity greater than zero")
@@ -693,64 +693,64 @@ AttributeValidationSkip:
 
                 Dim drow As DataGridViewRow = dgvPR.Rows(row)
 
-                Dim selected_attributes_ids As String = drow.Cells(11).Value
+                Dim selected_attributes_ids As String = drow.Cells(GridColumns.Attributes).Value
                 AverageCost = 0
-                If drow.Cells(5).Value.ToString.ToUpper = "PACK" Then
-                    AverageCost = GetAverageCostForPack(drow.Cells(2).Value.ToString, dbCon)
+                If drow.Cells(GridColumns.Type).Value.ToString.ToUpper = "PACK" Then
+                    AverageCost = GetAverageCostForPack(drow.Cells(GridColumns.ProductCode).Value.ToString, dbCon)
                 Else
-                    AverageCost = GetAverageCostForLoose(drow.Cells(2).Value.ToString, dbCon)
+                    AverageCost = GetAverageCostForLoose(drow.Cells(GridColumns.ProductCode).Value.ToString, dbCon)
                 End If
 
                 'Get Previous Stock of Item
-                PackQuantityInLoose = ConvertPackQuantityToLooseIfAny(drow.Cells(5).Value.ToString, drow.Cells(4).Value.ToString, drow.Cells(7).Value.ToString)
+                PackQuantityInLoose = ConvertPackQuantityToLooseIfAny(drow.Cells(GridColumns.Type).Value.ToString, drow.Cells(GridColumns.PackQuantity).Value.ToString, drow.Cells(GridColumns.Quantity).Value.ToString)
                 ' Old stock, bonus and value are read before the ProductsManager update further
                 ' down, so the ledger gets true before and after figures. Moving these reads below
                 ' the update would record the reduced values as old.
-                StockOld = GetStockForProduct(drow.Cells(2).Value, dbCon)
+                StockOld = GetStockForProduct(drow.Cells(GridColumns.ProductCode).Value, dbCon)
                 StockNew = StockOld - PackQuantityInLoose
 
                 ' A blank bonus cell is set to "0" because assigning an empty string to the Double
                 ' below throws, which would roll back the whole return.
-                If drow.Cells(8).Value.ToString = "" Then
-                    drow.Cells(8).Value = "0"
+                If drow.Cells(GridColumns.Bonus).Value.ToString = "" Then
+                    drow.Cells(GridColumns.Bonus).Value = "0"
                 Else
-                    drow.Cells(8).Value = drow.Cells(8).Value
+                    drow.Cells(GridColumns.Bonus).Value = drow.Cells(GridColumns.Bonus).Value
                 End If
-                BonusReturned = drow.Cells(8).Value
+                BonusReturned = drow.Cells(GridColumns.Bonus).Value
 
-                BonusOld = GetBonusForProduct(drow.Cells(2).Value, dbCon)
+                BonusOld = GetBonusForProduct(drow.Cells(GridColumns.ProductCode).Value, dbCon)
 
                 BonusNew = BonusOld - BonusReturned
 
-                CurrentValueOld = GetCurrentValueForProduct(drow.Cells(2).Value, dbCon)
+                CurrentValueOld = GetCurrentValueForProduct(drow.Cells(GridColumns.ProductCode).Value, dbCon)
 
                 ' Average cost times grid quantity: with a loose cost of 5 and quantity 4 the cost
                 ' of goods is 20. With a line total of 50, the detail row records 50 - 20 = 30 as
                 ' LineTotal.
-                LineCostOfGoodsSold = AverageCost * drow.Cells(7).Value
+                LineCostOfGoodsSold = AverageCost * drow.Cells(GridColumns.Quantity).Value
 
-                CurrentValueNew = CurrentValueOld - drow.Cells(9).Value
+                CurrentValueNew = CurrentValueOld - drow.Cells(GridColumns.LineTotal).Value
 
-                LineTotal = drow.Cells(9).Value - LineCostOfGoodsSold
+                LineTotal = drow.Cells(GridColumns.LineTotal).Value - LineCostOfGoodsSold
 
-                dbCon.ExecuteNonQuery(GetCommand_PurchaseReturnDetail_Insert(txtPRID.Text, drow.Cells(0).Value, _
-                                                                               drow.Cells(2).Value, _
-                                                                               drow.Cells(7).Value, _
-                                                                               drow.Cells(6).Value, _
-                                                                               drow.Cells(9).Value, _
-                                                                             drow.Cells(5).Value, LineCostOfGoodsSold, LineTotal, _
-                                                                             drow.Cells(10).Value, g_SelectedCompanyCode, drow.Cells(8).Value))
+                dbCon.ExecuteNonQuery(GetCommand_PurchaseReturnDetail_Insert(txtPRID.Text, drow.Cells(GridColumns.SrNo).Value, _
+                                                                               drow.Cells(GridColumns.ProductCode).Value, _
+                                                                               drow.Cells(GridColumns.Quantity).Value, _
+                                                                               drow.Cells(GridColumns.ReturnPrice).Value, _
+                                                                               drow.Cells(GridColumns.LineTotal).Value, _
+                                                                             drow.Cells(GridColumns.Type).Value, LineCostOfGoodsSold, LineTotal, _
+                                                                             drow.Cells(GridColumns.BatchNo).Value, g_SelectedCompanyCode, drow.Cells(GridColumns.Bonus).Value))
 
                 'Adjust Bonus
-                dbCon.ExecuteNonQuery("Update ProductsManager Set CurrentStockLoose=(CurrentStockLoose-" & PackQuantityInLoose.ToString & "), Bonus=(Bonus-" & BonusReturned.ToString & "), CurrentValue = CurrentValue - " & CDbl(drow.Cells(9).Value).ToString & " Where Code='" + Replace(CStr(drow.Cells(2).Value), "'", "''") + "'")
+                dbCon.ExecuteNonQuery("Update ProductsManager Set CurrentStockLoose=(CurrentStockLoose-" & PackQuantityInLoose.ToString & "), Bonus=(Bonus-" & BonusReturned.ToString & "), CurrentValue = CurrentValue - " & CDbl(drow.Cells(GridColumns.LineTotal).Value).ToString & " Where Code='" + Replace(CStr(drow.Cells(GridColumns.ProductCode).Value), "'", "''") + "'")
 
-                dbCon.ExecuteNonQuery(GetCommand_InventoryLedger_Insert(Me.dtpDate.Value, drow.Cells(2).Value, txtPRID.Text, _
+                dbCon.ExecuteNonQuery(GetCommand_InventoryLedger_Insert(Me.dtpDate.Value, drow.Cells(GridColumns.ProductCode).Value, txtPRID.Text, _
                                                                         GetSourceName(Sources.Purchase_Return), StockOld, StockNew, _
                                                                         CurrentValueOld, CurrentValueNew, g_SelectedCompanyCode, BonusOld, BonusNew, selected_attributes_ids))
 
                 'update in expiry too if expiry is enabled
-                If Expires(drow.Cells(2).Value, dbCon) Then
-                    Dim rowsUpdated As Integer = dbCon.ExecuteNonQuery(GetCommand_ExpiryManager_Update_DecrementStock(drow.Cells(2).Value, drow.Cells(10).Value, ConvertPackQuantityToLooseIfAny(drow.Cells(5).Value, drow.Cells(4).Value, CLng(drow.Cells(7).Value)), drow.Cells(8).Value))
+                If Expires(drow.Cells(GridColumns.ProductCode).Value, dbCon) Then
+                    Dim rowsUpdated As Integer = dbCon.ExecuteNonQuery(GetCommand_ExpiryManager_Update_DecrementStock(drow.Cells(GridColumns.ProductCode).Value, drow.Cells(GridColumns.BatchNo).Value, ConvertPackQuantityToLooseIfAny(drow.Cells(GridColumns.Type).Value, drow.Cells(GridColumns.PackQuantity).Value, CLng(drow.Cells(GridColumns.Quantity).Value)), drow.Cells(GridColumns.Bonus).Value))
                     ' A count other than 1 only raises a toast. No exception is thrown, so the
                     ' save carries on and commits.
                     If rowsUpdated <> 1 Then
@@ -759,14 +759,14 @@ AttributeValidationSkip:
                 End If
 
                 'Item Attributes
-                Dim ProductCode As String = drow.Cells(2).Value
-                Dim InventoryAccountCode As String = drow.Cells(12).Value
+                Dim ProductCode As String = drow.Cells(GridColumns.ProductCode).Value
+                Dim InventoryAccountCode As String = drow.Cells(GridColumns.InventoryAccountCode).Value
                 ' These variables are reused for the attribute-level figures after the
                 ' product-level values were written to the ledger above. This block runs even when
                 ' item attributes are turned off.
-                StockOld = GetStockForProductAttributes(drow.Cells(2).Value, selected_attributes_ids, dbCon)
+                StockOld = GetStockForProductAttributes(drow.Cells(GridColumns.ProductCode).Value, selected_attributes_ids, dbCon)
                 StockNew = StockOld - PackQuantityInLoose
-                CurrentValueOld = GetCurrentValueForProductAttributes(drow.Cells(2).Value, selected_attributes_ids, dbCon)
+                CurrentValueOld = GetCurrentValueForProductAttributes(drow.Cells(GridColumns.ProductCode).Value, selected_attributes_ids, dbCon)
                 LineCostOfGoodsSold = GetAverageCostForProductAttributes(ProductCode, selected_attributes_ids, dbCon) * PackQuantityInLoose
                 CurrentValueNew = CurrentValueOld - LineCostOfGoodsSold
                 BonusOld = 0
@@ -775,16 +775,16 @@ AttributeValidationSkip:
                 ' RowID here is row + 1, the same value RowsAdded writes into the SR# cell that
                 ' the detail insert uses. PopulateGrid joins attribute rows to detail rows on
                 ' RowID, so the two numbers must stay equal or view mode loses the attributes.
-                dbCon.ExecuteNonQuery(GetCommand_ItemAttributesStockDetail_Insert(drow.Cells(2).Value, row + 1, selected_attributes_ids, CDec(txtPRID.Text), GetSourceName(Sources.Purchase_Return)))
-                dbCon.ExecuteNonQuery(GetCommand_ItemAttributesCurrentStock_UpdateDecrementStock(drow.Cells(2).Value, selected_attributes_ids, drow.Cells(7).Value, LineCostOfGoodsSold))
-                dbCon.ExecuteNonQuery(GetCommand_ItemAttributesCurrentStock_UpdateAccounts(drow.Cells(2).Value, selected_attributes_ids, InventoryAccountCode))
+                dbCon.ExecuteNonQuery(GetCommand_ItemAttributesStockDetail_Insert(drow.Cells(GridColumns.ProductCode).Value, row + 1, selected_attributes_ids, CDec(txtPRID.Text), GetSourceName(Sources.Purchase_Return)))
+                dbCon.ExecuteNonQuery(GetCommand_ItemAttributesCurrentStock_UpdateDecrementStock(drow.Cells(GridColumns.ProductCode).Value, selected_attributes_ids, drow.Cells(GridColumns.Quantity).Value, LineCostOfGoodsSold))
+                dbCon.ExecuteNonQuery(GetCommand_ItemAttributesCurrentStock_UpdateAccounts(drow.Cells(GridColumns.ProductCode).Value, selected_attributes_ids, InventoryAccountCode))
 
                 'update stock in stockbylocation and stocktransfers
-                selected_attributes_ids = drow.Cells(11).Value
+                selected_attributes_ids = drow.Cells(GridColumns.Attributes).Value
                 'send positive qty in stock transfers table
-                dbCon.ExecuteNonQuery(GetCommand_StockTransfers_Insert(ID, row + 1, Me.dtpDate.Value, 1, GetSourceName(Sources.Purchase_Return), drow.Cells(2).Value, selected_attributes_ids, PackQuantityInLoose, LoginedUserName))
+                dbCon.ExecuteNonQuery(GetCommand_StockTransfers_Insert(ID, row + 1, Me.dtpDate.Value, 1, GetSourceName(Sources.Purchase_Return), drow.Cells(GridColumns.ProductCode).Value, selected_attributes_ids, PackQuantityInLoose, LoginedUserName))
                 'update qty in stockbylocation
-                dbCon.ExecuteNonQuery(GetCommand_StockByLocation_UpdateDecrementStock(1, drow.Cells(2).Value, selected_attributes_ids, drow.Cells(7).Value, LineCostOfGoodsSold))
+                dbCon.ExecuteNonQuery(GetCommand_StockByLocation_UpdateDecrementStock(1, drow.Cells(GridColumns.ProductCode).Value, selected_attributes_ids, drow.Cells(GridColumns.Quantity).Value, LineCostOfGoodsSold))
             Next
 
             ' The balance rises by total minus received amount. The received box is hidden and
@@ -830,12 +830,12 @@ AttributeValidationSkip:
                 Dim drow As DataGridViewRow = dgvPR.Rows(row)
 
                 'Will always be entered into Inventory Account
-                AccountCode = IIf(GlobalOptions.bItemAttributes, drow.Cells(12).Value, GetProductInventoryAccount(drow.Cells(2).Value, True, dbCon))
-                Dim selected_attributes_ids As String = drow.Cells(11).Value
-                ItemID = drow.Cells(2).Value
-                Quantity = drow.Cells(7).Value
+                AccountCode = IIf(GlobalOptions.bItemAttributes, drow.Cells(GridColumns.InventoryAccountCode).Value, GetProductInventoryAccount(drow.Cells(GridColumns.ProductCode).Value, True, dbCon))
+                Dim selected_attributes_ids As String = drow.Cells(GridColumns.Attributes).Value
+                ItemID = drow.Cells(GridColumns.ProductCode).Value
+                Quantity = drow.Cells(GridColumns.Quantity).Value
                 DebitAmount = 0
-                CreditAmount = drow.Cells(9).Value
+                CreditAmount = drow.Cells(GridColumns.LineTotal).Value
                 AccountType = AccountTypes.Debitor
                 'g_DebitOrCreditAmount has actual amount to be placed in either debit or credit column for this account which is returned by this method
                 g_AccountOpeningBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, dbCon)
@@ -964,9 +964,9 @@ AttributeValidationSkip:
             ' A row with the same product, attribute set and batch is merged into the existing
             ' row. Only quantity is added; the row keeps its first price and bonus, and
             ' CellValueChanged recomputes its line total from that price.
-            If r.Cells("ProductCode").Value = txtProductCode.Text.Trim And r.Cells(11).Value = selected_attributes_ids _
-                And r.Cells(10).Value = If(cmbBatchNo.SelectedItem, "") And txtProductCode.Text.Trim <> String.Empty Then
-                r.Cells(7).Value = CInt(r.Cells(7).Value) + CInt(txtQuantity.Text)
+            If r.Cells("ProductCode").Value = txtProductCode.Text.Trim And r.Cells(GridColumns.Attributes).Value = selected_attributes_ids _
+                And r.Cells(GridColumns.BatchNo).Value = If(cmbBatchNo.SelectedItem, "") And txtProductCode.Text.Trim <> String.Empty Then
+                r.Cells(GridColumns.Quantity).Value = CInt(r.Cells(GridColumns.Quantity).Value) + CInt(txtQuantity.Text)
                 Added = True
             End If
         Next
@@ -989,7 +989,7 @@ AttributeValidationSkip:
 
         cmbBatchNo.SelectedIndex = -1
         dgvPR.Rows(dgvPR.Rows.Count - 1).Selected = True
-        dgvPR.CurrentCell = dgvPR.Rows(dgvPR.Rows.Count - 1).Cells(0)
+        dgvPR.CurrentCell = dgvPR.Rows(dgvPR.Rows.Count - 1).Cells(GridColumns.SrNo)
 
         PopulateItemAttributes(Me.GridAttributes, Me.GridViewAttributes, 1)
 
@@ -1004,11 +1004,11 @@ AttributeValidationSkip:
             'on update of an existing row
             Dim lineQuantity As Double = dgvPR.Rows(e.RowIndex).Cells("Quantity").Value
             Dim LineTotal As Double
-            LineTotal = CDbl(dgvPR.Rows(e.RowIndex).Cells(6).Value) * lineQuantity
+            LineTotal = CDbl(dgvPR.Rows(e.RowIndex).Cells(GridColumns.ReturnPrice).Value) * lineQuantity
 
             'Grid data here
-            SetCellValue(dgvPR.Rows(e.RowIndex).Cells(7), lineQuantity)
-            SetCellValue(dgvPR.Rows(e.RowIndex).Cells(9), LineTotal)
+            SetCellValue(dgvPR.Rows(e.RowIndex).Cells(GridColumns.Quantity), lineQuantity)
+            SetCellValue(dgvPR.Rows(e.RowIndex).Cells(GridColumns.LineTotal), LineTotal)
             UpdateTotals()
         Catch ex As Exception
         End Try

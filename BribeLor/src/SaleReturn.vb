@@ -2,9 +2,9 @@ Public Class SaleReturn
 
 
     ''' <summary>
-    ''' Cells are read by index throughout (Cells(7) for quantity, Cells(9) for line total and so
-    ''' on), and these indexes follow the order the columns are added in Load. Adding or moving a
-    ''' column there shifts every index, so this enum and those calls must change together.
+    ''' Cells are read through these members throughout (Cells(GridColumns.Quantity) and so on),
+    ''' and their values follow the order the columns are added in Load. Adding or moving a column
+    ''' there shifts every index, so this enum and Load must change together.
     ''' </summary>
     Private Enum GridColumns As Integer
         SrNo = 0
@@ -425,7 +425,7 @@ Public Class SaleReturn
             Dim rowCount As Integer
             For rowCount = 0 To dgvSR.Rows.Count - 1
                 Dim dgvr As DataGridViewRow = dgvSR.Rows.Item(rowCount)
-                dgvr.Cells(0).Value = (rowCount + 1).ToString
+                dgvr.Cells(GridColumns.SrNo).Value = (rowCount + 1).ToString
             Next
         End If
     End Sub
@@ -436,7 +436,7 @@ Public Class SaleReturn
             Dim rowCount As Integer
             For rowCount = 0 To dgvSR.Rows.Count - 1
                 Dim dgvr As DataGridViewRow = dgvSR.Rows.Item(rowCount)
-                dgvr.Cells(0).Value = (rowCount + 1).ToString
+                dgvr.Cells(GridColumns.SrNo).Value = (rowCount + 1).ToString
             Next
         End If
     End Sub
@@ -529,21 +529,21 @@ Public Class SaleReturn
         ValidateGrid = True
         Dim dr As DataGridViewRow
         For Each dr In dgvSR.Rows
-            If IsNumeric(dr.Cells(7).Value) Then
-                If dr.Cells(7).Value > 0 Then
+            If IsNumeric(dr.Cells(GridColumns.Quantity).Value) Then
+                If dr.Cells(GridColumns.Quantity).Value > 0 Then
 
                     Dim dbCon As New DBConn
                     Try
                         dbCon.Open()
 
                         Dim dAvailableStock As Double = 0
-                        If Expires(CStr(dr.Cells(2).Value), dbCon) Then
-                            dAvailableStock = GetStockForProductBatchNo(CStr(dr.Cells(2).Value), CStr(dr.Cells(10).Value))
+                        If Expires(CStr(dr.Cells(GridColumns.ProductCode).Value), dbCon) Then
+                            dAvailableStock = GetStockForProductBatchNo(CStr(dr.Cells(GridColumns.ProductCode).Value), CStr(dr.Cells(GridColumns.BatchNo).Value))
                         Else
-                            dAvailableStock = GetStockForProduct(CStr(dr.Cells(2).Value), Nothing)
+                            dAvailableStock = GetStockForProduct(CStr(dr.Cells(GridColumns.ProductCode).Value), Nothing)
                         End If
 
-                        If dr.Cells(7).Value > dAvailableStock Then
+                        If dr.Cells(GridColumns.Quantity).Value > dAvailableStock Then
                             ShowMessageToast(Me, "Please enter quantities less than available stock for selected batch number", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
                             ValidateGrid = False
                             Exit For
@@ -561,7 +561,7 @@ Public Class SaleReturn
                     ValidateGrid = False
                     Exit For
                 End If
-                dr.Cells(9).Value = CDbl(dr.Cells(6).Value) * CInt(dr.Cells(7).Value)
+                dr.Cells(GridColumns.LineTotal).Value = CDbl(dr.Cells(GridColumns.ReturnPrice).Value) * CInt(dr.Cells(GridColumns.Quantity).Value)
                 UpdateTotals()
             Else
                 ShowMessageToast(Me, "Please enter Quantity in proper format", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
@@ -630,7 +630,7 @@ Public Class SaleReturn
 
                 Dim dr As DataGridViewRow = dgvSR.Rows(intRowCount)
 
-                Dim strAttributes As String = dr.Cells(11).Value
+                Dim strAttributes As String = dr.Cells(GridColumns.Attributes).Value
                 Dim dAverageCost As Double = 0
                 '  Note: Average Cost does not change on Sale OR Sale Return
                 '   Assumption is: Average Cost is always for Stock on Hand
@@ -640,81 +640,81 @@ Public Class SaleReturn
                 '   Calculate dAverageCost
                 '
                 '*****************************
-                If dr.Cells(5).Value.ToString.ToUpper = "PACK" Then
-                    dAverageCost = GetAverageCostForPack(dr.Cells(2).Value.ToString, dbCon)
+                If dr.Cells(GridColumns.Type).Value.ToString.ToUpper = "PACK" Then
+                    dAverageCost = GetAverageCostForPack(dr.Cells(GridColumns.ProductCode).Value.ToString, dbCon)
                 Else
-                    dAverageCost = GetAverageCostForLoose(dr.Cells(2).Value.ToString, dbCon)
+                    dAverageCost = GetAverageCostForLoose(dr.Cells(GridColumns.ProductCode).Value.ToString, dbCon)
                 End If
                 ' ProductsManager keeps stock in loose units, so the returned quantity is
                 ' converted before it is added.
-                Dim dReturnQuantityLoose As Double = ConvertPackQuantityToLooseIfAny(dr.Cells(5).Value.ToString, dr.Cells(4).Value.ToString, CDbl(dr.Cells(7).Value.ToString))
-                Dim dStockOnHand As Double = GetStockForProduct(CStr(dr.Cells(2).Value), Nothing)
+                Dim dReturnQuantityLoose As Double = ConvertPackQuantityToLooseIfAny(dr.Cells(GridColumns.Type).Value.ToString, dr.Cells(GridColumns.PackQuantity).Value.ToString, CDbl(dr.Cells(GridColumns.Quantity).Value.ToString))
+                Dim dStockOnHand As Double = GetStockForProduct(CStr(dr.Cells(GridColumns.ProductCode).Value), Nothing)
 
                 Dim dNewStockOnHand As Double = dStockOnHand + dReturnQuantityLoose
 
                 '
                 '   Set Bonus to 0 if nothing is given so that it does not return when Bonus is concatenated with ""
                 '
-                If dr.Cells(8).Value.ToString = "" Then
-                    dr.Cells(8).Value = "0"
+                If dr.Cells(GridColumns.Bonus).Value.ToString = "" Then
+                    dr.Cells(GridColumns.Bonus).Value = "0"
                 Else
-                    dr.Cells(8).Value = dr.Cells(8).Value
+                    dr.Cells(GridColumns.Bonus).Value = dr.Cells(GridColumns.Bonus).Value
                 End If
 
-                Dim dBonus As Double = dr.Cells(8).Value
+                Dim dBonus As Double = dr.Cells(GridColumns.Bonus).Value
                 ' The new bonus is the stored bonus plus this row's bonus, e.g. 5 + 2 = 7.
-                Dim dStockOnHandBonus As Double = GetBonusForProduct(CStr(dr.Cells(2).Value))
+                Dim dStockOnHandBonus As Double = GetBonusForProduct(CStr(dr.Cells(GridColumns.ProductCode).Value))
                 Dim dNewStockOnHandBonus As Double = dStockOnHandBonus + dBonus
 
 
-                Dim dStockOnHandValue As Double = GetCurrentValueForProduct(CStr(dr.Cells(2).Value), Nothing)
+                Dim dStockOnHandValue As Double = GetCurrentValueForProduct(CStr(dr.Cells(GridColumns.ProductCode).Value), Nothing)
                 ' Stock value is restored at average cost, not at the return price. For example, 4
                 ' loose at cost 5 restores 20 even when the line total is 24.
-                Dim dThisRowValue As Double = dAverageCost * dr.Cells(7).Value
+                Dim dThisRowValue As Double = dAverageCost * dr.Cells(GridColumns.Quantity).Value
                 Dim dNewStockOnHandValue As Double = dStockOnHandValue + dThisRowValue
 
 
                 ' This is what is refunded minus what it cost, e.g. line total 24 minus cost 20
                 ' gives 4.
-                Dim dLineValue As Double = CDbl(dr.Cells(9).Value) - dThisRowValue
+                Dim dLineValue As Double = CDbl(dr.Cells(GridColumns.LineTotal).Value) - dThisRowValue
                 '      Insert Detail
 
                 dbCon.ExecuteNonQuery(cmd.GetCommand_SaleReturnDetail_Insert(txtSRID.Text, _
-                CInt(dr.Cells(0).Value), _
-                dr.Cells(2).Value.ToString, _
-                dr.Cells(5).Value, _
-                dr.Cells(6).Value, _
-                dr.Cells(7).Value, _
+                CInt(dr.Cells(GridColumns.SrNo).Value), _
+                dr.Cells(GridColumns.ProductCode).Value.ToString, _
+                dr.Cells(GridColumns.Type).Value, _
+                dr.Cells(GridColumns.ReturnPrice).Value, _
+                dr.Cells(GridColumns.Quantity).Value, _
                 (0), _
-                dr.Cells(9).Value, _
+                dr.Cells(GridColumns.LineTotal).Value, _
                 dThisRowValue, _
                 dLineValue, _
-                dr.Cells(10).Value, g_SelectedCompanyCode, _
-               dr.Cells(8).Value), True)
+                dr.Cells(GridColumns.BatchNo).Value, g_SelectedCompanyCode, _
+               dr.Cells(GridColumns.Bonus).Value), True)
 
 
                 ' Stock and value are incremented in place, but Bonus is written as an absolute
                 ' total built from the bonus read above.
-                dbCon.ExecuteNonQuery("Update ProductsManager Set CurrentStockLoose=(CurrentStockLoose+" & dReturnQuantityLoose.ToString & "), CurrentValue = CurrentValue + " & dThisRowValue.ToString & ", Bonus = " & dNewStockOnHandBonus & " Where Code='" + Replace(CStr(dr.Cells(2).Value), "'", "''") + "'")
+                dbCon.ExecuteNonQuery("Update ProductsManager Set CurrentStockLoose=(CurrentStockLoose+" & dReturnQuantityLoose.ToString & "), CurrentValue = CurrentValue + " & dThisRowValue.ToString & ", Bonus = " & dNewStockOnHandBonus & " Where Code='" + Replace(CStr(dr.Cells(GridColumns.ProductCode).Value), "'", "''") + "'")
                 '
                 '****  INVENTORY LEDGER
                 '
                 '  Insert Ledger
                 '
-                dbCon.ExecuteNonQuery(cmd.GetCommand_InventoryLedger_Insert(dtpDate.Value, CLng(dr.Cells(2).Value), CLng(txtSRID.Text), GetSourceName(Sources.Sale_Return), dStockOnHand, dNewStockOnHand, dStockOnHandValue, dNewStockOnHandValue, g_SelectedCompanyCode, dStockOnHandBonus, dNewStockOnHandBonus, strAttributes), True)
+                dbCon.ExecuteNonQuery(cmd.GetCommand_InventoryLedger_Insert(dtpDate.Value, CLng(dr.Cells(GridColumns.ProductCode).Value), CLng(txtSRID.Text), GetSourceName(Sources.Sale_Return), dStockOnHand, dNewStockOnHand, dStockOnHandValue, dNewStockOnHandValue, g_SelectedCompanyCode, dStockOnHandBonus, dNewStockOnHandBonus, strAttributes), True)
 
                 '
                 '   Expiry Update
                 '
-                If Expires(dr.Cells(2).Value, dbCon) Then
+                If Expires(dr.Cells(GridColumns.ProductCode).Value, dbCon) Then
 
                     ' Batch stock is raised only for products that expire. Cell 10 holds the batch
                     ' chosen when the row was added.
                     Dim iRowsUpdated As Integer = dbCon.ExecuteNonQuery(cmd.GetCommand_ExpiryManager_Update_IncrementStock( _
-                        CStr(dr.Cells(2).Value), _
-                        CStr(dr.Cells(10).Value), _
-                        ConvertPackQuantityToLooseIfAny(CType(dr.Cells(5).Value, String), CStr(dr.Cells(4).Value), CLng(dr.Cells(7).Value)), _
-                        CLng(dr.Cells(8).Value) _
+                        CStr(dr.Cells(GridColumns.ProductCode).Value), _
+                        CStr(dr.Cells(GridColumns.BatchNo).Value), _
+                        ConvertPackQuantityToLooseIfAny(CType(dr.Cells(GridColumns.Type).Value, String), CStr(dr.Cells(GridColumns.PackQuantity).Value), CLng(dr.Cells(GridColumns.Quantity).Value)), _
+                        CLng(dr.Cells(GridColumns.Bonus).Value) _
                     ), True)
                     ' A zero row count only shows a toast. The loop goes on and the transaction
                     ' still commits.
@@ -729,33 +729,33 @@ Public Class SaleReturn
                 '   Item Attributes
                 '
                 '*****************************
-                Dim strInventoryAccount As String = CStr(dr.Cells(12).Value)
-                Dim strIncomeAccount As String = CStr(dr.Cells(13).Value)
-                Dim strCOGSAccount As String = CStr(dr.Cells(14).Value)
+                Dim strInventoryAccount As String = CStr(dr.Cells(GridColumns.InventoryAccountCode).Value)
+                Dim strIncomeAccount As String = CStr(dr.Cells(GridColumns.IncomeAccountCode).Value)
+                Dim strCOGSAccount As String = CStr(dr.Cells(GridColumns.COGSAccountCode).Value)
                 '
-                dStockOnHand = GetStockForProductAttributes(CStr(dr.Cells(2).Value), strAttributes, dbCon)
+                dStockOnHand = GetStockForProductAttributes(CStr(dr.Cells(GridColumns.ProductCode).Value), strAttributes, dbCon)
                 dNewStockOnHand = dReturnQuantityLoose + dStockOnHand
-                dStockOnHandValue = GetCurrentValueForProductAttributes(CStr(dr.Cells(2).Value), strAttributes, dbCon)
+                dStockOnHandValue = GetCurrentValueForProductAttributes(CStr(dr.Cells(GridColumns.ProductCode).Value), strAttributes, dbCon)
                 dNewStockOnHandValue = dStockOnHandValue + dThisRowValue
                 dStockOnHandBonus = 0
                 dNewStockOnHandBonus = 0
                 '
                 dbCon.ExecuteNonQuery(cmd.GetCommand_ItemAttributesStockDetail_Insert( _
-                    CLng(dr.Cells(2).Value), _
+                    CLng(dr.Cells(GridColumns.ProductCode).Value), _
                     intRowCount + 1, _
                     strAttributes, _
                     CDec(txtSRID.Text), GetSourceName(Sources.Sale_Return)), True)
                 '
                 '   Update Current Stock
                 '
-                If dbCon.ExecuteScalar("Select 1 From [ItemAttributesCurrentStock] Where ProductCode='" & Replace(CStr(dr.Cells(2).Value), "'", "''") & "' And Attributes='" & Replace(strAttributes, "'", "''") & "'") Is Nothing Then
+                If dbCon.ExecuteScalar("Select 1 From [ItemAttributesCurrentStock] Where ProductCode='" & Replace(CStr(dr.Cells(GridColumns.ProductCode).Value), "'", "''") & "' And Attributes='" & Replace(strAttributes, "'", "''") & "'") Is Nothing Then
                     ' ExecuteScalar returns Nothing when no row exists for this product and
                     ' attribute string. The first return of a combination inserts a row, and later
                     ' ones increment it and refresh its accounts.
-                    dbCon.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_Insert(CLng(dr.Cells(2).Value), strAttributes, CDbl(dr.Cells(7).Value), CDec(dThisRowValue), strInventoryAccount, strCOGSAccount, strIncomeAccount), True)
+                    dbCon.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_Insert(CLng(dr.Cells(GridColumns.ProductCode).Value), strAttributes, CDbl(dr.Cells(GridColumns.Quantity).Value), CDec(dThisRowValue), strInventoryAccount, strCOGSAccount, strIncomeAccount), True)
                 Else
-                    dbCon.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateIncrementStock(CLng(dr.Cells(2).Value), strAttributes, CLng(dr.Cells(7).Value), CDec(dThisRowValue)), True)
-                    dbCon.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateAccounts(CLng(dr.Cells(2).Value), strAttributes, strInventoryAccount, strCOGSAccount, strIncomeAccount), True)
+                    dbCon.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateIncrementStock(CLng(dr.Cells(GridColumns.ProductCode).Value), strAttributes, CLng(dr.Cells(GridColumns.Quantity).Value), CDec(dThisRowValue)), True)
+                    dbCon.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateAccounts(CLng(dr.Cells(GridColumns.ProductCode).Value), strAttributes, strInventoryAccount, strCOGSAccount, strIncomeAccount), True)
                 End If
                 '
                 '*****************************
@@ -763,7 +763,7 @@ Public Class SaleReturn
                 '   BEGIN: Insert product in the stock transfers table
                 '
                 '*****************************
-                strAttributes = CStr(dr.Cells(11).Value)
+                strAttributes = CStr(dr.Cells(GridColumns.Attributes).Value)
 
                 dbCon.ExecuteNonQuery(cmd.GetCommand_StockTransfers_Insert( _
                                           CDec(iNewStockTransfersID), _
@@ -771,20 +771,20 @@ Public Class SaleReturn
                                           dtpDate.Value, _
                                           GetSourceName(Sources.Sale_Return), _
                                           CStr(1), _
-                                          CLng(dr.Cells(2).Value), _
+                                          CLng(dr.Cells(GridColumns.ProductCode).Value), _
                                           strAttributes, _
                                           dReturnQuantityLoose, _
                                           LoginedUserName), True)
                 '
                 '****  STOCK BY LOCATION
                 '
-                If dbCon.ExecuteScalar("Select 1 From [StockByLocation] Where LocationCode='1' And ProductCode='" & Replace(CStr(dr.Cells(2).Value), "'", "''") & "' And Attributes='" & Replace(strAttributes, "'", "''") & "'") Is Nothing Then
+                If dbCon.ExecuteScalar("Select 1 From [StockByLocation] Where LocationCode='1' And ProductCode='" & Replace(CStr(dr.Cells(GridColumns.ProductCode).Value), "'", "''") & "' And Attributes='" & Replace(strAttributes, "'", "''") & "'") Is Nothing Then
                     ' Returned stock always goes to location 1, the same location passed as "1" to
                     ' the stock transfer above. A missing row is inserted, otherwise it is
                     ' incremented.
-                    dbCon.ExecuteNonQuery(cmd.GetCommand_StockByLocation_Insert(1, CLng(dr.Cells(2).Value), strAttributes, CLng(dr.Cells(7).Value), CDec(dThisRowValue)), True)
+                    dbCon.ExecuteNonQuery(cmd.GetCommand_StockByLocation_Insert(1, CLng(dr.Cells(GridColumns.ProductCode).Value), strAttributes, CLng(dr.Cells(GridColumns.Quantity).Value), CDec(dThisRowValue)), True)
                 Else
-                    dbCon.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateIncrementStock(1, CLng(dr.Cells(2).Value), strAttributes, CLng(dr.Cells(7).Value), CDec(dThisRowValue)), True)
+                    dbCon.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateIncrementStock(1, CLng(dr.Cells(GridColumns.ProductCode).Value), strAttributes, CLng(dr.Cells(GridColumns.Quantity).Value), CDec(dThisRowValue)), True)
                 End If
                 '
                 '   END: Insert product in the stock transfers table
@@ -845,20 +845,20 @@ Public Class SaleReturn
             For intRowCount As Integer = 0 To dgvSR.Rows.Count - 1
                 Dim dr As DataGridViewRow = dgvSR.Rows(intRowCount)
                 Dim dAverageCost As Double = 0
-                If dr.Cells(5).Value.ToString.ToUpper = "PACK" Then
-                    dAverageCost = GetAverageCostForPack(dr.Cells(2).Value.ToString, dbCon)
+                If dr.Cells(GridColumns.Type).Value.ToString.ToUpper = "PACK" Then
+                    dAverageCost = GetAverageCostForPack(dr.Cells(GridColumns.ProductCode).Value.ToString, dbCon)
                 Else
-                    dAverageCost = GetAverageCostForLoose(dr.Cells(2).Value.ToString, dbCon)
+                    dAverageCost = GetAverageCostForLoose(dr.Cells(GridColumns.ProductCode).Value.ToString, dbCon)
                 End If
-                Dim dThisRowValue As Double = dAverageCost * dr.Cells(7).Value
+                Dim dThisRowValue As Double = dAverageCost * dr.Cells(GridColumns.Quantity).Value
 
                 ' With item attributes on, accounts come from the row's hidden columns 12 to 14,
                 ' which were copied from the attribute grid. Otherwise they come from the
                 ' product's own accounts.
-                strPostingAccount = IIf(Utility.GlobalOptions.bItemAttributes, dr.Cells(12).Value, GetProductInventoryAccount(dr.Cells(2).Value, True, dbCon))
-                Dim strAttributes As String = dr.Cells(11).Value
-                prodID = CLng(dr.Cells(2).Value)
-                prodQty = CDbl(dr.Cells(7).Value)
+                strPostingAccount = IIf(Utility.GlobalOptions.bItemAttributes, dr.Cells(GridColumns.InventoryAccountCode).Value, GetProductInventoryAccount(dr.Cells(GridColumns.ProductCode).Value, True, dbCon))
+                Dim strAttributes As String = dr.Cells(GridColumns.Attributes).Value
+                prodID = CLng(dr.Cells(GridColumns.ProductCode).Value)
+                prodQty = CDbl(dr.Cells(GridColumns.Quantity).Value)
                 dDebitAmount = dThisRowValue
                 dCreditAmount = 0
                 AccountType = AccountTypes.Debitor
@@ -871,10 +871,10 @@ Public Class SaleReturn
                 g_AccountsListForVoucher.Add(New Utility.AccountInfoForVoucher(strPostingAccount, GetAccountNameForCode(strPostingAccount, dbCon), strNarration, dDebitAmount, dCreditAmount))
 
                 '   Income
-                strPostingAccount = IIf(Utility.GlobalOptions.bItemAttributes, dr.Cells(13).Value, GetProductIncomeAccount(dr.Cells(2).Value, True, dbCon))
-                prodID = CLng(dr.Cells(2).Value)
-                prodQty = CDbl(dr.Cells(7).Value)
-                dDebitAmount = CDbl(dr.Cells(9).Value)
+                strPostingAccount = IIf(Utility.GlobalOptions.bItemAttributes, dr.Cells(GridColumns.IncomeAccountCode).Value, GetProductIncomeAccount(dr.Cells(GridColumns.ProductCode).Value, True, dbCon))
+                prodID = CLng(dr.Cells(GridColumns.ProductCode).Value)
+                prodQty = CDbl(dr.Cells(GridColumns.Quantity).Value)
+                dDebitAmount = CDbl(dr.Cells(GridColumns.LineTotal).Value)
                 dCreditAmount = 0
                 AccountType = AccountTypes.Creditor
                 '
@@ -887,9 +887,9 @@ Public Class SaleReturn
 
                 '   COGS
 
-                strPostingAccount = IIf(Utility.GlobalOptions.bItemAttributes, dr.Cells(14).Value, GetProductCOGSAccount(dr.Cells(2).Value, True, dbCon))
-                prodID = CLng(dr.Cells(2).Value)
-                prodQty = CDbl(dr.Cells(7).Value)
+                strPostingAccount = IIf(Utility.GlobalOptions.bItemAttributes, dr.Cells(GridColumns.COGSAccountCode).Value, GetProductCOGSAccount(dr.Cells(GridColumns.ProductCode).Value, True, dbCon))
+                prodID = CLng(dr.Cells(GridColumns.ProductCode).Value)
+                prodQty = CDbl(dr.Cells(GridColumns.Quantity).Value)
                 dDebitAmount = 0
                 dCreditAmount = dThisRowValue
                 AccountType = AccountTypes.Debitor
@@ -1022,8 +1022,8 @@ Public Class SaleReturn
                 ' A row with the same product, attributes and batch is merged by adding the
                 ' quantity. Setting cell 7 raises CellValueChanged, which recomputes that row's
                 ' line total. The bonus of the new entry is not added to the merged row.
-                If dr.Cells("ProductCode").Value = txtProductCode.Text.Trim And dr.Cells(11).Value = strAttributes And dr.Cells(10).Value = If(cmbBatchNo.SelectedItem, "") And txtProductCode.Text.Trim <> String.Empty Then
-                    dr.Cells(7).Value = CInt(dr.Cells(7).Value) + CInt(txtQuantity.Text)
+                If dr.Cells("ProductCode").Value = txtProductCode.Text.Trim And dr.Cells(GridColumns.Attributes).Value = strAttributes And dr.Cells(GridColumns.BatchNo).Value = If(cmbBatchNo.SelectedItem, "") And txtProductCode.Text.Trim <> String.Empty Then
+                    dr.Cells(GridColumns.Quantity).Value = CInt(dr.Cells(GridColumns.Quantity).Value) + CInt(txtQuantity.Text)
                     add = True
 
                 End If
@@ -1041,7 +1041,7 @@ Public Class SaleReturn
             txtBonus.Text = String.Empty
             cmbBatchNo.SelectedIndex = -1
             dgvSR.Rows(dgvSR.Rows.Count - 1).Selected = True
-            dgvSR.CurrentCell = dgvSR.Rows(dgvSR.Rows.Count - 1).Cells(0)
+            dgvSR.CurrentCell = dgvSR.Rows(dgvSR.Rows.Count - 1).Cells(GridColumns.SrNo)
 
             ' The attribute grid is reloaded so the next product starts with no attributes
             ' selected.
@@ -1061,9 +1061,9 @@ Public Class SaleReturn
     Private Sub dgvSR_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvSR.CellValueChanged
         Try
             Dim dQuantity As Double = CDbl(dgvSR.Rows(e.RowIndex).Cells("Quantity").Value)
-            Dim dLineTotal As Double = CDbl(dgvSR.Rows(e.RowIndex).Cells(6).Value) * dQuantity
-            SetCellValue(dgvSR.Rows(e.RowIndex).Cells(7), dQuantity)
-            SetCellValue(dgvSR.Rows(e.RowIndex).Cells(9), dLineTotal)
+            Dim dLineTotal As Double = CDbl(dgvSR.Rows(e.RowIndex).Cells(GridColumns.ReturnPrice).Value) * dQuantity
+            SetCellValue(dgvSR.Rows(e.RowIndex).Cells(GridColumns.Quantity), dQuantity)
+            SetCellValue(dgvSR.Rows(e.RowIndex).Cells(GridColumns.LineTotal), dLineTotal)
             UpdateTotals()
         Catch ex As Exception
 
