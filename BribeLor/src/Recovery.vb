@@ -128,13 +128,13 @@ Public Class Recovery
                     ' A NULL balance fails this conversion and ends in the Catch below.
                     Dim DBNetRecvbles As Double = rslt
                     If DBNetRecvbles >= 0 Then
-                        txtBalance.Text = CDbl(DBNetRecvbles).ToString("N2")
+                        txtBalance.Text = DBNetRecvbles.ToString("N2")
                         lblNet.Text = "Net Receivables"
                     Else
                         ' Negatives are shown as positive under "Net Payables". Example: -1250.5
                         ' becomes "-1,250.50", then 1250.5, and is shown as "1250.5" without the
                         ' grouping used for positive values.
-                        txtBalance.Text = CDbl(CDbl(DBNetRecvbles).ToString("N2")) * (-1)
+                        txtBalance.Text = CDbl(DBNetRecvbles.ToString("N2")) * (-1)
                         lblNet.Text = "Net Payables"
                     End If
                 Else
@@ -381,17 +381,16 @@ Public Class Recovery
 
                 ' These IDs are read before BeginTransaction. The voucher ID is whatever txtRVID
                 ' shows.
-                Dim LastPMId As Long = GetNewIDFromTable("PaymentMethodDetail", "ID", Nothing)
+                Dim NewPMID As Long = GetNewIDFromTable("PaymentMethodDetail", "ID", Nothing)
 
                 Dim LastRVID As Long = CLng(txtRVID.Text)
 
                 Dim CustomerReceivableAccount As String = GetCustomerReceivableAccount(lkpCustomers.EditValue, True)
-                Dim CreditAccount, DebitAccount As String
+                Dim PDCReceivablesAccount, DebitAccount As String
 
                 DebitAccount = lkpPaymentAccount.EditValue
-                ' CreditAccount holds the default PDC receivables account. It is only debited, and
-                ' only for a post-dated cheque.
-                CreditAccount = GetDefaultPDCReceivablesAccount()
+                ' The PDC receivables account is only debited, and only for a post-dated cheque.
+                PDCReceivablesAccount = GetDefaultPDCReceivablesAccount()
 
 
                 Dim CollectionJournalID As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
@@ -404,22 +403,22 @@ Public Class Recovery
                     IsPDC = .Item("PDC")
 
 
-                    ExecuteCommand(cmd.GetCommand_PaymentMethodDetail_Insert(LastPMId, .Item("PaymentMethod"), lkpCustomers.EditValue, .Item("ChequeNo"), .Item("BankName"), .Item("BankAccountNumber"), .Item("BankAccountName"), IIf(.Item("PaymentMethod").ToString.ToUpper = "CHEQUE", .Item("ChequeDate"), Nothing), IIf(IsPDC, 1, 0), 0, .Item("CreditOrDebitCardNo"), .Item("CreditOrDebitCardType"), .Item("CardExpiryDate"), OrdersTotalRecovered, .Item("Notes"), "Receipt"), DBConn)
+                    ExecuteCommand(cmd.GetCommand_PaymentMethodDetail_Insert(NewPMID, .Item("PaymentMethod"), lkpCustomers.EditValue, .Item("ChequeNo"), .Item("BankName"), .Item("BankAccountNumber"), .Item("BankAccountName"), IIf(.Item("PaymentMethod").ToString.ToUpper = "CHEQUE", .Item("ChequeDate"), Nothing), IIf(IsPDC, 1, 0), 0, .Item("CreditOrDebitCardNo"), .Item("CreditOrDebitCardType"), .Item("CardExpiryDate"), OrdersTotalRecovered, .Item("Notes"), "Receipt"), DBConn)
                 End With
 
 
-                Dim NewVendorBalance As Double
-                Dim VendorCode As String = CStr(lkpCustomers.EditValue)
+                Dim NewCustomerBalance As Double
+                Dim SelectedCustomerCode As String = CStr(lkpCustomers.EditValue)
 
                 ' The balance is lowered and then read back on the same connection inside the
                 ' transaction, so the Recovery row stores the balance after this receipt. Example:
                 ' 1000 owed and 250 received stores 750.
                 DBConn.ExecuteNonQuery("Update Customers Set " _
-                & "Balance = Balance - " & OrdersTotalRecovered & " Where Code='" & VendorCode.Replace("'", "''") & "'")
+                & "Balance = Balance - " & OrdersTotalRecovered & " Where Code='" & SelectedCustomerCode.Replace("'", "''") & "'")
 
-                NewVendorBalance = GetCustomerBalance(VendorCode, DBConn)
+                NewCustomerBalance = GetCustomerBalance(SelectedCustomerCode, DBConn)
 
-                DBConn.ExecuteNonQuery(cmd.GetCommand_Recovery_Insert(VendorCode, txtRVID.Text, dtpDate.Value, New Decimal(OrdersTotalRecovered), New Decimal(NewVendorBalance), txtRemarks.Text, LastPMId, DebitAccount, CustomerReceivableAccount, txtAmountInWords.Text, g_SelectedCompanyCode, GetSourceName(Sources.Customer_Receipt_Voucher), LoginedUserName, "Customer"), True)
+                DBConn.ExecuteNonQuery(cmd.GetCommand_Recovery_Insert(SelectedCustomerCode, txtRVID.Text, dtpDate.Value, New Decimal(OrdersTotalRecovered), New Decimal(NewCustomerBalance), txtRemarks.Text, NewPMID, DebitAccount, CustomerReceivableAccount, txtAmountInWords.Text, g_SelectedCompanyCode, GetSourceName(Sources.Customer_Receipt_Voucher), LoginedUserName, "Customer"), True)
 
 
                 Dim TransactionDate As String
@@ -435,11 +434,11 @@ Public Class Recovery
                 VoucherID = LastRVID
                 Narration = "Receipt Voucher # " & LastRVID
                 PersonId = CLng(lkpCustomers.EditValue)
-                Dim OperationID As Long = -1
-                Dim Amount As Double = -1
-                Dim RefPersonID As Long = -1
-                Dim SaleAccountCode As Long = -1
-                Dim CommissionAmount As Long = -1
+                Dim ItemID As Long = -1
+                Dim ItemQuantity As Double = -1
+                Dim SupplierPurchaseID As Long = -1
+                Dim CustomerPurchaseID As Long = -1
+                Dim PDCPayableID As Long = -1
                 Dim InstrumentID As Long = -1
 
 
@@ -447,16 +446,16 @@ Public Class Recovery
                 ' PaymentMethodDetail ID as instrument. Otherwise the chosen receive account is
                 ' debited with no instrument.
                 If IsPDC Then
-                    AccountCode = CreditAccount
+                    AccountCode = PDCReceivablesAccount
                     AccountType = AccountTypes.Debitor
-                    InstrumentID = LastPMId
+                    InstrumentID = NewPMID
                 Else
                     AccountCode = DebitAccount
                     AccountType = AccountTypes.Debitor
                     InstrumentID = -1
                 End If
 
-                RefPersonID = -1
+                SupplierPurchaseID = -1
 
                 Dim DebitAmount As Double = OrdersTotalRecovered
 
@@ -468,7 +467,7 @@ Public Class Recovery
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
 
-                InsertJournalEntry(CollectionJournalID, TransactionDate, VoucherType, VoucherID, AccountCode, PersonId, OperationID, Amount, RefPersonID, SaleAccountCode, CommissionAmount, InstrumentID, Narration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+                InsertJournalEntry(CollectionJournalID, TransactionDate, VoucherType, VoucherID, AccountCode, PersonId, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, InstrumentID, Narration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
 
                 Dim TotalAmount As String
@@ -483,7 +482,7 @@ Public Class Recovery
                 ' The second entry credits the customer's receivable account by the same amount
                 ' under the same journal ID, so the voucher balances.
                 AccountCode = CustomerReceivableAccount
-                SaleAccountCode = OrderId
+                CustomerPurchaseID = OrderId
                 DebitAmount = 0
                 CreditAmount = OrdersTotalRecovered
                 AccountType = AccountTypes.Debitor
@@ -492,7 +491,7 @@ Public Class Recovery
                 g_DebitOrCreditAmount = DebitOrCreditAccount(AccountCode, AccountType, g_SelectedCompanyCode, DebitAmount, CreditAmount, DBConn)
                 g_AccountClosingBalance = GetAccountClosingBalance(AccountCode, g_SelectedCompanyCode, DBConn)
 
-                InsertJournalEntry(CollectionJournalID, TransactionDate, VoucherType, VoucherID, AccountCode, PersonId, OperationID, Amount, RefPersonID, SaleAccountCode, CommissionAmount, InstrumentID, Narration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
+                InsertJournalEntry(CollectionJournalID, TransactionDate, VoucherType, VoucherID, AccountCode, PersonId, ItemID, ItemQuantity, SupplierPurchaseID, CustomerPurchaseID, PDCPayableID, InstrumentID, Narration, DebitAmount, CreditAmount, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, DBConn, "")
 
 
                 DBConn.CommitTransaction()
