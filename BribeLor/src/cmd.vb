@@ -472,7 +472,7 @@ Public Class cmd
         GetCommand_ProductsManager_Insert = cmdTmp
     End Function
 
-    Public Shared Function GetCommand_ProductsManager_Update(ByVal Condition_Code As String, ByVal Name As String, ByVal Company As String, ByVal Category As String, ByVal PackQuantity As String, ByVal LastSalePriceLoose As Double, ByVal LastSalePricePack As Double, ByVal Description As String, ByVal Specification As String, ByVal LastModifiedDate As DateTime, ByVal MinimumStockLevelPack As Integer) As SqlCommand
+    Public Shared Function GetCommand_ProductsManager_Update(ByVal Condition_Name As String, ByVal Name As String, ByVal Company As String, ByVal Category As String, ByVal PackQuantity As String, ByVal LastSalePriceLoose As Double, ByVal LastSalePricePack As Double, ByVal Description As String, ByVal Specification As String, ByVal LastModifiedDate As DateTime, ByVal MinimumStockLevelPack As Integer) As SqlCommand
         Dim cmdTmp As New SqlCommand
         '***
         cmdTmp.CommandType = CommandType.Text
@@ -487,7 +487,7 @@ Public Class cmd
                              "[Description] = '" & ReplaceQuotes(Description) & "', " & _
                              "[Specification] = '" & ReplaceQuotes(Specification) & "', " & _
                              "[LastModifiedDate] = " & IIf(LastModifiedDate = Nothing, "Null", "'" & CStandardDateTime(LastModifiedDate) & "'") & " " & _
-                             "WHERE [Name] = '" & ReplaceQuotes(Condition_Code) & "'"
+                             "WHERE [Name] = '" & ReplaceQuotes(Condition_Name) & "'"
         '***
         GetCommand_ProductsManager_Update = cmdTmp
     End Function
@@ -512,7 +512,7 @@ Public Class cmd
         GetCommand_ProductsManager_Insert = cmdTmp
     End Function
 
-    Public Shared Function GetCommand_ProductsManager_Update(ByVal Condition_Code As String, _
+    Public Shared Function GetCommand_ProductsManager_Update(ByVal Condition_Name As String, _
                                                 ByVal Name As String, ByVal Company As String, ByVal Category As String, _
                                                 ByVal PackQuantity As String, ByVal LastSalePriceLoose As Double, _
                                                 ByVal LastSalePricePack As Double, ByVal Description As String, _
@@ -541,18 +541,18 @@ Public Class cmd
                              "[DiscountRs] = '" & ReplaceQuotes(discountRs) & "', " & _
                              "[IncomeAccountCode] = '" & ReplaceQuotes(IncomeAccountCode) & "', " & _
                              "[LastModifiedDate] = " & IIf(LastModifiedDate = Nothing, "Null", "'" & CStandardDateTime(LastModifiedDate) & "'") & " " & _
-                             "WHERE [Name] = '" & ReplaceQuotes(Condition_Code) & "' And CompanyCode=@CompanyCode"
+                             "WHERE [Name] = '" & ReplaceQuotes(Condition_Name) & "' And CompanyCode=@CompanyCode"
         cmdTmp.Parameters.AddWithValue("@CompanyCode", CompanyCode)
         '***
         GetCommand_ProductsManager_Update = cmdTmp
     End Function
     '**
-    Public Shared Function GetCommand_ProductsManager_Delete(ByVal Condition_Code As String, ByVal CompanyCode As String) As SqlCommand
+    Public Shared Function GetCommand_ProductsManager_Delete(ByVal Condition_Name As String, ByVal CompanyCode As String) As SqlCommand
         Dim cmdTmp As New SqlCommand
         '***
         cmdTmp.CommandType = CommandType.Text
         cmdTmp.CommandText = "Delete From [ProductsManager] " & _
-                             "WHERE [Name] = '" & ReplaceQuotes(Condition_Code) & "' And CompanyCode=@CompanyCode"
+                             "WHERE [Name] = '" & ReplaceQuotes(Condition_Name) & "' And CompanyCode=@CompanyCode"
         cmdTmp.Parameters.AddWithValue("@CompanyCode", CompanyCode)
         '***
         GetCommand_ProductsManager_Delete = cmdTmp
@@ -692,7 +692,7 @@ Public Class cmd
         GetCommand_Customers_Insert = cmdTmp
     End Function
     '**
-    Public Shared Function GetCommand_Customers_Update(ByVal Condition_Code As String, ByVal Code As String, ByVal Name As String, ByVal VehicleNo As String, ByVal ContactPerson As String, ByVal Telephone As String, ByVal Fax As String, ByVal Mobile As String, ByVal Address As String, ByVal City As String, ByVal Country As String, ByVal Website As String, ByVal Email As String, ByVal Remarks As String, ByVal LastModifiedDate As DateTime, ByVal CompanyCode As Integer, ByVal ReceivablesAccountCode As String, ByVal TermsCode As String) As SqlCommand
+    Public Shared Function GetCommand_Customers_Update(ByVal Condition_Name As String, ByVal Code As String, ByVal Name As String, ByVal VehicleNo As String, ByVal ContactPerson As String, ByVal Telephone As String, ByVal Fax As String, ByVal Mobile As String, ByVal Address As String, ByVal City As String, ByVal Country As String, ByVal Website As String, ByVal Email As String, ByVal Remarks As String, ByVal LastModifiedDate As DateTime, ByVal CompanyCode As Integer, ByVal ReceivablesAccountCode As String, ByVal TermsCode As String) As SqlCommand
         Dim cmdTmp As New SqlCommand
         '***
         cmdTmp.CommandType = CommandType.Text
@@ -711,7 +711,7 @@ Public Class cmd
                                                      "[ReceivableAccountCode] = '" & ReplaceQuotes(ReceivablesAccountCode) & "', " & _
                                                      "[Remarks] = '" & ReplaceQuotes(Remarks) & "', " & _
                                                      "[LastModifiedDate] = " & IIf(LastModifiedDate = Nothing, "Null", "'" & CStandardDateTime(LastModifiedDate) & "'") & " " & _
-                                                     "WHERE [Name] = '" & ReplaceQuotes(Condition_Code) & "' And CompanyCode=" & CompanyCode
+                                                     "WHERE [Name] = '" & ReplaceQuotes(Condition_Name) & "' And CompanyCode=" & CompanyCode
         '***
         GetCommand_Customers_Update = cmdTmp
     End Function
@@ -737,7 +737,7 @@ Public Class cmd
         GetCommand_Suppliers_Insert = cmdTmp
     End Function
     '**
-    Public Shared Function GetCommand_Suppliers_Update(ByVal Condition_Code As String, ByVal Code As String, ByVal Name As String, ByVal ContactPerson As String, ByVal Telephone As String, ByVal Fax As String, ByVal Mobile As String, ByVal Address As String, ByVal City As String, ByVal Country As String, ByVal Website As String, ByVal Email As String, ByVal PaymentTerms As String, ByVal DeliveryTerms As String, ByVal Remarks As String, ByVal LastModifiedDate As DateTime, ByVal CompanyCode As Integer, ByVal PayablesAccountCode As String, ByVal TermsCode As String) As SqlCommand
+    Public Shared Function GetCommand_Suppliers_Update(ByVal Condition_Name As String, ByVal Code As String, ByVal Name As String, ByVal ContactPerson As String, ByVal Telephone As String, ByVal Fax As String, ByVal Mobile As String, ByVal Address As String, ByVal City As String, ByVal Country As String, ByVal Website As String, ByVal Email As String, ByVal PaymentTerms As String, ByVal DeliveryTerms As String, ByVal Remarks As String, ByVal LastModifiedDate As DateTime, ByVal CompanyCode As Integer, ByVal PayablesAccountCode As String, ByVal TermsCode As String) As SqlCommand
         Dim cmdTmp As New SqlCommand
         '***
         cmdTmp.CommandType = CommandType.Text
@@ -757,7 +757,7 @@ Public Class cmd
                                            "[DeliveryTerms] = '" & ReplaceQuotes(DeliveryTerms) & "', " & _
                                            "[Remarks] = '" & ReplaceQuotes(Remarks) & "', " & _
                                            "[LastModifiedDate] = " & IIf(LastModifiedDate = Nothing, "Null", "'" & CStandardDateTime(LastModifiedDate) & "'") & " " & _
-                                           "WHERE [Name] = '" & ReplaceQuotes(Condition_Code) & "' And CompanyCode=" & CompanyCode
+                                           "WHERE [Name] = '" & ReplaceQuotes(Condition_Name) & "' And CompanyCode=" & CompanyCode
         '***
         GetCommand_Suppliers_Update = cmdTmp
     End Function
@@ -772,11 +772,11 @@ Public Class cmd
         GetCommand_Suppliers_SetActivation = cmdTmp
     End Function
 
-    Public Shared Function GetCommand_ProductsManager_SetActivation(ByVal Condition_Code As String, ByVal IsActive As Int16, ByVal CompanyCode As String) As SqlCommand
+    Public Shared Function GetCommand_ProductsManager_SetActivation(ByVal Condition_Name As String, ByVal IsActive As Int16, ByVal CompanyCode As String) As SqlCommand
         Dim cmdTmp As New SqlCommand
         '***
         cmdTmp.CommandType = CommandType.Text
-        cmdTmp.CommandText = "UPDATE [ProductsManager] SET [IsActive] = " & IsActive & " WHERE [Name] = '" & ReplaceQuotes(Condition_Code) & "' And CompanyCode=@CompanyCode"
+        cmdTmp.CommandText = "UPDATE [ProductsManager] SET [IsActive] = " & IsActive & " WHERE [Name] = '" & ReplaceQuotes(Condition_Name) & "' And CompanyCode=@CompanyCode"
         cmdTmp.Parameters.AddWithValue("@CompanyCode", CompanyCode)
         '***
         GetCommand_ProductsManager_SetActivation = cmdTmp
@@ -934,7 +934,7 @@ Public Class cmd
         GetCommand_EmployeeManager_Insert = cmdTmp
     End Function
     '**
-    Public Shared Function GetCommand_EmployeeManager_Update(ByVal Condition_EmployeeCode As String, ByVal Name As String, ByVal Login As String, ByVal Password As String, ByVal Role As String, ByVal Telephone As String, ByVal Mobile As String, ByVal Email As String, ByVal Address As String, ByVal City As String, ByVal Country As String, ByVal Salary As Double, ByVal Allowances As Double, ByVal LastModifiedDate As DateTime, ByVal CompanyCode As String) As SqlCommand
+    Public Shared Function GetCommand_EmployeeManager_Update(ByVal Condition_Name As String, ByVal Name As String, ByVal Login As String, ByVal Password As String, ByVal Role As String, ByVal Telephone As String, ByVal Mobile As String, ByVal Email As String, ByVal Address As String, ByVal City As String, ByVal Country As String, ByVal Salary As Double, ByVal Allowances As Double, ByVal LastModifiedDate As DateTime, ByVal CompanyCode As String) As SqlCommand
         Dim cmdTmp As New SqlCommand
         '***
         cmdTmp.CommandType = CommandType.Text
@@ -952,27 +952,27 @@ Public Class cmd
                              "[Salary] = " & Salary & ", " & _
                              "[Allowances] = " & Allowances & ", " & _
                              "[LastModifiedDate] = " & IIf(LastModifiedDate = Nothing, "Null", "'" & CStandardDateTime(LastModifiedDate) & "'") & " " & _
-                             "WHERE [Name] = '" & ReplaceQuotes(Condition_EmployeeCode) & "'"
+                             "WHERE [Name] = '" & ReplaceQuotes(Condition_Name) & "'"
         '***
         GetCommand_EmployeeManager_Update = cmdTmp
     End Function
     '**
-    Public Shared Function GetCommand_EmployeeManager_Delete(ByVal Condition_Code As String, ByVal CompanyCode As String) As SqlCommand
+    Public Shared Function GetCommand_EmployeeManager_Delete(ByVal Condition_Name As String, ByVal CompanyCode As String) As SqlCommand
         Dim cmdTmp As New SqlCommand
         '***
         cmdTmp.CommandType = CommandType.Text
         cmdTmp.CommandText = "Delete From [EmployeeManager] " & _
-                             "WHERE [Name] = '" & ReplaceQuotes(Condition_Code) & "'"
+                             "WHERE [Name] = '" & ReplaceQuotes(Condition_Name) & "'"
         '***
         GetCommand_EmployeeManager_Delete = cmdTmp
     End Function
     '**
-    Public Shared Function GetCommand_EmployeeManager_SetActivation(ByVal Condition_Code As String, ByVal IsActive As Int16, ByVal CompanyCode As String) As SqlCommand
+    Public Shared Function GetCommand_EmployeeManager_SetActivation(ByVal Condition_Name As String, ByVal IsActive As Int16, ByVal CompanyCode As String) As SqlCommand
         Dim cmdTmp As New SqlCommand
         '***
         cmdTmp.CommandType = CommandType.Text
         cmdTmp.CommandText = "UPDATE [EmployeeManager] SET [IsActive] = " & IsActive & " " & _
-                             "WHERE [Name] = '" & ReplaceQuotes(Condition_Code) & "'"
+                             "WHERE [Name] = '" & ReplaceQuotes(Condition_Name) & "'"
         '***
         GetCommand_EmployeeManager_SetActivation = cmdTmp
     End Function
