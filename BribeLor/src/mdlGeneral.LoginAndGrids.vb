@@ -175,8 +175,8 @@ Partial Module mdlGeneral
             Dim obj As Object
             SQL = "Select Password From EmployeeManager Where Login='" & Replace(UserName, "'", "''") & "' And IsActive=1 "
             obj = db.ExecuteScalar(SQL)
-            Dim returnString As Integer = If(obj Is Nothing OrElse obj.ToString().Trim() = "", 0, 1)
-            If returnString <> 0 Then
+            Dim hasPassword As Boolean = If(obj Is Nothing OrElse obj.ToString().Trim() = "", False, True)
+            If hasPassword Then
                 If Password = obj Then
                     SQL = "Select Role, Name From EmployeeManager Where Login='" & Replace(UserName, "'", "''") & "' And IsActive=1 "
 
