@@ -15,29 +15,29 @@ Partial Module mdlGeneral
     End Function
 
     Public Function GetFolderAccountsQuery() As String
-        Dim FolderType1Str As String
-        Dim FolderType2Str As String
-        Dim FolderType3Str As String
-        Dim FolderType4Str As String
-        Dim FolderType5Str As String
-        Dim FolderType6Str As String
-        Dim FolderType7Str As String
+        Dim InventoryHeaderID As String
+        Dim SuppliersHeaderID As String
+        Dim CustomersHeaderID As String
+        Dim BanksHeaderID As String
+        Dim SalesHeaderID As String
+        Dim COGSHeaderID As String
+        Dim EmployeesHeaderID As String
         Dim query As String
 
-        FolderType1Str = 17
-        FolderType2Str = 18
-        FolderType3Str = 19
-        FolderType4Str = 20
-        FolderType5Str = 11
-        FolderType6Str = 13
-        FolderType7Str = 26
+        InventoryHeaderID = 17
+        SuppliersHeaderID = 18
+        CustomersHeaderID = 19
+        BanksHeaderID = 20
+        SalesHeaderID = 11
+        COGSHeaderID = 13
+        EmployeesHeaderID = 26
 
         query = " and accountcode not in " _
                 & "(select CodeLinkedAccount From LinkedAccounts Where ID in " _
-                & "(" & FolderType1Str & ", " & FolderType2Str & ", " _
-                & "" & FolderType3Str & ", " & FolderType4Str & ", " _
-                & "" & FolderType5Str & ", " & FolderType6Str & ", " _
-                & "" & FolderType7Str & ")) "
+                & "(" & InventoryHeaderID & ", " & SuppliersHeaderID & ", " _
+                & "" & CustomersHeaderID & ", " & BanksHeaderID & ", " _
+                & "" & SalesHeaderID & ", " & COGSHeaderID & ", " _
+                & "" & EmployeesHeaderID & ")) "
 
         GetFolderAccountsQuery = query
     End Function
