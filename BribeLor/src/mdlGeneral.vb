@@ -82,7 +82,7 @@ Partial Module mdlGeneral
     Public AllowedNumberOfLogins As Integer = 4
 
     Public Function GetDefaultAssetsHeaderAccount() As String
-        ' The position is the LinkedAccounts ID, and the name is used only in the error message.
+        ' The number is the LinkedAccounts ID, and the name is used only in the error message.
         Return GetLinkedAccount(1, "Assets Header")
     End Function
 
@@ -186,12 +186,12 @@ Partial Module mdlGeneral
         Return GetLinkedAccount(26, "Employee Header")
     End Function
 
-    Public Function GetLinkedAccount(ByVal position As Integer, AccountName As String) As String
+    Public Function GetLinkedAccount(ByVal linkedAccountID As Integer, AccountName As String) As String
         Try
             ' Rows.Find needs the primary key that FillLinkedAccountsDataSet sets on the ID
             ' column. If no row matches, indexing Nothing throws, and that lands in the Catch
             ' below.
-            Dim o As Object = dsLinkedAccounts.Tables("LinkedAccounts").Rows.Find(position)("CodeLinkedAccount")
+            Dim o As Object = dsLinkedAccounts.Tables("LinkedAccounts").Rows.Find(linkedAccountID)("CodeLinkedAccount")
             If o Is DBNull.Value OrElse o Is Nothing OrElse o.ToString() = String.Empty Then
                 Throw New Exception("Error! " & AccountName & " Account is not configured.")
             Else
