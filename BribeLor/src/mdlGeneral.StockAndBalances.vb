@@ -467,13 +467,13 @@ Partial Module mdlGeneral
                 Return String.Empty
             End If
             Dim ReturnText As String = String.Empty
-            Dim AttributesAttributes As String() = AttributesSequence.ToString.Split(",")
-            For i As Integer = 0 To AttributesAttributes.Length - 1
+            Dim AttributeNames As String() = AttributesSequence.ToString.Split(",")
+            For i As Integer = 0 To AttributeNames.Length - 1
                 ' The fragment starts with a comma so it can be appended straight after an
                 ' existing select column. Example: "Color,Size" on column Attr gives
                 ' ",dbo.[String.Split](Attr,',',0) AS [Color],dbo.[String.Split](Attr,',',1) AS
                 ' [Size]".
-                ReturnText &= ",dbo.[String.Split](" & ColumnName & ",','," & i & ") AS [" & AttributesAttributes(i) & "]"
+                ReturnText &= ",dbo.[String.Split](" & ColumnName & ",','," & i & ") AS [" & AttributeNames(i) & "]"
             Next
             Return ReturnText
         Else
