@@ -63,9 +63,9 @@ Partial Module mdlGeneral
         Return ApplicationPath
     End Function
 
-    Sub GivePermissionsToFile(ByVal FolderPath As String, ByVal UserAccount As String)
-        Dim infoReader As System.IO.DirectoryInfo
-        infoReader = New System.IO.DirectoryInfo(FolderPath)
+    Sub GivePermissionsToFolder(ByVal FolderPath As String, ByVal UserAccount As String)
+        Dim folderInfo As System.IO.DirectoryInfo
+        folderInfo = New System.IO.DirectoryInfo(FolderPath)
         Dim fsSecurity As DirectorySecurity = New DirectorySecurity()
         ' ContainerInherit with ObjectInherit and PropagationFlags.None applies Modify to the
         ' folder itself, its subfolders and its files.
@@ -76,7 +76,7 @@ Partial Module mdlGeneral
         ' UserAccount alone, and any other account loses access unless added here.
         fsSecurity.SetAccessRuleProtection(True, False)
 
-        infoReader.SetAccessControl(fsSecurity)
+        folderInfo.SetAccessControl(fsSecurity)
     End Sub
 
     Public Function GetStockForPack(ByVal PackQuantity As String, ByVal LooseQuantity As Double) As Double
