@@ -18,7 +18,7 @@ Partial Module mdlGeneral
         Dim dsSchema As DataSet
         Dim SchemaDefinition As DataTable
         Dim KeysDefinition As DataTable
-        Dim SchemaSQLCompact As DataTable
+        Dim ExistingColumns As DataTable
 
         Dim dr As DataRow
         Dim dv As DataView
@@ -75,7 +75,7 @@ Partial Module mdlGeneral
             End If
 
 
-            SchemaSQLCompact = ExecuteDataTable(sql)
+            ExistingColumns = ExecuteDataTable(sql)
 
             Dim iAffected As Integer = 0
 
@@ -86,11 +86,11 @@ Partial Module mdlGeneral
                 Try
                     ' The check runs against the column list read once before any change, so a
                     ' column is only added when it was missing at the start of this run.
-                    If SchemaSQLCompact.Select("tablename='" + dr.Item("tablename") + "' and columnname='" + dr.Item("columnname") + "'").Length = 0 Then
+                    If ExistingColumns.Select("tablename='" + dr.Item("tablename") + "' and columnname='" + dr.Item("columnname") + "'").Length = 0 Then
                         ' Tables created earlier in this run are not in that list, so dtWithoutPK
                         ' records them; later missing columns of the same table then go through
                         ' Alter Table instead of a second Create Table.
-                        If SchemaSQLCompact.Select("tablename='" + dr.Item("tablename") + "'").Length = 0 And dtWithoutPK.Select("tablename='" + dr.Item("tablename") + "'").Length = 0 Then
+                        If ExistingColumns.Select("tablename='" + dr.Item("tablename") + "'").Length = 0 And dtWithoutPK.Select("tablename='" + dr.Item("tablename") + "'").Length = 0 Then
                             ' Every new column starts as NULL so the statement also succeeds on
                             ' tables that already hold rows.
                             sql = "Create Table [" + dr.Item("tablename") + "] ([" + dr.Item("columnname") + "] " + dr.Item("datatype") + " NULL)"
