@@ -209,7 +209,7 @@ Partial Module mdlGeneral
         listView.Items.Clear()
         Dim numOfCols As Int16 = DView.Table.Columns.Count
         Dim ColCounter As Int16
-        Dim color As Boolean = False
+        Dim useAlternateColor As Boolean = False
         For Each RV As DataRowView In DView
             Dim RowItem As New ListViewItem
             RowItem.Text = RV(0)
@@ -217,11 +217,11 @@ Partial Module mdlGeneral
             For ColCounter = 1 To numOfCols - 1
                 RowItem.SubItems.Add(RV(ColCounter) & "")
             Next
-            If color Then
+            If useAlternateColor Then
                 RowItem.BackColor = alternateColor
-                color = False
+                useAlternateColor = False
             Else
-                color = True
+                useAlternateColor = True
             End If
 
             listView.Items.Add(RowItem)
