@@ -1241,7 +1241,7 @@ Public Class XtraSuiteFunctions
     End Sub
 
     Public Shared Sub LookupEdit_Load_ItemCode(ByRef p_LookupEdit As DevExpress.XtraEditors.LookUpEdit, _
-      ByRef p_DataSet As DataTable, _
+      ByRef p_DataTable As DataTable, _
       ByVal p_ValueMember As String, _
       ByVal p_DisplayMember As String, _
       ByVal p_Columns As String, _
@@ -1262,11 +1262,11 @@ Public Class XtraSuiteFunctions
         p_LookupEdit.Properties.Columns.Clear()
 
         If Len(Criteria) = 0 Then
-            p_LookupEdit.Properties.DataSource = p_DataSet
+            p_LookupEdit.Properties.DataSource = p_DataTable
         Else
             Dim m_DataView As New DataView
             With m_DataView
-                .Table = p_DataSet
+                .Table = p_DataTable
                 .Sort = SortColumn
                 .RowFilter = Criteria
             End With
@@ -1292,7 +1292,7 @@ Public Class XtraSuiteFunctions
         Next
 
         ' When the list has rows, ItemIndex -1 leaves nothing selected instead of the first row.
-        If p_DataSet.Rows.Count > 0 Then
+        If p_DataTable.Rows.Count > 0 Then
             p_LookupEdit.ItemIndex = -1
         End If
 
