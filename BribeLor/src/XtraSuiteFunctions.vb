@@ -1618,7 +1618,7 @@ Public Class XtraSuiteFunctions
     Public Shared Sub NavigationGroupSetting(ByRef NavBar As DevExpress.XtraNavBar.NavBarControl, ByVal GroupName As String, ByVal NavBarItems As String, ByVal NavBarItemsSecurity As String, ByVal GroupIcon As Byte, ByVal NavBarIcon As String, Optional ByVal ImageList As ImageList = Nothing)
 
         Dim m_SmallIcon As Integer
-        Dim m_Navbar As New DevExpress.XtraNavBar.NavBarGroup(GroupName)
+        Dim m_NavbarGroup As New DevExpress.XtraNavBar.NavBarGroup(GroupName)
         Dim m_splitNavbarItems() As String
         Dim m_splitNavbarItemSecurity() As String
         Dim m_splitNavbarIcon() As String
@@ -1637,7 +1637,7 @@ Public Class XtraSuiteFunctions
 
         If ImageList IsNot Nothing Then
             ' GroupIcon is an index into ImageList.
-            m_Navbar.SmallImage = ImageList.Images(GroupIcon)
+            m_NavbarGroup.SmallImage = ImageList.Images(GroupIcon)
         End If
 
         If ImageList IsNot Nothing Then
@@ -1647,7 +1647,7 @@ Public Class XtraSuiteFunctions
         ' BeginUpdate and EndUpdate wrap the additions so the bar redraws once, after the group is
         ' complete and expanded.
         NavBar.BeginUpdate()
-        NavBar.Groups.Add(m_Navbar)
+        NavBar.Groups.Add(m_NavbarGroup)
 
         For counter1 = 0 To UBound(m_splitNavbarItems, 1)
             ' Each security entry must be something CBool accepts, such as True, False or a
@@ -1663,10 +1663,10 @@ Public Class XtraSuiteFunctions
             If ImageList IsNot Nothing Then
                 m_NavbarItem(counter1).SmallImageIndex = m_SmallIcon
             End If
-            m_Navbar.ItemLinks.Add(m_NavbarItem(counter1))
+            m_NavbarGroup.ItemLinks.Add(m_NavbarItem(counter1))
         Next counter1
 
-        m_Navbar.Expanded = True
+        m_NavbarGroup.Expanded = True
         NavBar.EndUpdate()
 
     End Sub
