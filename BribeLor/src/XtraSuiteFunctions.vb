@@ -443,7 +443,7 @@ Public Class XtraSuiteFunctions
         For m_Counter1 = 0 To UBound(m_splitColumns, 1)
             RepositoryItemgridLookUpEdit.View.Columns(m_splitColumns(m_Counter1)).OptionsFilter.AllowFilter = True
             RepositoryItemgridLookUpEdit.View.Columns(m_splitColumns(m_Counter1)).Visible = CBool(m_splitColumnsVisible(m_Counter1))
-            RepositoryItemgridLookUpEdit.View.Columns(m_splitColumns(m_Counter1)).Caption = CStr(m_splitColumnsCaption(m_Counter1))
+            RepositoryItemgridLookUpEdit.View.Columns(m_splitColumns(m_Counter1)).Caption = m_splitColumnsCaption(m_Counter1)
             ' Val turns a width that isn't a number into 0.
             RepositoryItemgridLookUpEdit.View.Columns(m_splitColumns(m_Counter1)).Width = CInt(Val(m_splitColumnsLength(m_Counter1)))
 
@@ -590,7 +590,7 @@ Public Class XtraSuiteFunctions
                 For m_Counter2 As Integer = 0 To UBound(m_SplitColumns, 1)
 
                     m_CellValue = .GetRowCellValue(m_Counter1, .Columns(CInt(m_SplitColumns(m_Counter2))))
-                    m_ColType = .Columns(CInt(m_SplitColumns(m_Counter2))).ColumnType.FullName.ToString()
+                    m_ColType = .Columns(CInt(m_SplitColumns(m_Counter2))).ColumnType.FullName
 
                     ' Columns whose type is not String, Double, Int32, DateTime or Boolean are
                     ' never reported.
@@ -599,29 +599,29 @@ Public Class XtraSuiteFunctions
                         ' DBNull is tested before the comparison with "", so the text comparison
                         ' only ever sees a real value.
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         ElseIf m_CellValue = "" Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     ElseIf m_ColType = "System.Double" Or m_ColType = "System.Int32" Then
 
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         ElseIf m_CellValue < 0 Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     ElseIf m_ColType = "System.DateTime" Then
 
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     ElseIf m_ColType = "System.Boolean" Then
 
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     End If
@@ -657,28 +657,28 @@ Public Class XtraSuiteFunctions
                 For m_Counter2 As Integer = 0 To UBound(m_SplitColumns, 1)
 
                     m_CellValue = .GetRowCellValue(m_Counter1, .Columns(CInt(m_SplitColumns(m_Counter2))))
-                    m_ColType = .Columns(CInt(m_SplitColumns(m_Counter2))).ColumnType.FullName.ToString()
+                    m_ColType = .Columns(CInt(m_SplitColumns(m_Counter2))).ColumnType.FullName
 
                     If m_ColType = "System.String" Then
 
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         ElseIf m_CellValue = "" Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     ElseIf m_ColType = "System.Double" Or m_ColType = "System.Int32" Then
 
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         ElseIf m_CellValue <= 0 Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     ElseIf m_ColType = "System.Boolean" Then
 
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     End If
@@ -827,7 +827,7 @@ Public Class XtraSuiteFunctions
                     p_Clone.RowFilter = p_FilterColumn & " = '" & Replace(p_Row(p_FilterValue).ToString, "'", "''") & "'"
                     ' Only the active editor instance gets the filtered BindingSource. The
                     ' repository item that created it keeps the full list.
-                    p_activeEditor.Properties.DataSource = CObj(New BindingSource(p_Clone, ""))
+                    p_activeEditor.Properties.DataSource = New BindingSource(p_Clone, "")
                 End If
 
             End If
@@ -861,7 +861,7 @@ Public Class XtraSuiteFunctions
                 ' the editor on its full data source.
                 If p_FilterValue > 0 Then
                     p_Clone.RowFilter = p_FilterColumn & " = " & p_FilterValue
-                    p_activeEditor.Properties.DataSource = CObj(New BindingSource(p_Clone, ""))
+                    p_activeEditor.Properties.DataSource = New BindingSource(p_Clone, "")
                 End If
 
             End If
@@ -888,14 +888,14 @@ Public Class XtraSuiteFunctions
             ' The last row is left out, as in the other short overloads.
             For m_Counter1 As Integer = 0 To .RowCount - 2
 
-                m_CellValue = .GetRowCellValue(m_Counter1, .Columns(CInt(m_Column)))
-                m_ColType = .Columns(CInt(m_Column)).ColumnType.FullName.ToString()
+                m_CellValue = .GetRowCellValue(m_Counter1, .Columns(m_Column))
+                m_ColType = .Columns(m_Column).ColumnType.FullName
 
                 If m_ColType = "System.String" Then
 
                     ' OrElse keeps the "" comparison from running on DBNull.
                     If IsDBNull(m_CellValue) = True OrElse m_CellValue = "" Then
-                        m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_Column)).Caption.ToString()
+                        m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(m_Column).Caption
                     End If
 
                 ElseIf m_ColType = "System.Double" Or m_ColType = "System.Int32" Then
@@ -903,13 +903,13 @@ Public Class XtraSuiteFunctions
                     ' OrElse keeps the numeric comparison from running on DBNull; zero counts as
                     ' missing.
                     If IsDBNull(m_CellValue) = True OrElse m_CellValue <= 0 Then
-                        m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_Column)).Caption.ToString()
+                        m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(m_Column).Caption
                     End If
 
                 ElseIf m_ColType = "System.Boolean" Then
 
                     If IsDBNull(m_CellValue) = True Then
-                        m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_Column)).Caption.ToString()
+                        m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(m_Column).Caption
                     End If
 
                 End If
