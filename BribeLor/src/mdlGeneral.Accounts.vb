@@ -22,7 +22,6 @@ Partial Module mdlGeneral
         Dim SalesHeaderID As String
         Dim COGSHeaderID As String
         Dim EmployeesHeaderID As String
-        Dim query As String
 
         InventoryHeaderID = 17
         SuppliersHeaderID = 18
@@ -32,31 +31,21 @@ Partial Module mdlGeneral
         COGSHeaderID = 13
         EmployeesHeaderID = 26
 
-        query = " and accountcode not in " _
+        Return " and accountcode not in " _
                 & "(select CodeLinkedAccount From LinkedAccounts Where ID in " _
                 & "(" & InventoryHeaderID & ", " & SuppliersHeaderID & ", " _
                 & "" & CustomersHeaderID & ", " & BanksHeaderID & ", " _
                 & "" & SalesHeaderID & ", " & COGSHeaderID & ", " _
                 & "" & EmployeesHeaderID & ")) "
-
-        GetFolderAccountsQuery = query
     End Function
 
     Public Function GetRootHeadersAccountsQuery() As String
-        Dim query As String
-
-        query = " and accountcode not in " _
+        Return " and accountcode not in " _
             & "('001', '002', '003', '004', '005') "
-
-        GetRootHeadersAccountsQuery = query
     End Function
 
     Public Function GetSystemSubHeadersAccountsQuery() As String
-        Dim query As String
-
-        query = GetRootHeadersAccountsQuery() & GetFolderAccountsQuery()
-
-        GetSystemSubHeadersAccountsQuery = query
+        Return GetRootHeadersAccountsQuery() & GetFolderAccountsQuery()
     End Function
 
     Public Function GetLeafNodeAccountsList(ByVal CompanyCode As Integer, _

@@ -314,8 +314,7 @@ Partial Module mdlGeneral
             dbCon_Local.Open()
             ' An empty table gives 1; otherwise the result is one more than the highest value, so
             ' Max 57 gives 58. After an error the message is shown and 0 is returned.
-            Dim Value As Long = CType(dbCon_Local.ExecuteScalar("Select case when Max(" & DBColumnName & ") is null then 1 else Max(" & DBColumnName & ")+1 end From " & DBTableName), Long)
-            Return Value
+            Return CType(dbCon_Local.ExecuteScalar("Select case when Max(" & DBColumnName & ") is null then 1 else Max(" & DBColumnName & ")+1 end From " & DBTableName), Long)
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
@@ -327,8 +326,7 @@ Partial Module mdlGeneral
         Dim dbCon_Local As DBConn = New DBConn
         Try
             dbCon_Local.Open()
-            Dim newCode As Long = CType(dbCon_Local.ExecuteScalar("Select case when Max(Code) is null then 1 else Max(Code)+1 end From Customers"), Long)
-            Return newCode
+            Return CType(dbCon_Local.ExecuteScalar("Select case when Max(Code) is null then 1 else Max(Code)+1 end From Customers"), Long)
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
@@ -342,14 +340,12 @@ Partial Module mdlGeneral
     ''' </summary>
     Public Function GetNewIDFromTable(ByVal TableName As String, ByVal ColumnName As String, Optional ByRef dbCon_Tran As DBConn = Nothing) As Long
         If dbCon_Tran IsNot Nothing Then
-            Dim newCode As Long = CType(dbCon_Tran.ExecuteScalar("Select case when Max(" & ColumnName & ") is null then 1 else Max(" & ColumnName & ")+1 end From " & TableName), Long)
-            Return newCode
+            Return CType(dbCon_Tran.ExecuteScalar("Select case when Max(" & ColumnName & ") is null then 1 else Max(" & ColumnName & ")+1 end From " & TableName), Long)
         Else
             Dim dbCon_Local As DBConn = New DBConn
             Try
                 dbCon_Local.Open()
-                Dim newCode As Long = CType(dbCon_Local.ExecuteScalar("Select case when Max(" & ColumnName & ") is null then 1 else Max(" & ColumnName & ")+1 end From " & TableName), Long)
-                Return newCode
+                Return CType(dbCon_Local.ExecuteScalar("Select case when Max(" & ColumnName & ") is null then 1 else Max(" & ColumnName & ")+1 end From " & TableName), Long)
             Catch ex As Exception
                 MsgBox(ex.Message)
             Finally
@@ -362,8 +358,7 @@ Partial Module mdlGeneral
         Dim dbCon_Local As DBConn = New DBConn
         Try
             dbCon_Local.Open()
-            Dim newCode As Long = CType(dbCon_Local.ExecuteScalar("Select case when Max(Code) is null then 1 else Max(Code)+1 end From Suppliers"), Long)
-            Return newCode
+            Return CType(dbCon_Local.ExecuteScalar("Select case when Max(Code) is null then 1 else Max(Code)+1 end From Suppliers"), Long)
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
@@ -375,8 +370,7 @@ Partial Module mdlGeneral
         Dim dbCon_Local As DBConn = New DBConn
         Try
             dbCon_Local.Open()
-            Dim newCode As Long = CType(dbCon_Local.ExecuteScalar("Select case when Max(Code) is null then 1 else Max(Code)+1 end From ProductsManager"), Long)
-            Return newCode
+            Return CType(dbCon_Local.ExecuteScalar("Select case when Max(Code) is null then 1 else Max(Code)+1 end From ProductsManager"), Long)
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
@@ -388,8 +382,7 @@ Partial Module mdlGeneral
         Dim dbCon_Local As DBConn = New DBConn
         Try
             dbCon_Local.Open()
-            Dim newCode As Long = CType(dbCon_Local.ExecuteScalar("Select case when Max(EmployeeCode) is null then 1 else Max(EmployeeCode)+1 end From EmployeeManager"), Long)
-            Return newCode
+            Return CType(dbCon_Local.ExecuteScalar("Select case when Max(EmployeeCode) is null then 1 else Max(EmployeeCode)+1 end From EmployeeManager"), Long)
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally

@@ -129,11 +129,9 @@ Partial Module mdlGeneral
 
     Public Function BarcodeExists(ByVal Barcode As String, ByVal ProductCode As String) As String
         Dim db As New DBConn
-        Dim obj As Object
         Try
             db.Open()
-            obj = db.ExecuteScalar("Select Name From ProductsManager Where Barcode='" & Replace(Barcode, "'", "''") & "' And Code <> '" & Replace(ProductCode, "'", "''") & "'")
-            Return obj
+            Return db.ExecuteScalar("Select Name From ProductsManager Where Barcode='" & Replace(Barcode, "'", "''") & "' And Code <> '" & Replace(ProductCode, "'", "''") & "'")
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally

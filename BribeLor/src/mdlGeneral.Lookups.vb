@@ -142,8 +142,7 @@ Partial Module mdlGeneral
             DBCon.Open()
             DBCon.FillDataSet(ds, "Data", Query)
             If ds.Tables(0).Rows.Count > 0 Then
-                Dim Row As DataRow = ds.Tables(0).Rows(0)
-                Return Row
+                Return ds.Tables(0).Rows(0)
             Else
                 Return Nothing
             End If

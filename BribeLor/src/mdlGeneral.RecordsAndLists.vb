@@ -146,8 +146,7 @@ Partial Module mdlGeneral
 
     Function GetNewTransactionID(ByRef dbCon As DBConn) As Long
         Try
-            Dim out As Long = dbCon.ExecuteScalar("Select case when Max(TransID) is null then 1 else Max(TransID)+1 end From Transactions")
-            Return out
+            Return dbCon.ExecuteScalar("Select case when Max(TransID) is null then 1 else Max(TransID)+1 end From Transactions")
         Catch ex As Exception : MsgBox(ex.Message)
         End Try
         Return -1
