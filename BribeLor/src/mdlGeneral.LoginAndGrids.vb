@@ -327,7 +327,7 @@ Partial Module mdlGeneral
         Try
 
             Dim attributes As String = Utility.GlobalOptions.AttributesSequence
-            If attributes.ToString() = String.Empty Then
+            If attributes = String.Empty Then
                 DT.Columns.Remove("Attributes")
                 Return DT
             End If
