@@ -1595,8 +1595,7 @@ Public Class XtraSuiteFunctions
 
     Public Function RepositoryCalcEdit() As Object
 
-        Dim rCalcEdit As New DevExpress.XtraEditors.Repository.RepositoryItemCalcEdit
-        Return rCalcEdit
+        Return New DevExpress.XtraEditors.Repository.RepositoryItemCalcEdit
 
     End Function
 
@@ -1735,7 +1734,6 @@ Public Class XtraSuiteFunctions
         Dim w As Integer = Convert.ToInt32(sz.Width) + 1
         Dim result As Rectangle = GetColumnBounds(column)
         result = FixLeftEdge(w, result)
-        result.Width = result.Width
         result.Y = e.Bounds.Y
         ' The summary takes the row's full vertical position, 2 px shorter than the row.
         result.Height = e.Bounds.Height - 2
