@@ -443,7 +443,7 @@ Public Class XtraSuiteFunctions
         For m_Counter1 = 0 To UBound(m_splitColumns, 1)
             RepositoryItemgridLookUpEdit.View.Columns(m_splitColumns(m_Counter1)).OptionsFilter.AllowFilter = True
             RepositoryItemgridLookUpEdit.View.Columns(m_splitColumns(m_Counter1)).Visible = CBool(m_splitColumnsVisible(m_Counter1))
-            RepositoryItemgridLookUpEdit.View.Columns(m_splitColumns(m_Counter1)).Caption = CStr(m_splitColumnsCaption(m_Counter1))
+            RepositoryItemgridLookUpEdit.View.Columns(m_splitColumns(m_Counter1)).Caption = m_splitColumnsCaption(m_Counter1)
             ' Val turns a width that isn't a number into 0.
             RepositoryItemgridLookUpEdit.View.Columns(m_splitColumns(m_Counter1)).Width = CInt(Val(m_splitColumnsLength(m_Counter1)))
 
@@ -590,7 +590,7 @@ Public Class XtraSuiteFunctions
                 For m_Counter2 As Integer = 0 To UBound(m_SplitColumns, 1)
 
                     m_CellValue = .GetRowCellValue(m_Counter1, .Columns(CInt(m_SplitColumns(m_Counter2))))
-                    m_ColType = .Columns(CInt(m_SplitColumns(m_Counter2))).ColumnType.FullName.ToString()
+                    m_ColType = .Columns(CInt(m_SplitColumns(m_Counter2))).ColumnType.FullName
 
                     ' Columns whose type is not String, Double, Int32, DateTime or Boolean are
                     ' never reported.
@@ -599,29 +599,29 @@ Public Class XtraSuiteFunctions
                         ' DBNull is tested before the comparison with "", so the text comparison
                         ' only ever sees a real value.
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         ElseIf m_CellValue = "" Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     ElseIf m_ColType = "System.Double" Or m_ColType = "System.Int32" Then
 
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         ElseIf m_CellValue < 0 Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     ElseIf m_ColType = "System.DateTime" Then
 
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     ElseIf m_ColType = "System.Boolean" Then
 
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     End If
@@ -657,28 +657,28 @@ Public Class XtraSuiteFunctions
                 For m_Counter2 As Integer = 0 To UBound(m_SplitColumns, 1)
 
                     m_CellValue = .GetRowCellValue(m_Counter1, .Columns(CInt(m_SplitColumns(m_Counter2))))
-                    m_ColType = .Columns(CInt(m_SplitColumns(m_Counter2))).ColumnType.FullName.ToString()
+                    m_ColType = .Columns(CInt(m_SplitColumns(m_Counter2))).ColumnType.FullName
 
                     If m_ColType = "System.String" Then
 
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         ElseIf m_CellValue = "" Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     ElseIf m_ColType = "System.Double" Or m_ColType = "System.Int32" Then
 
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         ElseIf m_CellValue <= 0 Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     ElseIf m_ColType = "System.Boolean" Then
 
                         If IsDBNull(m_CellValue) = True Then
-                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption.ToString()
+                            m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_SplitColumns(m_Counter2))).Caption
                         End If
 
                     End If
@@ -827,7 +827,7 @@ Public Class XtraSuiteFunctions
                     p_Clone.RowFilter = p_FilterColumn & " = '" & Replace(p_Row(p_FilterValue).ToString, "'", "''") & "'"
                     ' Only the active editor instance gets the filtered BindingSource. The
                     ' repository item that created it keeps the full list.
-                    p_activeEditor.Properties.DataSource = CObj(New BindingSource(p_Clone, ""))
+                    p_activeEditor.Properties.DataSource = New BindingSource(p_Clone, "")
                 End If
 
             End If
@@ -861,7 +861,7 @@ Public Class XtraSuiteFunctions
                 ' the editor on its full data source.
                 If p_FilterValue > 0 Then
                     p_Clone.RowFilter = p_FilterColumn & " = " & p_FilterValue
-                    p_activeEditor.Properties.DataSource = CObj(New BindingSource(p_Clone, ""))
+                    p_activeEditor.Properties.DataSource = New BindingSource(p_Clone, "")
                 End If
 
             End If
@@ -888,14 +888,14 @@ Public Class XtraSuiteFunctions
             ' The last row is left out, as in the other short overloads.
             For m_Counter1 As Integer = 0 To .RowCount - 2
 
-                m_CellValue = .GetRowCellValue(m_Counter1, .Columns(CInt(m_Column)))
-                m_ColType = .Columns(CInt(m_Column)).ColumnType.FullName.ToString()
+                m_CellValue = .GetRowCellValue(m_Counter1, .Columns(m_Column))
+                m_ColType = .Columns(m_Column).ColumnType.FullName
 
                 If m_ColType = "System.String" Then
 
                     ' OrElse keeps the "" comparison from running on DBNull.
                     If IsDBNull(m_CellValue) = True OrElse m_CellValue = "" Then
-                        m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_Column)).Caption.ToString()
+                        m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(m_Column).Caption
                     End If
 
                 ElseIf m_ColType = "System.Double" Or m_ColType = "System.Int32" Then
@@ -903,13 +903,13 @@ Public Class XtraSuiteFunctions
                     ' OrElse keeps the numeric comparison from running on DBNull; zero counts as
                     ' missing.
                     If IsDBNull(m_CellValue) = True OrElse m_CellValue <= 0 Then
-                        m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_Column)).Caption.ToString()
+                        m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(m_Column).Caption
                     End If
 
                 ElseIf m_ColType = "System.Boolean" Then
 
                     If IsDBNull(m_CellValue) = True Then
-                        m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(CInt(m_Column)).Caption.ToString()
+                        m_result = m_result & vbNewLine & "Record Number-->" & m_Counter1 + 1 & " Field Name-->" & .Columns(m_Column).Caption
                     End If
 
                 End If
@@ -1241,7 +1241,7 @@ Public Class XtraSuiteFunctions
     End Sub
 
     Public Shared Sub LookupEdit_Load_ItemCode(ByRef p_LookupEdit As DevExpress.XtraEditors.LookUpEdit, _
-      ByRef p_DataSet As DataTable, _
+      ByRef p_DataTable As DataTable, _
       ByVal p_ValueMember As String, _
       ByVal p_DisplayMember As String, _
       ByVal p_Columns As String, _
@@ -1262,11 +1262,11 @@ Public Class XtraSuiteFunctions
         p_LookupEdit.Properties.Columns.Clear()
 
         If Len(Criteria) = 0 Then
-            p_LookupEdit.Properties.DataSource = p_DataSet
+            p_LookupEdit.Properties.DataSource = p_DataTable
         Else
             Dim m_DataView As New DataView
             With m_DataView
-                .Table = p_DataSet
+                .Table = p_DataTable
                 .Sort = SortColumn
                 .RowFilter = Criteria
             End With
@@ -1292,7 +1292,7 @@ Public Class XtraSuiteFunctions
         Next
 
         ' When the list has rows, ItemIndex -1 leaves nothing selected instead of the first row.
-        If p_DataSet.Rows.Count > 0 Then
+        If p_DataTable.Rows.Count > 0 Then
             p_LookupEdit.ItemIndex = -1
         End If
 
@@ -1595,8 +1595,7 @@ Public Class XtraSuiteFunctions
 
     Public Function RepositoryCalcEdit() As Object
 
-        Dim rCalcEdit As New DevExpress.XtraEditors.Repository.RepositoryItemCalcEdit
-        Return rCalcEdit
+        Return New DevExpress.XtraEditors.Repository.RepositoryItemCalcEdit
 
     End Function
 
@@ -1618,7 +1617,7 @@ Public Class XtraSuiteFunctions
     Public Shared Sub NavigationGroupSetting(ByRef NavBar As DevExpress.XtraNavBar.NavBarControl, ByVal GroupName As String, ByVal NavBarItems As String, ByVal NavBarItemsSecurity As String, ByVal GroupIcon As Byte, ByVal NavBarIcon As String, Optional ByVal ImageList As ImageList = Nothing)
 
         Dim m_SmallIcon As Integer
-        Dim m_Navbar As New DevExpress.XtraNavBar.NavBarGroup(GroupName)
+        Dim m_NavbarGroup As New DevExpress.XtraNavBar.NavBarGroup(GroupName)
         Dim m_splitNavbarItems() As String
         Dim m_splitNavbarItemSecurity() As String
         Dim m_splitNavbarIcon() As String
@@ -1637,7 +1636,7 @@ Public Class XtraSuiteFunctions
 
         If ImageList IsNot Nothing Then
             ' GroupIcon is an index into ImageList.
-            m_Navbar.SmallImage = ImageList.Images(GroupIcon)
+            m_NavbarGroup.SmallImage = ImageList.Images(GroupIcon)
         End If
 
         If ImageList IsNot Nothing Then
@@ -1647,7 +1646,7 @@ Public Class XtraSuiteFunctions
         ' BeginUpdate and EndUpdate wrap the additions so the bar redraws once, after the group is
         ' complete and expanded.
         NavBar.BeginUpdate()
-        NavBar.Groups.Add(m_Navbar)
+        NavBar.Groups.Add(m_NavbarGroup)
 
         For counter1 = 0 To UBound(m_splitNavbarItems, 1)
             ' Each security entry must be something CBool accepts, such as True, False or a
@@ -1663,10 +1662,10 @@ Public Class XtraSuiteFunctions
             If ImageList IsNot Nothing Then
                 m_NavbarItem(counter1).SmallImageIndex = m_SmallIcon
             End If
-            m_Navbar.ItemLinks.Add(m_NavbarItem(counter1))
+            m_NavbarGroup.ItemLinks.Add(m_NavbarItem(counter1))
         Next counter1
 
-        m_Navbar.Expanded = True
+        m_NavbarGroup.Expanded = True
         NavBar.EndUpdate()
 
     End Sub
@@ -1735,7 +1734,6 @@ Public Class XtraSuiteFunctions
         Dim w As Integer = Convert.ToInt32(sz.Width) + 1
         Dim result As Rectangle = GetColumnBounds(column)
         result = FixLeftEdge(w, result)
-        result.Width = result.Width
         result.Y = e.Bounds.Y
         ' The summary takes the row's full vertical position, 2 px shorter than the row.
         result.Height = e.Bounds.Height - 2

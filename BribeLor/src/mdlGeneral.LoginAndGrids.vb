@@ -129,11 +129,9 @@ Partial Module mdlGeneral
 
     Public Function BarcodeExists(ByVal Barcode As String, ByVal ProductCode As String) As String
         Dim db As New DBConn
-        Dim obj As Object
         Try
             db.Open()
-            obj = db.ExecuteScalar("Select Name From ProductsManager Where Barcode='" & Replace(Barcode, "'", "''") & "' And Code <> '" & Replace(ProductCode, "'", "''") & "'")
-            Return obj
+            Return db.ExecuteScalar("Select Name From ProductsManager Where Barcode='" & Replace(Barcode, "'", "''") & "' And Code <> '" & Replace(ProductCode, "'", "''") & "'")
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
@@ -175,8 +173,8 @@ Partial Module mdlGeneral
             Dim obj As Object
             SQL = "Select Password From EmployeeManager Where Login='" & Replace(UserName, "'", "''") & "' And IsActive=1 "
             obj = db.ExecuteScalar(SQL)
-            Dim returnString As Integer = If(obj Is Nothing OrElse obj.ToString().Trim() = "", 0, 1)
-            If returnString <> 0 Then
+            Dim hasPassword As Boolean = If(obj Is Nothing OrElse obj.ToString().Trim() = "", False, True)
+            If hasPassword Then
                 If Password = obj Then
                     SQL = "Select Role, Name From EmployeeManager Where Login='" & Replace(UserName, "'", "''") & "' And IsActive=1 "
 
@@ -329,7 +327,7 @@ Partial Module mdlGeneral
         Try
 
             Dim attributes As String = Utility.GlobalOptions.AttributesSequence
-            If attributes.ToString() = String.Empty Then
+            If attributes = String.Empty Then
                 DT.Columns.Remove("Attributes")
                 Return DT
             End If

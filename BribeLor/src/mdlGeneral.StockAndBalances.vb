@@ -63,9 +63,9 @@ Partial Module mdlGeneral
         Return ApplicationPath
     End Function
 
-    Sub GivePermissionsToFile(ByVal FolderPath As String, ByVal UserAccount As String)
-        Dim infoReader As System.IO.DirectoryInfo
-        infoReader = New System.IO.DirectoryInfo(FolderPath)
+    Sub GivePermissionsToFolder(ByVal FolderPath As String, ByVal UserAccount As String)
+        Dim folderInfo As System.IO.DirectoryInfo
+        folderInfo = New System.IO.DirectoryInfo(FolderPath)
         Dim fsSecurity As DirectorySecurity = New DirectorySecurity()
         ' ContainerInherit with ObjectInherit and PropagationFlags.None applies Modify to the
         ' folder itself, its subfolders and its files.
@@ -76,7 +76,7 @@ Partial Module mdlGeneral
         ' UserAccount alone, and any other account loses access unless added here.
         fsSecurity.SetAccessRuleProtection(True, False)
 
-        infoReader.SetAccessControl(fsSecurity)
+        folderInfo.SetAccessControl(fsSecurity)
     End Sub
 
     Public Function GetStockForPack(ByVal PackQuantity As String, ByVal LooseQuantity As Double) As Double
@@ -467,13 +467,13 @@ Partial Module mdlGeneral
                 Return String.Empty
             End If
             Dim ReturnText As String = String.Empty
-            Dim AttributesAttributes As String() = AttributesSequence.ToString.Split(",")
-            For i As Integer = 0 To AttributesAttributes.Length - 1
+            Dim AttributeNames As String() = AttributesSequence.ToString.Split(",")
+            For i As Integer = 0 To AttributeNames.Length - 1
                 ' The fragment starts with a comma so it can be appended straight after an
                 ' existing select column. Example: "Color,Size" on column Attr gives
                 ' ",dbo.[String.Split](Attr,',',0) AS [Color],dbo.[String.Split](Attr,',',1) AS
                 ' [Size]".
-                ReturnText &= ",dbo.[String.Split](" & ColumnName & ",','," & i & ") AS [" & AttributesAttributes(i) & "]"
+                ReturnText &= ",dbo.[String.Split](" & ColumnName & ",','," & i & ") AS [" & AttributeNames(i) & "]"
             Next
             Return ReturnText
         Else
