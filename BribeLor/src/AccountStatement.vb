@@ -34,15 +34,15 @@ Public Class AccountStatement
         " CASE WHEN DebitorOrCreditor='Debitor' THEN (A.OpeningBalance + Coalesce(B.Debits, 0) + Coalesce(C.Debits, 0) - Coalesce(B.Credits, 0) - Coalesce(C.Credits, 0)) " & _
         "ELSE (A.OpeningBalance + Coalesce(B.Credits, 0) + Coalesce(C.Credits, 0) - Coalesce(B.Debits, 0) - Coalesce(C.Debits, 0)) END As EndingBalance " & _
         "FROM ChartOfAccounts A LEFT JOIN " & _
-        " (SELECT AccountCode, Sum(DebitAmount) As Debits, Sum(CreditAmount) As Credits FROM Journal WHERE EntryDate < '" & CStandardDate(dtpFrom.EditValue) & "' " & _
+        " (SELECT AccountCode, Sum(DebitAmount) As Debits, Sum(CreditAmount) As Credits FROM Journal WHERE EntryDate < '" & CStandardDate(dtpFrom.EditValue) & "' AND CompanyCode='" & Replace(g_SelectedCompanyCode, "'", "''") & "' " & _
         "GROUP BY AccountCode " & _
         ") As B ON A.AccountCode=B.AccountCode " & _
         " LEFT JOIN (" & _
         "SELECT AccountCode, Sum(DebitAmount) As Debits, Sum(CreditAmount) As Credits FROM Journal " & _
-        "WHERE EntryDate >= '" & CStandardDate(dtpFrom.EditValue) & "' AND EntryDate < '" & CStandardDate(CDate(dtpTo.EditValue).AddDays(1)) & "' " & _
+        "WHERE EntryDate >= '" & CStandardDate(dtpFrom.EditValue) & "' AND EntryDate < '" & CStandardDate(CDate(dtpTo.EditValue).AddDays(1)) & "' AND CompanyCode='" & Replace(g_SelectedCompanyCode, "'", "''") & "' " & _
         "GROUP BY AccountCode " & _
         ") As C ON A.AccountCode=C.AccountCode " & _
-        " Where A.AccountCode='" & Replace(CStr(lkpAccount.EditValue), "'", "''") & "' "
+        " Where A.AccountCode='" & Replace(CStr(lkpAccount.EditValue), "'", "''") & "' And A.CompanyCode='" & Replace(g_SelectedCompanyCode, "'", "''") & "' "
 
         XtraUserControlDevexGrid1.Query = Query
         XtraUserControlDevexGrid1.CriteriaString = "From Date: " & CStandardDatePrinting(dtpFrom.EditValue) & "          To Date: " & CStandardDatePrinting(dtpTo.EditValue) & "          Account: " & lkpAccount.Properties.GetDisplayText(lkpAccount.EditValue)

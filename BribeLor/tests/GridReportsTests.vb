@@ -229,6 +229,25 @@ Public Class GridReportsTests
     End Sub
 
     <Fact>
+    Public Sub AccountLedgerStatementTakesOnlyTheSelectedCompanysBooks()
+        SampleBooks()
+        ' A second company, with its own copy of the chart, buys stock on the same account code.
+        SetupNewCompany("2")
+        g_SelectedCompanyCode = "2"
+        AddPurchase(2, #1/3/2024#, 5000)
+        g_SelectedCompanyCode = "1"
+        Dim form = OpenFromRibbon(Of AccountStatement)("Accounting", "Account Ledger Statement")
+        Pick(form.lkpAccount, GetDefaultInventoryAccount())
+        form.dtpFrom.EditValue = #2/1/2024#
+        form.dtpTo.EditValue = #2/29/2024#
+        Click(form.XtraUserControlDevexGrid1.Button2)
+        ' Inventory of 1000 less the 450 and 60 sold in January, then 250 sold in February.
+        Assert.Equal(490, CDbl(form.txtBeginningBalance.Text))
+        Assert.Equal(250, CDbl(form.txtTotalCredits.Text))
+        Assert.Equal(240, CDbl(form.txtEndingBalance.Text))
+    End Sub
+
+    <Fact>
     Public Sub BalanceSheetGroupsByAccountTypeAndBalances()
         SampleBooks()
         Dim form = OpenFromRibbon(Of BalanceSheet)("Accounting", "Balance Sheet")
