@@ -65,7 +65,7 @@ Public Class AddNewAccount
 
         ' A non-numeric balance becomes 0.0 rather than being rejected, so CDbl in Button5_Click
         ' gets a number.
-        If Me.txtBalance.Text <> "" And IsNumeric(Me.txtBalance.Text) = False Then
+        If IsNumeric(Me.txtBalance.Text) = False Then
             Me.txtBalance.Text = "0.0"
         End If
         Return True
