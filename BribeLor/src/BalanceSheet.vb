@@ -67,7 +67,7 @@ Public Class BalanceSheet
         'Load parameter and data
         XtraUserControlDevexGrid1.GroupByColumnsCommaList = GroupByColumnsCommaList
         XtraUserControlDevexGrid1.SortByColumnsCommaList = GroupByColumnsCommaList
-        XtraUserControlDevexGrid1.HiddenColumnsCommaList = GroupByColumnsCommaList
+        XtraUserControlDevexGrid1.HiddenColumnsCommaList = HiddenColumnsCommaList
         XtraUserControlDevexGrid1.Title = Title
         XtraUserControlDevexGrid1.SummaryColumnsCommaList = SummaryColumnsCommaList
         XtraUserControlDevexGrid1.FixedColumnsCommaList = FixedColumnsCommaList
@@ -92,18 +92,23 @@ Public Class BalanceSheet
 
     ''' <summary>
     ''' This runs the query again on its own, apart from the grid. If a type has no rows, Compute
-    ''' returns DBNull and CDbl throws.
+    ''' returns DBNull, which counts as zero.
     ''' </summary>
     Sub UpdateSummaryFields()
         Dim TotalAssets, TotalLiab, TotalEqty As Double
         Dim dtbRecords As DataTable
         dtbRecords = ExecuteDataTable(Query)
-        TotalAssets = CDbl(dtbRecords.Compute("Sum(Balance)", "AccountType like '%Assets%'"))
-        TotalLiab = CDbl(dtbRecords.Compute("Sum(Balance)", "AccountType like '%Liabilities%'"))
-        TotalEqty = CDbl(dtbRecords.Compute("Sum(Balance)", "AccountType like '%Equity%'"))
+        TotalAssets = ToDoubleOrZero(dtbRecords.Compute("Sum(Balance)", "AccountType like '%Assets%'"))
+        TotalLiab = ToDoubleOrZero(dtbRecords.Compute("Sum(Balance)", "AccountType like '%Liabilities%'"))
+        TotalEqty = ToDoubleOrZero(dtbRecords.Compute("Sum(Balance)", "AccountType like '%Equity%'"))
         txtTotalAssets.Text = TotalAssets.ToString("N2")
         ' Net Income sits under Equity, so this total should equal total assets when the books
         ' balance.
         txtTotalLiabPlusEquity.Text = (TotalEqty + TotalLiab).ToString("N2")
     End Sub
+
+    Private Function ToDoubleOrZero(ByVal value As Object) As Double
+        If IsDBNull(value) Then Return 0
+        Return CDbl(value)
+    End Function
 End Class

@@ -253,7 +253,7 @@ Public Class GridReportsTests
         Dim form = OpenFromRibbon(Of BalanceSheet)("Accounting", "Balance Sheet")
         Dim type = form.XtraUserControlDevexGrid1.GridView.Columns("AccountType")
         Assert.Equal(0, type.GroupIndex)
-        Assert.False(type.Visible)
+        Assert.True(type.Visible)
         ' Receivables 100 + 1080 and inventory 1000 - 760 against the supplier's 1000 and the net
         ' income 1200 - 760 - 20.
         Assert.Equal(1420.ToString("N2"), form.txtTotalAssets.Text)
