@@ -59,8 +59,9 @@ Public Class CompanyWiseSaleReport
 
         Query = ""
         Dim SQLScript As String
-        Dim streamReader As New IO.StreamReader(Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("BribeLor.Distribution_Company_wise_sale_query.sql"))
-        SQLScript = streamReader.ReadToEnd()
+        Using streamReader As New IO.StreamReader(Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("BribeLor.Distribution_Company_wise_sale_query.sql"))
+            SQLScript = streamReader.ReadToEnd()
+        End Using
         For Each strLine As String In SQLScript.Split(vbCrLf)
             Query &= strLine & vbCrLf
         Next
