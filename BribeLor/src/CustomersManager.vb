@@ -237,9 +237,9 @@ Public Class CustomersManager
         Dim dbCon As DBConn = New DBConn
         Try
             dbCon.Open()
-            ' Rows are matched by name alone, without the company code, and each row overwrites
+            ' Rows are matched by name within the current company, and each row overwrites
             ' the fields, so if several rows share the name the last one's values are shown.
-            Dim dt As DataTable = dbCon.ExecuteDataTable("Select * from Customers Where Name='" & Replace(CStr(ListCustomers.SelectedItem), "'", "''") & "'")
+            Dim dt As DataTable = dbCon.ExecuteDataTable("Select * from Customers Where Name='" & Replace(CStr(ListCustomers.SelectedItem), "'", "''") & "' And CompanyCode=" & g_SelectedCompanyCode)
             For Each dr As DataRow In dt.Rows
                 txtCode.Text = dr("Code")
                 txtName.Text = dr("Name")
@@ -253,7 +253,7 @@ Public Class CustomersManager
                 txtRemarks.Text = dr("Remarks")
                 txtTel.Text = dr("Telephone")
                 txtWebsite.Text = dr("Website")
-                If dr("Country") = String.Empty Or dr("Country") Is DBNull.Value Then
+                If dr("Country") Is DBNull.Value OrElse dr("Country") = String.Empty Then
                     cmbCountry.SelectedIndex = -1
                 Else
                     cmbCountry.SelectedItem = dr("Country")
