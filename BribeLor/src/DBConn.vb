@@ -152,7 +152,7 @@ Public Class DBConn
         Dim R As Integer
         R = Cmd.ExecuteNonQuery()
 
-        If ClearParameters Then Cmd.Parameters.Clear()
+        If ClearParameters Then Cmd.Parameters.Clear() : Command_Sql.Parameters.Clear()
 
         Return R
     End Function
