@@ -164,8 +164,8 @@ Public Class ExpenseManager
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' Reset sets both lookups to Nothing, so recording stops here until a payment account is
-        ' chosen again.
+        ' With the accounting module on, Reset sets both lookups to Nothing, so recording stops
+        ' here until a payment account is chosen again.
         If lkpPaymentAccount.EditValue Is Nothing Then
             ShowMessageToast(Me, "Please select some Payment Account", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
             lkpPaymentAccount.Focus()
@@ -327,8 +327,10 @@ Public Class ExpenseManager
         For i As Integer = 0 To dgvDaily.Rows.Count - 1
             dgvDaily.Rows.RemoveAt(0)
         Next
-        lkpExpenseAccount.EditValue = Nothing
-        lkpPaymentAccount.EditValue = Nothing
+        If g_bAccountingModule Then
+            lkpExpenseAccount.EditValue = Nothing
+            lkpPaymentAccount.EditValue = Nothing
+        End If
 
         txtDailyExpense.Text = String.Empty
         txtMonthlyExpense.Text = String.Empty
