@@ -42,8 +42,8 @@ Public Class IncomeStatement
         UpdateSummaryFields()
 
         XtraUserControlDevexGrid1.GroupByColumnsCommaList = GroupByColumnsCommaList
-        XtraUserControlDevexGrid1.SortByColumnsCommaList = GroupByColumnsCommaList
-        XtraUserControlDevexGrid1.HiddenColumnsCommaList = GroupByColumnsCommaList
+        XtraUserControlDevexGrid1.SortByColumnsCommaList = SortyByColumnsCommaList
+        XtraUserControlDevexGrid1.HiddenColumnsCommaList = HiddenColumnsCommaList
         XtraUserControlDevexGrid1.Title = Title
         XtraUserControlDevexGrid1.SummaryColumnsCommaList = SummaryColumnsCommaList
         XtraUserControlDevexGrid1.FixedColumnsCommaList = FixedColumnsCommaList
