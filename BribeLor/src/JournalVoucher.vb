@@ -138,7 +138,7 @@ Public Class JournalVoucher
             btnDelete.Enabled = True
             ' Save is enabled only while the debit and credit totals are equal. A list of
             ' zero-amount entries also counts as balanced.
-            If totalAmountForDebit = totalAmountForCredit Then
+            If Math.Round(totalAmountForDebit, 2) = Math.Round(totalAmountForCredit, 2) Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False
@@ -199,7 +199,7 @@ Public Class JournalVoucher
             btnSave.Enabled = False
         Else
             btnDelete.Enabled = True
-            If totalAmountForDebit = totalAmountForCredit Then
+            If Math.Round(totalAmountForDebit, 2) = Math.Round(totalAmountForCredit, 2) Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False

@@ -76,6 +76,24 @@ Public Class AccountingTests
         Assert.Equal(0.0, Balance("005-005"))
     End Sub
 
+    <Fact>
+    Public Sub VoucherBalancedInCentsIsSaved()
+        Dim frm = Shown(New JournalVoucher)
+        AddVoucherLine(frm, "005-005", "0.3", True, False)
+        AddVoucherLine(frm, "001-001", "0.1", False, True)
+        AddVoucherLine(frm, "001-001", "0.2", False, True)
+        Assert.True(frm.btnSave.Enabled)
+        AddVoucherLine(frm, "001-001", "5", False, True)
+        Assert.False(frm.btnSave.Enabled)
+        ' Deleting the extra credit balances the voucher again.
+        frm.lvAccounts.Items(3).Selected = True
+        Click(frm.btnDelete)
+        Assert.True(frm.btnSave.Enabled)
+        Click(frm.btnSave)
+        frm.Close()
+        Assert.Equal(3, CInt(Scalar("Select Count(*) From Journal")))
+    End Sub
+
     ' The texts of the toasts on screen (ShowMessageToast), which are then closed.
     Private Shared Function Toasts() As List(Of String)
         Dim texts As New List(Of String)
