@@ -140,6 +140,7 @@ Partial Public Class MDIMain
             If ApplicationMode = ApplicationModes.SchemaExe Then
                 GenerateDatabaseSchemaFile()
                 Application.ExitThread()
+                Exit Sub
             End If
 
             SynchronizeDatabase()
