@@ -214,15 +214,18 @@ Partial Public Class NewSaleOrderPharma
         ' With no customer or code -1, the address and balances stay empty and zero.
         If Not lkpCustomers.EditValue Is Nothing AndAlso lkpCustomers.EditValue <> -1 Then
             Dim MyConn As DBConn = New DBConn
-            MyConn.Open()
-            Query = "Select Address From Customers Where Code='" & lkpCustomers.EditValue.ToString.Replace("'", "''") & "' "
-            CustomerAddress = MyConn.ExecuteScalar(Query)
-            ' The stored balance is sign-flipped, then this order's balance is added. For example,
-            ' a stored -500 becomes 500, and with a balance of 200 the net is 700. An empty
-            ' balance box cannot convert to a number and raises an error.
-            CustomerBalance = GetCustomerBalance(lkpCustomers.EditValue, MyConn) * -1
-            NetBalance = CustomerBalance + txtBalance.Text
-            MyConn.Close()
+            Try
+                MyConn.Open()
+                Query = "Select Address From Customers Where Code='" & lkpCustomers.EditValue.ToString.Replace("'", "''") & "' "
+                CustomerAddress = MyConn.ExecuteScalar(Query)
+                ' The stored balance is sign-flipped, then this order's balance is added. For example,
+                ' a stored -500 becomes 500, and with a balance of 200 the net is 700. An empty
+                ' balance box cannot convert to a number and raises an error.
+                CustomerBalance = GetCustomerBalance(lkpCustomers.EditValue, MyConn) * -1
+                NetBalance = CustomerBalance + txtBalance.Text
+            Finally
+                MyConn.Close()
+            End Try
         End If
         ' The order balance is printed negated, matching the customer balance sign above.
         objsalesinvoice.Totals.AddTotalsRow(txtSaleOrderID.Text, txtSubTotal.Text, txtDiscountRs.Text, txtTotalAmount.Text, txtPaidAmount.Text, lkpCustomers.Text, (txtBalance.Text * -1), CustomerAddress, dtpSaleOrderDateTime.Value, CustomerBalance, NetBalance)
