@@ -197,14 +197,14 @@ Partial Public Class NewSaleOrderPharma
             Dim chars() As Char = {"x", "X"}
             ' PackQuantity is stored as two factors split on "x" or "X", and their product is the
             ' number of loose units per pack. For example, "10x3" gives 30. Text without an "x"
-            ' throws here, and the Catch returns 0.
+            ' throws here, and the error is passed on to the caller.
             Dim Multiplier As Integer = CInt(PackQty.Split(chars)(0)) * CInt(PackQty.Split(chars)(1))
             ' Pack cost is total stock value divided by the number of packs held. For example, a
             ' value of 600 over 300 loose units at 30 per pack is 10 packs, which is 60 per pack.
             ' Zero or negative loose stock returns 0 instead of dividing.
             Return IIf(CurStockLoose <= 0, 0, CurValue / (CurStockLoose / Multiplier))
         Catch ex As Exception
-            MsgBox(ex.Message)
+            Throw
         Finally
 
         End Try
@@ -222,7 +222,7 @@ Partial Public Class NewSaleOrderPharma
             ' per unit. Zero or negative stock returns 0.
             Return IIf(CurStockLoose <= 0, 0, CurValue / CurStockLoose)
         Catch ex As Exception
-            MsgBox(ex.Message)
+            Throw
         Finally
 
         End Try
@@ -273,13 +273,17 @@ Partial Public Class NewSaleOrderPharma
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         If Not VerifySave() Then Exit Sub
         SaveSale()
-        ' The form is cleared for the next sale only outside view mode.
-        If Not bViewMode Then
+        ' The form is cleared for the next sale only outside view mode, and only after a
+        ' successful save.
+        If Not bViewMode AndAlso bLastSaveSucceeded Then
             ResetControls()
         End If
 
     End Sub
+    Private bLastSaveSucceeded As Boolean = False
+
     Public Sub SaveSale()
+        bLastSaveSucceeded = False
         Dim NewPaidAmount As Double = 0
 
         ' The recorded payment is capped at the order total. For example, 500 received against a
@@ -344,6 +348,7 @@ Partial Public Class NewSaleOrderPharma
                 dbCon.ExecuteNonQuery(cmd.GetCommand_SalesOrderDetail_Insert(txtSaleOrderID.Text, i + 1, dgvRow.Cells(GridColumns.ProductCode).Value, dgvRow.Cells(GridColumns.Type).Value, dgvRow.Cells(GridColumns.RetailPrice).Value, LooseQtyToDeduct, IIf(dgvRow.Cells(GridColumns.Discount_Percentage).Value.ToString = String.Empty, 0, dgvRow.Cells(GridColumns.Discount_Percentage).Value), dgvRow.Cells(GridColumns.LineTotal).Value, TotalValue, Profit, dgvRow.Cells(GridColumns.BatchNo).Value, CInt(g_SelectedCompanyCode), Bonus), True)
             Next
             dbCon.CommitTransaction()
+            bLastSaveSucceeded = True
             ShowMessageToast(Me, "Sale Order Saved", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
             ' Product and customer lists are reloaded only after a successful commit.
             PopulateProductsSearchLookupEdit()

@@ -203,7 +203,7 @@ Partial Public Class NewSaleOrderPharma
             PrintReport(False)
         End If
         SaveSale()
-        ResetControls()
+        If bLastSaveSucceeded Then ResetControls()
     End Sub
 
     Public Sub PrintReport(ByVal ShowPreview As Boolean)
