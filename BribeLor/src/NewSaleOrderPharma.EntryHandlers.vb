@@ -52,7 +52,7 @@ Partial Public Class NewSaleOrderPharma
                                   txtProductCode.Text,     '"Product Code
                                   SearchLookUpEditProducts.Properties.GetDisplayTextByKeyValue(SearchLookUpEditProducts.EditValue),     '"Name
                                   txtPackQuantity.Text,
-                                  cmbType.SelectedItem, '"Type
+                                  If(cmbType.SelectedIndex = -1, "Loose", cmbType.SelectedItem.ToString), '"Type
                                   txtRetailPrice.Text,     '"Retail Price
                                   txtQuantity.Text, '"Quantity
                                   txtBonus.Text, '"Bonus
@@ -182,7 +182,7 @@ Partial Public Class NewSaleOrderPharma
 
         Dim Discount As Double = 0.0
 
-        If txtDiscountRs.Text = "" Then
+        If Not IsNumeric(txtDiscountRs.Text) Then
             Discount = 0.0
         Else
             Discount = txtDiscountRs.Text
@@ -219,7 +219,7 @@ Partial Public Class NewSaleOrderPharma
             txtDiscountRs.Text = "0.00"
         End If
 
-        If Not txtPaidAmount.Text = "" Then
+        If IsNumeric(txtPaidAmount.Text) AndAlso IsNumeric(txtTotalAmount.Text) Then
             ' Paid minus total. A negative result is the amount still owed, e.g. 1000 paid on 970
             ' shows 30.00.
             txtBalance.Text = (CDbl(txtPaidAmount.Text) - CDbl(txtTotalAmount.Text)).ToString("N2")
@@ -301,9 +301,9 @@ Partial Public Class NewSaleOrderPharma
 
                 txtDiscount.Text = CStr(dbConn.ExecuteScalar("Select Coalesce(Discount, 0) from ProductsManager Where BarCode like '" & GetBarcodeCorrect(txtBarcode.Text).Replace("'", "''") & "%'"))
 
-                txtDiscRs.Text = CStr(dbConn.ExecuteScalar("Select Coalesce(DiscountRs, 0) from ProductsManager Where Code='" & txtProductCode.Text.Replace("'", "''") & "'"))
-
                 txtProductCode.Text = CStr(dbConn.ExecuteScalar("Select Code from ProductsManager Where BarCode like '" & GetBarcodeCorrect(txtBarcode.Text).Replace("'", "''") & "%'"))
+
+                txtDiscRs.Text = CStr(dbConn.ExecuteScalar("Select Coalesce(DiscountRs, 0) from ProductsManager Where Code='" & txtProductCode.Text.Replace("'", "''") & "'"))
                 SearchLookUpEditProducts.EditValue = txtProductCode.Text
                 txtStockOnHand.Text = GetStockForProduct(txtProductCode.Text, Nothing)
 
