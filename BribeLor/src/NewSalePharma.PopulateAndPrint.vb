@@ -232,21 +232,24 @@ Partial Public Class NewSalePharma
         ' and zero.
         If lkpCustomers.EditValue IsNot Nothing AndAlso lkpCustomers.EditValue <> -1 Then
             Dim ODBConnection As New DBConn
-            ODBConnection.Open()
-            Query = "Select Address From Customers Where Code='" & Replace(lkpCustomers.EditValue.ToString, "'", "''") & "' "
-            CustomerAddress = ODBConnection.ExecuteScalar(Query)
-            ' View mode uses the per-invoice balance lookup, and a new sale uses the customer's
-            ' current balance. Both are sign-flipped, e.g. -500 prints as 500.
-            If bViewMode Then
-                CustomerPrevBalance = GetCustomerPrevBalanceForInvoice(txtSaleID.Text, lkpCustomers.EditValue, ODBConnection) * -1
-            Else
-                CustomerPrevBalance = GetCustomerBalance(lkpCustomers.EditValue, ODBConnection) * -1
-            End If
+            Try
+                ODBConnection.Open()
+                Query = "Select Address From Customers Where Code='" & Replace(lkpCustomers.EditValue.ToString, "'", "''") & "' "
+                CustomerAddress = ODBConnection.ExecuteScalar(Query)
+                ' View mode uses the per-invoice balance lookup, and a new sale uses the customer's
+                ' current balance. Both are sign-flipped, e.g. -500 prints as 500.
+                If bViewMode Then
+                    CustomerPrevBalance = GetCustomerPrevBalanceForInvoice(txtSaleID.Text, lkpCustomers.EditValue, ODBConnection) * -1
+                Else
+                    CustomerPrevBalance = GetCustomerBalance(lkpCustomers.EditValue, ODBConnection) * -1
+                End If
 
-            ' Net balance adds this invoice's balance box to the earlier balance, e.g. 500 + 200 =
-            ' 700.
-            NetBalance = CustomerPrevBalance + CDbl(txtBalance.Text)
-            ODBConnection.Close()
+                ' Net balance adds this invoice's balance box to the earlier balance, e.g. 500 + 200 =
+                ' 700.
+                NetBalance = CustomerPrevBalance + CDbl(txtBalance.Text)
+            Finally
+                ODBConnection.Close()
+            End Try
         End If
         oDS.Totals.AddTotalsRow(txtSaleID.Text, CDbl(txtSubTotal.Text), CDbl(txtDiscountRs.Text), CDbl(txtTotalAmount.Text), _
                                 CDbl(txtPaidAmount.Text), lkpCustomers.Text, -1 * CDbl(txtBalance.Text), CustomerAddress, dtpSaleDateTime.Value, CustomerPrevBalance, NetBalance)
