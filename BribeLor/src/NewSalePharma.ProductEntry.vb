@@ -9,7 +9,7 @@ Partial Public Class NewSalePharma
         Dim oXtraReport As XtraReportSalesInvoiceForDistribution
         Dim db As New DBConn
 
-        ' Both margins start at 0, so a missing or unreadable option prints at the page edge.
+        ' Both margins start at 0, so a missing option prints at the page edge.
         Dim LeftMargin As Double = 0D
         Dim TopMargin As Double = 0D
 
@@ -59,6 +59,8 @@ Partial Public Class NewSalePharma
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            Me.Cursor = Cursors.Default
+            Return
         Finally
             db.Close()
         End Try
@@ -69,7 +71,7 @@ Partial Public Class NewSalePharma
         ' starts.
         oXtraReport.DefaultPrinterSettingsUsing.UseMargins = False
         ' CInt uses banker's rounding, so a stored margin of 12.5 becomes 12 and 13.5 becomes 14.
-        ' Margins stay 0 when the option row is missing or reading it failed.
+        ' Margins stay 0 when the option row is missing.
         oXtraReport.Margins = New System.Drawing.Printing.Margins(CInt(LeftMargin), 0, CInt(TopMargin), 0)
         oXtraReport.DataSource = oDSInvoice
 
@@ -79,7 +81,7 @@ Partial Public Class NewSalePharma
             oXtraReport.Print()
         End If
 
-        ' The cursor is reset after printing or preview, whether or not loading the data failed.
+        ' The cursor is reset after printing or preview, and also when loading the data failed.
         Me.Cursor = Cursors.Default
     End Sub
 
@@ -91,7 +93,7 @@ Partial Public Class NewSalePharma
         Dim DiscountPc As Double = 0D
 
         If txtDiscount.Text <> String.Empty Then
-            DiscountPc = CDbl(txtDiscount.Text)
+            If IsNumeric(txtDiscount.Text) Then DiscountPc = CDbl(txtDiscount.Text)
         Else
             ' Blank discount boxes are set to "0" so the rest of the sale sees a number instead of
             ' empty text.
