@@ -23,7 +23,7 @@ Partial Public Class NewSalePharma
 
         Dim dbl_FreightAmount As Double = CDbl(txtFreight.Text)
 
-        Dim dbl_DiscountAmount As Double = CDbl(txtDiscountRs.Text)
+        Dim dbl_DiscountAmount As Double = If(txtDiscountRs.Text = String.Empty, 0, CDbl(txtDiscountRs.Text))
 
         Dim attributes As String
 
