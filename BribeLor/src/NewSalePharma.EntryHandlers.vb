@@ -68,7 +68,7 @@ Partial Public Class NewSalePharma
                                 txtProductCode.Text,
                                 SearchLookUpEditProducts.Properties.GetDisplayTextByKeyValue(SearchLookUpEditProducts.EditValue),
                                 txtPackQuantity.Text,
-                                cmbType.SelectedItem,
+                                If(cmbType.SelectedIndex = -1, "Loose", cmbType.SelectedItem),
                                 txtRetailPrice.Text,
                                 txtQuantity.Text,
                                 txtBonus.Text,
@@ -181,7 +181,7 @@ Partial Public Class NewSalePharma
 
         Dim dblDiscount As Double = 0
 
-        If txtDiscountRs.Text = "" Then
+        If Not IsNumeric(txtDiscountRs.Text) Then
             dblDiscount = 0
         Else
             dblDiscount = txtDiscountRs.Text
@@ -209,7 +209,7 @@ Partial Public Class NewSalePharma
 
     Public Sub UpdateBalance()
         If txtDiscountRs.Text = String.Empty Then txtDiscountRs.Text = "0.00"
-        If txtPaidAmount.Text <> "" Then
+        If IsNumeric(txtPaidAmount.Text) AndAlso IsNumeric(txtTotalAmount.Text) Then
             ' Balance is paid minus total. Positive means change is owed and negative means an
             ' amount is still due; for example, paid 2000 against a total of 1950 gives 50.00. An
             ' empty paid box clears the balance.
@@ -253,8 +253,8 @@ Partial Public Class NewSalePharma
 
 
                 txtDiscount.Text = DB.ExecuteScalar("Select Coalesce(Discount, 0) from ProductsManager Where BarCode like '" & GetBarcodeCorrect(txtBarcode.Text).Replace("'", "''") & "%'")
-                txtDiscRs.Text = DB.ExecuteScalar("Select Coalesce(DiscountRs, 0) from ProductsManager Where Code='" & txtProductCode.Text.Replace("'", "''") & "'")
                 txtProductCode.Text = DB.ExecuteScalar("Select Code from ProductsManager Where BarCode like '" & GetBarcodeCorrect(txtBarcode.Text).Replace("'", "''") & "%'")
+                txtDiscRs.Text = DB.ExecuteScalar("Select Coalesce(DiscountRs, 0) from ProductsManager Where Code='" & txtProductCode.Text.Replace("'", "''") & "'")
                 SearchLookUpEditProducts.EditValue = txtProductCode.Text
                 txtStockOnHand.Text = GetStockForProduct(txtProductCode.Text, Nothing)
                 txtPackQuantity.Text = DB.ExecuteScalar("Select PackQuantity from ProductsManager Where Code='" & txtProductCode.Text.Replace("'", "''") & "'")
