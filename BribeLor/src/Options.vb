@@ -524,6 +524,7 @@ Public Class Options
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim dbConn As New DBConn, sSQL As String = ""
+        Dim bFlushed As Boolean = False
 
         Try
             dbConn.Open()
@@ -536,11 +537,11 @@ Public Class Options
                     Dim dt As DataTable = dbConn.ExecuteDataTable("SELECT Table_Name as name From INFORMATION_SCHEMA.TABLES where " & _
                                                                   "Table_Name not in ('LinkedAccounts', 'ChartOfAccounts', 'LinkedAccounts_BribeLor', 'ChartOfAccounts_BribeLor', " & _
                                                                   "'LinkedAccounts_Retaila', 'ChartOfAccounts_Retaila', 'CompaniesManager', 'LocationsManager', " & _
-                                                                  "'Options', 'ProductsManager_Medicines', " & _
+                                                                  "'Options', 'BinaryOptions', 'ProductsManager_Medicines', " & _
                                                                   "'Categories_Medicines', 'Companies_Medicines') order by name")
                     ' The SQL Compact and SQL Server branches list the same excluded tables, and
                     ' the two lists must stay identical. Excluded are the account templates,
-                    ' Options, the medicine catalogue tables, and the tables that are reset or
+                    ' Options, BinaryOptions, the medicine catalogue tables, and the tables that are reset or
                     ' trimmed below.
                     For Each row As DataRow In dt.Rows
 
@@ -554,7 +555,7 @@ Public Class Options
                     Dim dt As DataTable = dbConn.ExecuteDataTable("select name from sys.tables where name not in ('LinkedAccounts', 'ChartOfAccounts', " & _
                                                                   "'LinkedAccounts_BribeLor', 'ChartOfAccounts_BribeLor', 'LinkedAccounts_Retaila', 'ChartOfAccounts_Retaila', " & _
                                                                  "'CompaniesManager', 'LocationsManager', " & _
-                                                                  "'Options', 'ProductsManager_Medicines', 'Categories_Medicines', 'Companies_Medicines') order by name")
+                                                                  "'Options', 'BinaryOptions', 'ProductsManager_Medicines', 'Categories_Medicines', 'Companies_Medicines') order by name")
                     For Each row As DataRow In dt.Rows
 
                         dbConn.ExecuteNonQuery("Delete from [" & row("name") & "]")
@@ -587,18 +588,21 @@ Public Class Options
                 dbConn.ExecuteNonQuery("Delete From LocationsManager Where Code <> '1'")
 
                 ShowMessageToast(Me, "Database Flushed.", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
+                bFlushed = True
             End If
 
-            ' The commit, the reload of linked accounts and options, and CloseAllTabs all run
-            ' whether or not the flush was confirmed.
+            ' The commit runs whether or not the flush was confirmed. The reload of linked
+            ' accounts and options, and CloseAllTabs, run only after a confirmed flush.
             dbConn.CommitTransaction()
 
-            'Reload All Accounts
-            FillLinkedAccountsDataSet()
-            Utility.GlobalOptions.LoadOptions()
+            If bFlushed Then
+                'Reload All Accounts
+                FillLinkedAccountsDataSet()
+                Utility.GlobalOptions.LoadOptions()
 
-            'Close all opened tabs
-            CloseAllTabs()
+                'Close all opened tabs
+                CloseAllTabs()
+            End If
 
         Catch ex As Exception
             ' The rollback undoes every delete and template copy made since BeginTransaction,
@@ -627,7 +631,7 @@ Public Class Options
         ' The bytes are saved in the loaded image's own format (RawFormat), not converted to one
         ' fixed format.
         PictureEditLogo.Image.Save(memstream, PictureEditLogo.Image.RawFormat)
-        curImage = memstream.GetBuffer()
+        curImage = memstream.ToArray()
         memstream.Close()
 
         Dim dbConn As New DBConn()

@@ -437,14 +437,19 @@ Public Class AccountingTests
         Click(frm.btnSave)
         frm.Close()
 
-        Dim opt = Shown(New Options)
+        Dim main = StartMain()
+        ClickRibbon(main, "Options", "Options")
+        Dim opt = main.MdiChildren.OfType(Of Options)().Single()
+        Dim tabs = main.TabbedView1.Documents.Count
         Dim asked = CloseDialogs(Sub() opt.Button1.PerformClick(), DialogResult.No)
         Assert.Contains(asked, Function(t) t.Contains("Are you sure you want to flush all your database entries?"))
         Assert.Equal(1, CInt(Scalar("Select Count(*) From Customers")))
+        ' Declined, the flush leaves the open tabs alone.
+        Assert.Equal(tabs, main.TabbedView1.Documents.Count)
 
         CloseDialogs(Sub() opt.Button1.PerformClick(), DialogResult.Yes)
         Assert.Contains("Database Flushed.", Toasts())
-        opt.Close()
+        Assert.Equal(0, main.TabbedView1.Documents.Count)
         For Each t In {"Customers", "Journal", "PaymentMethodDetail"}
             Assert.Equal(0, CInt(Scalar("Select Count(*) From " & t)))
         Next
