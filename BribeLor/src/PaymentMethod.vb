@@ -60,16 +60,16 @@ Public Class PaymentMethod
         Catch ex As Exception
             Me.cmbMethod.SelectedItem = "Other"
         End Try
-        Me.txtChequeNo.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("ChequeNo")
-        Me.cmbBanks.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("BankName")
-        Me.txtAccountNumber.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("BankAccountNumber")
-        Me.txtTitle.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("BankAccountName")
-        Me.dtpChequeDate.Value = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("ChequeDate")
-        Me.chkPDC.Checked = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("PDC")
-        Me.txtCardNo.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("CreditOrDebitCardNo")
-        Me.txtCardType.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("CreditOrDebitCardType")
-        Me.dtpCardExpiryDate.Value = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("CardExpiryDate")
-        Me.txtNotes.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("Notes")
+        Me.txtChequeNo.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("ChequeNo").ToString()
+        Me.cmbBanks.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("BankName").ToString()
+        Me.txtAccountNumber.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("BankAccountNumber").ToString()
+        Me.txtTitle.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("BankAccountName").ToString()
+        If Not IsDBNull(Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("ChequeDate")) Then Me.dtpChequeDate.Value = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("ChequeDate")
+        If Not IsDBNull(Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("PDC")) Then Me.chkPDC.Checked = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("PDC")
+        Me.txtCardNo.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("CreditOrDebitCardNo").ToString()
+        Me.txtCardType.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("CreditOrDebitCardType").ToString()
+        If Not IsDBNull(Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("CardExpiryDate")) Then Me.dtpCardExpiryDate.Value = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("CardExpiryDate")
+        Me.txtNotes.Text = Me.dsPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("Notes").ToString()
     End Sub
 
     Private Sub ResetFields()
