@@ -83,7 +83,7 @@ Public Class SalesRegister
 
             ' Style 106 gives day, month name and year separated by spaces; the spaces become
             ' dashes and the 108 time (hh:mi:ss) is appended after a space.
-            Query = "Select Replace(convert(nvarchar(20), A.SaleDate, 106), ' ', '-')+' '+convert(nvarchar, cast(A.SaleDate as datetime), 108) As SaleDate, A.SaleID, B.Name As Customer, A.TotalAmount As TotalAmount From SaleReturn A LEFT JOIN Customers B ON A.CustomerCode=B.Code"
+            Query = "Select Replace(convert(nvarchar(20), A.SaleDate, 106), ' ', '-')+' '+convert(nvarchar, cast(A.SaleDate as datetime), 108) As SaleDate, A.SaleID, B.Name As Customer, A.TotalAmount As TotalAmount, A.TotalAmount-A.PaidAmount As DueAmount From SaleReturn A LEFT JOIN Customers B ON A.CustomerCode=B.Code"
             If txtNo.Text <> String.Empty Then
                 ' An invoice number overrides the date range and the customer filter. Non-numeric
                 ' text makes CLng throw, and the outer Catch shows that as a message box.
@@ -312,9 +312,8 @@ Public Class SalesRegister
             Exit Sub
         End If
 
-        ' An empty box or zero is rejected here. Non-numeric text makes CDbl throw, because this
-        ' check sits outside any Try.
-        If txtReceivePayment.Text = "" OrElse CDbl(txtReceivePayment.Text) = 0 Then
+        ' An empty box, non-numeric text or zero is rejected here.
+        If txtReceivePayment.Text = "" OrElse Not IsNumeric(txtReceivePayment.Text) OrElse CDbl(txtReceivePayment.Text) = 0 Then
             ShowMessageToast(Me, "Please enter received amount", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
             txtReceivePayment.Focus()
             Exit Sub
@@ -345,16 +344,16 @@ Public Class SalesRegister
             ' Each step in this transaction runs inside one ReadCommitted transaction, so a
             ' failure in any of them rolls back the invoice, customer, journal and account changes
             ' together.
-            DBConn.ExecuteNonQuery("Update [Sales] Set PaidAmount=PaidAmount+" & AmtToPay & " Where SaleID=" & SaleID)
+            DBConn.ExecuteNonQuery("Update [Sales] Set PaidAmount=PaidAmount+" & CDbl(AmtToPay).ToString(System.Globalization.CultureInfo.InvariantCulture) & " Where SaleID=" & SaleID)
 
-            ' The customer is matched by the display name shown in the list, not by code, so every
-            ' customer row with that name gets the balance change.
-            DBConn.ExecuteNonQuery("Update Customers Set Balance = Balance - " & ReceivedAmount & " Where Name='" + Customer.Replace("'", "''") + "'")
+            ' The customer is matched by the invoice's customer code, so only that customer row
+            ' gets the balance change.
+            DBConn.ExecuteNonQuery("Update Customers Set Balance = Balance - " & ReceivedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " Where Code=(Select CustomerCode From [Sales] Where SaleID=" & SaleID & ")")
 
             DBConn.ExecuteNonQuery(cmd.GetCommand_Transactions_Insert(newTransactionID, Now, cmbAccounts.SelectedItem, GetSourceName(Sources.Invoice_Receipt), SaleID.ToString(), GetSourceName(Sources.Invoice_Receipt), 0, AmtToPay), True)
             ' The account row is found by the combo text, so Accounts must hold rows named exactly
             ' as the combo items.
-            DBConn.ExecuteNonQuery("Update Accounts Set AccountValue=AccountValue+" & ReceivedAmount & " Where AccountName='" + cmbAccounts.SelectedItem + "'")
+            DBConn.ExecuteNonQuery("Update Accounts Set AccountValue=AccountValue+" & ReceivedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " Where AccountName='" + cmbAccounts.SelectedItem + "'")
 
             DBConn.CommitTransaction()
 
@@ -388,7 +387,7 @@ Public Class SalesRegister
             Exit Sub
         End If
 
-        If txtPayRefund.Text = "" OrElse CDbl(txtPayRefund.Text) = 0 Then
+        If txtPayRefund.Text = "" OrElse Not IsNumeric(txtPayRefund.Text) OrElse CDbl(txtPayRefund.Text) = 0 Then
             ShowMessageToast(Me, "Please enter refund amount", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
             txtPayRefund.Focus()
             Exit Sub
@@ -415,16 +414,16 @@ Public Class SalesRegister
 
             Dim newTransactionID As Long = GetNewTransactionID(DBConn)
 
-            DBConn.ExecuteNonQuery("Update [Sales] Set PaidAmount=PaidAmount-" & RefundAmount & " Where SaleID=" & SaleID)
+            DBConn.ExecuteNonQuery("Update [Sales] Set PaidAmount=PaidAmount-" & RefundAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " Where SaleID=" & SaleID)
 
             ' The return is found by the same SaleID as the sale, so a SaleReturn row must share
             ' the invoice's SaleID for its PaidAmount to move.
-            DBConn.ExecuteNonQuery("Update [SaleReturn] Set PaidAmount=PaidAmount+" & RefundAmount & " Where SaleID=" & SaleID)
+            DBConn.ExecuteNonQuery("Update [SaleReturn] Set PaidAmount=PaidAmount+" & RefundAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " Where SaleID=" & SaleID)
 
-            DBConn.ExecuteNonQuery("Update Customers Set Balance = Balance + " & RefundAmount & " Where Name='" + Customer.Replace("'", "''") + "'")
+            DBConn.ExecuteNonQuery("Update Customers Set Balance = Balance + " & RefundAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " Where Code=(Select CustomerCode From [Sales] Where SaleID=" & SaleID & ")")
 
             DBConn.ExecuteNonQuery(cmd.GetCommand_Transactions_Insert(newTransactionID, Now, cmbAccountsDebit.SelectedItem, GetSourceName(Sources.Invoice_Refund), SaleID.ToString(), GetSourceName(Sources.Invoice_Refund), RefundAmount, 0), True)
-            DBConn.ExecuteNonQuery("Update Accounts Set AccountValue=AccountValue-" & RefundAmount & " Where AccountName='" + cmbAccountsDebit.SelectedItem + "'")
+            DBConn.ExecuteNonQuery("Update Accounts Set AccountValue=AccountValue-" & RefundAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & " Where AccountName='" + cmbAccountsDebit.SelectedItem + "'")
 
             DBConn.CommitTransaction()
 
@@ -488,6 +487,7 @@ Public Class SalesRegister
             DBConn.FillDataSet(ds, "Data", Query)
         Catch ex As Exception
             MsgBox(ex.Message)
+            Exit Sub
         Finally
             DBConn.Close()
             Me.Cursor = Cursors.Default

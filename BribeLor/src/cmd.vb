@@ -456,7 +456,7 @@ Public Class cmd
         '***
         cmdTmp.CommandType = CommandType.Text
         cmdTmp.CommandText = "INSERT INTO [Transactions]([TransID], [TransDate], [Account], [Source], [SourceNo], [Memo], [DebitAmount], [CreditAmount])" & _
-                            "VALUES(" & TransID & ", " & IIf(TransDate = Nothing, "Null", "'" & CStandardDateTime(TransDate) & "'") & ", '" & ReplaceQuotes(Account) & "', '" & ReplaceQuotes(Source) & "', " & SourceNo & ", '" & ReplaceQuotes(Memo) & "', " & DebitAmount & ", " & CreditAmount & ")"
+                            "VALUES(" & TransID & ", " & IIf(TransDate = Nothing, "Null", "'" & CStandardDateTime(TransDate) & "'") & ", '" & ReplaceQuotes(Account) & "', '" & ReplaceQuotes(Source) & "', " & SourceNo & ", '" & ReplaceQuotes(Memo) & "', " & DebitAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & CreditAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         '***
         GetCommand_Transactions_Insert = cmdTmp
     End Function
