@@ -75,6 +75,9 @@ Public Class SelectAccount
     End Sub
 
     Private Sub PopulateList()
+        If DVRecords Is Nothing Then
+            Exit Sub
+        End If
         FillListView(lvRecords, DVRecords, Color.White, 1, 10, -1, True)
 
         cmbRecords.Items.Clear()
