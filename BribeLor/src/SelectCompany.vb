@@ -15,8 +15,8 @@ Public Class SelectCompany
         ' The edit value is expected as "Code - Name", so "12 - Acme" yields code "12" and company
         ' "Acme".
         If selected.Contains(" - ") Then
-            g_SelectedCompanyCode = selected.Split("-"c)(0).Trim
-            g_SelectedCompany = selected.Split("-"c)(1).Trim
+            g_SelectedCompanyCode = selected.Substring(0, selected.IndexOf(" - ", StringComparison.Ordinal)).Trim
+            g_SelectedCompany = selected.Substring(selected.IndexOf(" - ", StringComparison.Ordinal) + 3).Trim
         Else
             ' A code of -1 with an empty name records that no company is chosen.
             g_SelectedCompanyCode = CStr(-1)
