@@ -120,7 +120,7 @@ Public Class SettingsWizard
 
         ' Saving in the image's RawFormat keeps the loaded file's format instead of converting it.
         PictureEditLogo.Image.Save(ms, PictureEditLogo.Image.RawFormat)
-        barrImageData = ms.GetBuffer()
+        barrImageData = ms.ToArray()
         ms.Close()
 
         ' Uses its own connection, separate from the one opened in FinishClick.
