@@ -33,7 +33,7 @@ Public Class SuppliersManager
             'And GenerateLedgerAccount Code
             If g_bAutomaticPartyLedgers Then
                 Dim LedgerAccountCode As String = AddSupplierLedgerAccount(txtName.Text)
-                ExecuteNonQuery("Update Suppliers Set PayableAccountCode='" & LedgerAccountCode & "' Where Code=" & txtCode.Text, conn)
+                ExecuteNonQuery("Update Suppliers Set PayableAccountCode='" & LedgerAccountCode & "' Where Code='" & Replace(txtCode.Text, "'", "''") & "'", conn)
                 PopulateAccountsCombo()
             End If
 
@@ -221,7 +221,7 @@ Public Class SuppliersManager
                 txtRemarks.Text = row("Remarks")
                 txtTel.Text = row("Telephone")
                 txtWebsite.Text = row("Website")
-                If row("Country") = String.Empty Or row("Country") Is DBNull.Value Then
+                If row("Country") Is DBNull.Value OrElse row("Country") = String.Empty Then
                     cmbCountry.SelectedIndex = -1
                 Else
                     cmbCountry.SelectedItem = row("Country")
