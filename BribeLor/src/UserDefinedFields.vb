@@ -232,7 +232,9 @@ Public Class UserDefinedFields
             Next
         Next
 
-        AttributesSequence = AttributesSequence.Remove(0, 1)
+        If AttributesSequence.Length > 0 Then
+            AttributesSequence = AttributesSequence.Remove(0, 1)
+        End If
 
     End Sub
 
@@ -241,7 +243,7 @@ Public Class UserDefinedFields
         ' would match inside "ListBox10" and leave a stray "0". "ListBox1" has no leading
         ' separator because the first list's value always starts the string. For example, "Red ,
         ' ListBox2 , ... , ListBox10" becomes "Red".
-        Return text.Replace(" , ListBox10", "").Replace(" , ListBox2", "").Replace(" , ListBox3", "").Replace(" , ListBox4", "").Replace(" , ListBox5", "").Replace(" , ListBox6", "").Replace(" , ListBox7", "").Replace(" , ListBox8", "").Replace(" , ListBox9", "").Replace("ListBox1", "")
+        Return text.Replace(" , ListBox10", "").Replace(" , ListBox2", "").Replace(" , ListBox3", "").Replace(" , ListBox4", "").Replace(" , ListBox5", "").Replace(" , ListBox6", "").Replace(" , ListBox7", "").Replace(" , ListBox8", "").Replace(" , ListBox9", "").Replace("ListBox1 , ", "").Replace("ListBox1", "")
     End Function
 
     Private Sub btnAddInventory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddInventory.Click
