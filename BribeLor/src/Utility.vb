@@ -107,7 +107,8 @@ Public Class Utility
                 oValue = db.ExecuteScalar(Sql)
                 SaleReturnDeductionPercentage = If(oValue, 0)
 
-                ExpiryDays = db.ExecuteScalar("Select Value From Options Where Name='ExpiryDays'")
+                oValue = db.ExecuteScalar("Select Value From Options Where Name='ExpiryDays'")
+                ExpiryDays = If(oValue, 90)
 
                 '************Load Logo************
                 oValue = db.ExecuteScalar("Select Value From BinaryOptions Where Name='CompanyLogo'")
