@@ -197,10 +197,16 @@ Public Class XtraReportDynamic
 
         g.SendToBack()
 
-        ' The Grand Total row is added only when at least one column has a grid total.
-        If VarTotalAddedToReportFooter Then
-            Bands.Add(footer)
+        ' The Grand Total row is shown only when at least one column has a grid total. The
+        ' credit label always sits below it.
+        If Not VarTotalAddedToReportFooter Then
+            footer.Controls.Clear()
+            footer.HeightF = 0
         End If
+        lblDevelopedBy.LocationF = New PointF(lblDevelopedBy.LocationF.X, footer.HeightF)
+        footer.Controls.Add(lblDevelopedBy)
+        footer.HeightF = lblDevelopedBy.LocationF.Y + lblDevelopedBy.HeightF
+        Bands.Add(footer)
 
     End Sub
     Public Function HasGroupSummary(ByVal FieldName As String, ByRef gv As GridView) As Boolean
