@@ -395,11 +395,18 @@ Public Class XtraSuiteFunctions
             m_splitColumnsCaption = Split(p_ColumnsCaption, ",")
 
             With m_repositoryItemSearchLookUpEdit
-                .DataSource = dtTable
+                If Len(Criteria) = 0 Then .DataSource = dtTable
+                .PopulateViewColumns()
+                .PopupFormSize = New Size(CInt(p_PopupWidth), p_DropDownRows)
                 .DisplayMember = p_DisplayMember
                 .ValueMember = p_ValueMember
                 .CloseUpKey = m_CloseUp
                 .NullText = ""
+
+                For m_Counter1 = 0 To UBound(m_splitColumns, 1)
+                    .View.Columns(m_splitColumns(m_Counter1)).Caption = m_splitColumnsCaption(m_Counter1)
+                    .View.Columns(m_splitColumns(m_Counter1)).Width = CInt(m_splitColumnsLength(m_Counter1))
+                Next
             End With
 
             Return m_repositoryItemSearchLookUpEdit
@@ -431,6 +438,7 @@ Public Class XtraSuiteFunctions
             .DataSource = dtTable
             .DisplayMember = p_DisplayMember
             .ValueMember = p_ValueMember
+            .PopulateViewColumns()
             .View.OptionsView.ShowAutoFilterRow = True
             .View.OptionsView.ShowIndicator = False
             .View.OptionsView.ShowVerticalLines = True
@@ -483,7 +491,7 @@ Public Class XtraSuiteFunctions
                         ' The entries in m_Columns are column indexes, not field names, because
                         ' each one goes through CInt before indexing Columns. Row numbers in the
                         ' message are 1-based.
-                        If .GetRowCellValue(icounter1, p_GridView.Columns(CInt(m_SplitColumns(icounter3)))) = .GetRowCellValue(icounter2, p_GridView.Columns(CInt(m_SplitColumns(icounter3)))) Then
+                        If Object.Equals(.GetRowCellValue(icounter1, p_GridView.Columns(CInt(m_SplitColumns(icounter3)))), .GetRowCellValue(icounter2, p_GridView.Columns(CInt(m_SplitColumns(icounter3))))) Then
                             m_CountRow += 1
                         End If
                     Next
@@ -730,7 +738,7 @@ Public Class XtraSuiteFunctions
 
             With rpLookUpEdit
 
-                .Properties.DataSource = dtTable
+                If Len(Criteria) = 0 Then .Properties.DataSource = dtTable
                 ' View columns are created from the data source here, so the named columns exist
                 ' before their captions and widths are set.
                 .Properties.PopulateViewColumns()
@@ -1316,8 +1324,8 @@ Public Class XtraSuiteFunctions
             .ValueMember = p_ValueMember
             .DisplayMember = p_DisplayMember
             .PopupFormWidth = p_PopupFormWidth
-            .View.OptionsView.ShowAutoFilterRow = True
-            .View.OptionsView.ShowIndicator = False
+            .View.OptionsView.ShowAutoFilterRow = p_ShowAutoFilterRow
+            .View.OptionsView.ShowIndicator = p_ShowIndicator
             .View.OptionsView.ShowVertLines = p_ShowVertLines
         End With
 

@@ -357,6 +357,10 @@ Namespace DevExpress.XtraEditors.Repository
             End Set
         End Property
 
+        Public Sub PopulateViewColumns()
+            PopulateColumns()
+        End Sub
+
         Protected Sub PopulateColumns()
             View.Columns.Clear()
             Dim props = ListBindingHelper.GetListItemProperties(If(TryCast(DataSource, DataSet)?.Tables.Cast(Of DataTable).FirstOrDefault(), DataSource))
@@ -385,10 +389,6 @@ Namespace DevExpress.XtraEditors.Repository
         Inherits RepositoryItemGridLookUpEditBase
 
         Public Property PopupFormSize As Size
-
-        Public Sub PopulateViewColumns()
-            PopulateColumns()
-        End Sub
 
         Protected Overrides Function NewEditor() As BaseEdit
             Return New SearchLookUpEdit()
