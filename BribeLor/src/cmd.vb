@@ -720,7 +720,7 @@ Public Class cmd
         Dim cmdTmp As New SqlCommand
         '***
         cmdTmp.CommandType = CommandType.Text
-        cmdTmp.CommandText = "Delete From [Customers] WHERE [Name] = '" & ReplaceQuotes(Condition_Code) & "' And CompanyCode=@CompanyCode"
+        cmdTmp.CommandText = "UPDATE [Customers] SET [IsActive] = " & IsActive & " WHERE [Name] = '" & ReplaceQuotes(Condition_Code) & "' And CompanyCode=@CompanyCode"
         cmdTmp.Parameters.AddWithValue("@CompanyCode", CompanyCode)
         '***
         GetCommand_Customers_SetActivation = cmdTmp
@@ -766,7 +766,7 @@ Public Class cmd
         Dim cmdTmp As New SqlCommand
         '***
         cmdTmp.CommandType = CommandType.Text
-        cmdTmp.CommandText = "Delete From [Suppliers]  WHERE [Name] = '" & ReplaceQuotes(Condition_Code) & "' And CompanyCode=@CompanyCode"
+        cmdTmp.CommandText = "UPDATE [Suppliers] SET [IsActive] = " & IsActive & " WHERE [Name] = '" & ReplaceQuotes(Condition_Code) & "' And CompanyCode=@CompanyCode"
         cmdTmp.Parameters.AddWithValue("@CompanyCode", CompanyCode)
         '***
         GetCommand_Suppliers_SetActivation = cmdTmp

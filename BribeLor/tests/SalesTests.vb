@@ -134,7 +134,7 @@ Public Class SalesTests
         Assert.Single(CloseDialogs(Sub() frm.Button1.PerformClick(), DialogResult.Yes))
         frm.Close()
         Assert.Equal(1, CInt(Scalar("Select IsActive From Customers Where Code=" & bilal)))
-        Assert.Equal(0, CInt(Scalar("Select IsActive From Customers Where Code=" & kamran)))
+        Assert.Equal(1, CInt(Scalar("Select Count(*) From Customers Where IsActive=0 And Code=" & kamran)))
     End Sub
 
     <Fact>
