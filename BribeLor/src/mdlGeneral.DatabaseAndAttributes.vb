@@ -44,7 +44,9 @@ Partial Module mdlGeneral
 
             dsSchema = New DataSet
             Try
-                dsSchema.ReadXml(New StreamReader(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("BribeLor.Schema.xml")))
+                Using srSchema As New StreamReader(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("BribeLor.Schema.xml"))
+                    dsSchema.ReadXml(srSchema)
+                End Using
             Catch ex As Exception
                 AppendSyncLog(ex.Message)
             End Try
