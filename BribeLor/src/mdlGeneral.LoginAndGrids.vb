@@ -17,6 +17,7 @@ Imports LicensingModule
 
 Partial Module mdlGeneral
 
+    Private toastController As DevExpress.Utils.ToolTipController
 
     Public Function GetTransactionsCount() As Integer
         Dim db As New DBConn
@@ -67,7 +68,7 @@ Partial Module mdlGeneral
             Exit Sub
         End If
         Dim fText = System.IO.File.ReadAllText(GetApplicationPath() & "\DbConnection.txt")
-        Dim eachRecord() As String = fText.Split(New Char() {":"c}, System.StringSplitOptions.RemoveEmptyEntries)
+        Dim eachRecord() As String = fText.Split(New Char() {":"c}, 4, System.StringSplitOptions.None)
         ConnectionString_SQLServer = ConnectionString_SQLServer.Replace("{0}", eachRecord(0)).Replace("{1}", eachRecord(1)).Replace("{2}", eachRecord(2)).Replace("{3}", eachRecord(3))
 
     End Sub
@@ -210,15 +211,18 @@ Partial Module mdlGeneral
 
     Public Sub ShowMessageToast(ByRef frm As Form, ByVal Message As String, Optional ByVal Postion As JellyEntityFormSimple.ToastPosition = JellyEntityFormSimple.ToastPosition.ScreenCenter, _
              Optional ByVal Type As JellyEntityFormSimple.ToastIcon = JellyEntityFormSimple.ToastIcon.Information)
-        Dim ttc As New DevExpress.Utils.ToolTipController
-        ttc.AutoPopDelay = 5000
-        Dim ic As New DevExpress.Utils.ImageCollection
+        If toastController Is Nothing Then
+            toastController = New DevExpress.Utils.ToolTipController
+            toastController.AutoPopDelay = 5000
+            Dim ic As New DevExpress.Utils.ImageCollection
 
-        ic.AddImage(My.Resources.Ribbon_Exit_32x32)
-        ic.AddImage(My.Resources.Ribbon_Info_32x32)
+            ic.AddImage(My.Resources.Ribbon_Exit_32x32)
+            ic.AddImage(My.Resources.Ribbon_Info_32x32)
 
-        ttc.Appearance.Font = New System.Drawing.Font("Tahoma", 12)
-        ttc.ImageList = ic
+            toastController.Appearance.Font = New System.Drawing.Font("Tahoma", 12)
+            toastController.ImageList = ic
+        End If
+        Dim ttc As DevExpress.Utils.ToolTipController = toastController
         If Type = JellyEntityFormSimple.ToastIcon.ErrorIcon Then
             ttc.ImageIndex = 0
         Else
@@ -229,7 +233,7 @@ Partial Module mdlGeneral
             ttc.ShowHint(Message, New Point(Cursor.Position.X, Cursor.Position.Y + 50))
 
         ElseIf Postion = JellyEntityFormSimple.ToastPosition.ScreenCenter Then
-            ttc.ShowHint(Message, New Point(CInt(frm.Width / 2), CInt(frm.Height / 2)))
+            ttc.ShowHint(Message, frm.PointToScreen(New Point(CInt(frm.ClientSize.Width / 2), CInt(frm.ClientSize.Height / 2))))
         End If
     End Sub
 
@@ -371,10 +375,10 @@ Partial Module mdlGeneral
             If AddCheckBoxColumn Then AddCheckBoxBooleanColumn(dsData.Tables("Data"))
             If bHasAttributesColumn Then
                 SplitAttributesInDataTable(dsData.Tables("Data"))
-                GridView.PopulateColumns()
             End If
 
             Grid.DataSource = dsData.Tables("Data")
+            If bHasAttributesColumn Then GridView.PopulateColumns()
             DS = dsData
             Grid.ForceInitialize()
             GridView.OptionsSelection.MultiSelect = True
@@ -471,6 +475,7 @@ Partial Module mdlGeneral
     Public Sub ClearGridViewRows(ByRef dgv As DataGridView)
 
         For i As Integer = 0 To dgv.Rows.Count - 1
+            If dgv.Rows(0).IsNewRow Then Exit For
             dgv.Rows.RemoveAt(0)
         Next
 
