@@ -124,6 +124,13 @@ Partial Module mdlGeneral
                 CategoryRow = New DevExpress.XtraVerticalGrid.Rows.CategoryRow(Enty.Category)
                 CategoryRow.Name = Enty.Category
                 Grid.Rows.Add(CategoryRow)
+            Else
+                For Each ExistingRow As DevExpress.XtraVerticalGrid.Rows.BaseRow In Grid.Rows
+                    If TypeOf ExistingRow Is DevExpress.XtraVerticalGrid.Rows.CategoryRow AndAlso ExistingRow.Name = Enty.Category Then
+                        CategoryRow = CType(ExistingRow, DevExpress.XtraVerticalGrid.Rows.CategoryRow)
+                        Exit For
+                    End If
+                Next
             End If
 
             CategoryRow.ChildRows.Add(RowItem)
@@ -272,6 +279,7 @@ Partial Module mdlGeneral
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            Return False
         Finally
             DBConn.Close()
         End Try
@@ -315,7 +323,7 @@ Partial Module mdlGeneral
             DBCon.Open()
             Query = "Select UserName From Staff Where IsActive=1 And StaffID= " + StaffID
             Dim result As Object = DBCon.ExecuteScalar(Query)
-            If result Is Nothing Then
+            If result Is Nothing OrElse IsDBNull(result) Then
                 Return String.Empty
             Else
                 Return CType(result, String)
