@@ -23,7 +23,7 @@ Partial Module mdlGeneral
             If GetVerticalGridColumnValue(VGridControlDetails, "UserName") IsNot DBNull.Value AndAlso GetVerticalGridColumnValue(VGridControlDetails, "UserName") <> String.Empty Then
                 If UserName = String.Empty And GetLoginsCount() >= AllowedNumberOfLogins Then XtraMessageBox.Show("Maximum of " & AllowedNumberOfLogins & " logins can be created.", "", MessageBoxButtons.OK, MessageBoxIcon.Information) : Return False
             End If
-            If UserName <> String.Empty AndAlso UserNameExists(GetVerticalGridColumnValue(VGridControlDetails, "UserName"), DBKeyValue) = True Then XtraMessageBox.Show("This UserName is already assigned to another staff member. Please choose some other.", "", MessageBoxButtons.OK, MessageBoxIcon.Information) : Return False
+            If GetVerticalGridColumnValue(VGridControlDetails, "UserName") IsNot DBNull.Value AndAlso GetVerticalGridColumnValue(VGridControlDetails, "UserName") <> String.Empty AndAlso UserNameExists(GetVerticalGridColumnValue(VGridControlDetails, "UserName"), DBKeyValue) = True Then XtraMessageBox.Show("This UserName is already assigned to another staff member. Please choose some other.", "", MessageBoxButtons.OK, MessageBoxIcon.Information) : Return False
         End If
 
         Dim strSql As String = "Insert Into " & DBTableName & "("
@@ -43,7 +43,7 @@ Partial Module mdlGeneral
                 ElseIf GetEntityByName(vgedt.Name, EntityList).ControlType = JellyEntityClass.JellyControlTypes.TextBoxUnicode Then
                     strSql &= If(vgedt.Properties.Value Is Nothing Or vgedt.Properties.Value Is DBNull.Value, "Null", "N'" & ReplaceQuotes(vgedt.Properties.Value.ToString) & "'") & ","
                 ElseIf GetEntityByName(vgedt.Name, EntityList).ControlType = JellyEntityClass.JellyControlTypes.PickImage Then
-                    strSql &= IIf(vgedt.Properties.Value Is Nothing Or vgedt.Properties.Value Is DBNull.Value, "'Null'", PictureField) & ","
+                    strSql &= IIf(vgedt.Properties.Value Is Nothing Or vgedt.Properties.Value Is DBNull.Value, "Null", PictureField) & ","
                     Picture = vgedt.Properties.Value
                 Else
                     strSql &= If(vgedt.Properties.Value Is Nothing Or vgedt.Properties.Value Is DBNull.Value, "Null", "'" & ReplaceQuotes(vgedt.Properties.Value.ToString) & "'") & ","
@@ -62,7 +62,7 @@ Partial Module mdlGeneral
                 ElseIf GetEntityByName(vgedt.Name, EntityList).ControlType = JellyEntityClass.JellyControlTypes.TextBoxUnicode Then
                     UpdateStatement &= "[" & vgedt.Name & "] = " & If(vgedt.Properties.Value Is Nothing Or vgedt.Properties.Value Is DBNull.Value, "Null", "N'" & ReplaceQuotes(vgedt.Properties.Value.ToString) & "'") & ","
                 ElseIf GetEntityByName(vgedt.Name, EntityList).ControlType = JellyEntityClass.JellyControlTypes.PickImage Then
-                    UpdateStatement &= "[" & vgedt.Name & "] = " & IIf(vgedt.Properties.Value Is Nothing Or vgedt.Properties.Value Is DBNull.Value, "'Null'", PictureField) & ","
+                    UpdateStatement &= "[" & vgedt.Name & "] = " & IIf(vgedt.Properties.Value Is Nothing Or vgedt.Properties.Value Is DBNull.Value, "Null", PictureField) & ","
                     Picture = vgedt.Properties.Value
                 Else
                     UpdateStatement &= "[" & vgedt.Name & "] = " & If(vgedt.Properties.Value Is Nothing Or vgedt.Properties.Value Is DBNull.Value, "Null", "'" & ReplaceQuotes(vgedt.Properties.Value.ToString) & "'") & ","
@@ -78,10 +78,11 @@ Partial Module mdlGeneral
             dbCon.Open() : dbCon.ClearParameters()
             If strSql.Contains(PictureField) Then dbCon.AddParameter(PictureField, Picture)
 
-            If RowExists(DBTableName, DBKeyColumnName, DBKeyValue) Then dbCon.AddParameter(KeyField, DBKeyValue) : dbCon.ExecuteNonQuery(UpdateStatement) Else dbCon.ExecuteNonQuery(strSql)
+            Dim IsExistingRow As Boolean = RowExists(DBTableName, DBKeyColumnName, DBKeyValue)
+            If IsExistingRow Then dbCon.AddParameter(KeyField, DBKeyValue) : dbCon.ExecuteNonQuery(UpdateStatement) Else dbCon.ExecuteNonQuery(strSql)
 
             If DBTableName = "BankAccounts" Then
-                If g_bAutomaticBankLedgers Then
+                If g_bAutomaticBankLedgers AndAlso Not IsExistingRow Then
                     Dim strBankAccount As String = GetVerticalGridColumnDisplayText(VGridControlDetails, "BankID") + " " + GetVerticalGridColumnValue(VGridControlDetails, "BankAccountNumber") + " " + GetVerticalGridColumnValue(VGridControlDetails, "BankAccountName")
                     Dim BankAccountCode As String = AddBankLedgerAccount(strBankAccount)
                     dbCon.ClearParameters()
@@ -91,7 +92,7 @@ Partial Module mdlGeneral
                 End If
             End If
 
-        Catch ex As Exception : MsgBox(ex.Message)
+        Catch ex As Exception : MsgBox(ex.Message) : Return False
         Finally
             dbCon.Close()
         End Try

@@ -69,6 +69,14 @@ Public Class JellyEntityFormSimpleTests
         ' With automatic bank ledgers on, the account gets a ledger account named after it.
         Dim ledger = Scalar("Select LedgerAccountCode From BankAccounts Where ID=1")
         Assert.Equal("City Bank 12345 Shop", Scalar("Select Name From ChartOfAccounts Where CompanyCode=1 And AccountCode='" & ledger & "'"))
+
+        ' The account picked and saved again keeps its ledger account, and no other is made.
+        form.GridView1.FocusedRowHandle = 0
+        Enter(form, "BankAccountName", "Shop Till")
+        form.btnSave.PerformClick()
+        Assert.Equal("Shop Till", Scalar("Select BankAccountName From BankAccounts Where ID=1"))
+        Assert.Equal(ledger, Scalar("Select LedgerAccountCode From BankAccounts Where ID=1"))
+        Assert.Equal(1, CInt(Scalar("Select Count(*) From ChartOfAccounts Where Description='System Generated Bank Account'")))
     End Sub
 
     <Fact>
