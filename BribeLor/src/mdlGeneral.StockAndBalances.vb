@@ -66,15 +66,14 @@ Partial Module mdlGeneral
     Sub GivePermissionsToFolder(ByVal FolderPath As String, ByVal UserAccount As String)
         Dim folderInfo As System.IO.DirectoryInfo
         folderInfo = New System.IO.DirectoryInfo(FolderPath)
-        Dim fsSecurity As DirectorySecurity = New DirectorySecurity()
+        Dim fsSecurity As DirectorySecurity = folderInfo.GetAccessControl()
         ' ContainerInherit with ObjectInherit and PropagationFlags.None applies Modify to the
         ' folder itself, its subfolders and its files.
         Dim accessRule2 As System.Security.AccessControl.FileSystemAccessRule = New FileSystemAccessRule(UserAccount, System.Security.AccessControl.FileSystemRights.Modify, Security.AccessControl.InheritanceFlags.ContainerInherit Or Security.AccessControl.InheritanceFlags.ObjectInherit, System.Security.AccessControl.PropagationFlags.None, System.Security.AccessControl.AccessControlType.Allow)
         fsSecurity.AddAccessRule(accessRule2)
-        ' Protecting the DACL with False drops inherited rules, and the new DirectorySecurity
-        ' holds only the rule above. After SetAccessControl the folder grants Modify to
-        ' UserAccount alone, and any other account loses access unless added here.
-        fsSecurity.SetAccessRuleProtection(True, False)
+        ' The DACL stays unprotected, so inherited rules and the folder's existing rules are
+        ' kept, and the rule above is added to them by SetAccessControl.
+        fsSecurity.SetAccessRuleProtection(False, True)
 
         folderInfo.SetAccessControl(fsSecurity)
     End Sub
@@ -113,9 +112,9 @@ Partial Module mdlGeneral
             ' literal. The other lookups here do the same.
             Return dbCon.ExecuteScalar("Select Expires from ProductsManager Where Code='" & Replace(ProductCode, "'", "''") & "'")
         Catch ex As Exception
-            ' After a caught error the function falls through and returns False, so a failed
-            ' lookup looks the same as a product that does not expire.
+            ' A caught error is shown and then passed on to the caller.
             MsgBox(ex.Message)
+            Throw
 
         Finally
             dbCon.Close()
@@ -158,6 +157,7 @@ Partial Module mdlGeneral
             Return dbCon.ExecuteScalar("Select Expires from ProductsManager Where Code='" & Replace(ProductCode, "'", "''") & "'")
         Catch ex As Exception
             MsgBox(ex.Message)
+            Throw
         Finally
 
         End Try
@@ -269,11 +269,11 @@ Partial Module mdlGeneral
                 Return IIf(tmpStock <= 0, 0, tmpCurrentValue / tmpStock)
             Catch ex As Exception
                 MsgBox(ex.Message)
-
+                Throw
             Finally
                 dbCon.Close()
             End Try
-            ' Reached only after a caught error, once the connection has been closed.
+            ' Not reached, since a caught error is passed on to the caller.
             Return 0
         End If
     End Function
@@ -366,6 +366,7 @@ Partial Module mdlGeneral
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            Throw
 
         Finally
 
