@@ -413,13 +413,15 @@ Partial Module mdlGeneral
         Return newText.ToString()
     End Function
 
+    Private ReadOnly BarcodeGenerator As System.Random = New System.Random()
+
     ''' <summary>
     ''' Each draw is 1 to 999999999, zero-padded to 9 digits, so the two together make 18
     ''' characters. Only the first 11 are kept: all 9 of the first draw and the first 2 of the
     ''' second. "000012345" &amp; "987654321" gives "00001234598".
     ''' </summary>
     Public Function GetRandomBarcode() As String
-        Dim Generator As System.Random = New System.Random()
+        Dim Generator As System.Random = BarcodeGenerator
         Dim rs As String = Generator.Next(1, 1000000000).ToString("D9")
         GetRandomBarcode = rs
         rs = Generator.Next(1, 1000000000).ToString("D9")
