@@ -367,15 +367,15 @@ Partial Module mdlGeneral
         dbCon = Nothing
         ExecuteNonQuery(Query, dbCon)
 
-        ' This step and the LinkedAccounts and ProductsManager steps have no CompanyCode filter,
-        ' so matching references are cleared in every company.
+        ' This step and the ProductsManager steps have no CompanyCode filter, so matching
+        ' references are cleared in every company.
         Query = "Update BankAccounts Set LedgerAccountCode='' Where LedgerAccountCode='" & QuoteSqlText(AccountCode) & "'"
         dbCon = Nothing
         ExecuteNonQuery(Query, dbCon)
 
         ' NULL is used here rather than ''. GetLinkedAccount treats both as an unconfigured
         ' account.
-        Query = "Update LinkedAccounts Set CodeLinkedAccount=NULL Where CodeLinkedAccount='" & QuoteSqlText(AccountCode) & "'"
+        Query = "Update LinkedAccounts Set CodeLinkedAccount=NULL Where CompanyCode='" & CompanyCode.ToString() & "' And CodeLinkedAccount='" & QuoteSqlText(AccountCode) & "'"
         dbCon = Nothing
         ExecuteNonQuery(Query, dbCon)
 
@@ -409,7 +409,7 @@ Partial Module mdlGeneral
     End Sub
     Public Sub Update_OpeningBalances(AccountCode As String, OpeningBalance As Double, CompanyCode As Integer)
 
-        Dim Query As String = "Update ChartOfAccounts Set OpeningBalance= " & OpeningBalance & " Where AccountCode='" & QuoteSqlText(AccountCode) & "' And CompanyCode='" & CompanyCode.ToString() & "'"
+        Dim Query As String = "Update ChartOfAccounts Set OpeningBalance= " & OpeningBalance.ToString(System.Globalization.CultureInfo.InvariantCulture) & " Where AccountCode='" & QuoteSqlText(AccountCode) & "' And CompanyCode='" & CompanyCode.ToString() & "'"
         Dim dbCon As DBConn = Nothing
         ExecuteNonQuery(Query, dbCon)
     End Sub
@@ -543,8 +543,8 @@ Partial Module mdlGeneral
 
         Try
             ' The nolock hint reads uncommitted rows. Passing dbCon_Trans runs the read inside the
-            ' caller's transaction. A missing account gives 0, and a failure shows a message box
-            ' and also gives 0.
+            ' caller's transaction. A missing account gives 0. A failure inside the caller's
+            ' transaction propagates; otherwise it shows a message box and also gives 0.
             Dim Query As String = "Select ClosingBalance from chartofaccounts With (nolock) where accountcode='" & QuoteSqlText(AccountCode) & "' And CompanyCode = " & ToSqlInteger(CompanyCode)
             Dim objCB As Object = ExecuteScalarQuery(Query, dbCon_Trans)
             If Not objCB Is Nothing Then
@@ -553,6 +553,7 @@ Partial Module mdlGeneral
                 ClosingBalance = 0
             End If
         Catch ex As Exception
+            If Not dbCon_Trans Is Nothing Then Throw
             MsgBox(ex.Message)
         End Try
 
@@ -629,10 +630,10 @@ Partial Module mdlGeneral
     End Sub
 
     Public Function AccountExistsAtLeafNode(AccountCode As String, CompanyCode As Integer) As Boolean
-        ' The parent subquery has no CompanyCode filter, so an account counts as a leaf only if it
-        ' is no one's parent in any company.
+        ' The parent subquery is limited to the same company, so an account counts as a leaf only
+        ' if it is no one's parent in that company.
         Dim Query As String = "SELECT COUNT(AccountCode) " & _
-         "FROM ChartOfAccounts Where CompanyCode='" & CompanyCode.ToString() & "' And AccountCode = '" & QuoteSqlText(AccountCode) & "' And accountcode not in (select distinct parentaccountcode from chartofaccounts)"
+         "FROM ChartOfAccounts Where CompanyCode='" & CompanyCode.ToString() & "' And AccountCode = '" & QuoteSqlText(AccountCode) & "' And accountcode not in (select distinct parentaccountcode from chartofaccounts where CompanyCode='" & CompanyCode.ToString() & "')"
 
         Dim dbCon As DBConn = Nothing
         Dim ID As Integer = ExecuteScalarQuery(Query, dbCon)
