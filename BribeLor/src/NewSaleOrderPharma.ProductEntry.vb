@@ -78,6 +78,8 @@ Partial Public Class NewSaleOrderPharma
             PharmaData.Options.AddOptionsRow(BusinessTitle, AddressLine1, AddressLine2, LicenseNo, Terms, Terms)
         Catch ex As Exception
             MsgBox(ex.Message)
+            Cursor = Cursors.Default
+            Return
         Finally
             DB.Close()
         End Try
