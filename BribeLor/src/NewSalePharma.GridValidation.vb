@@ -263,8 +263,8 @@ Partial Public Class NewSalePharma
             Value = dbCon.ExecuteScalar("Select CurrentValue from ProductsManager Where Code='" & Replace(ProductCode, "'", "''") & "'")
 
             Separators = New Char() {"x"c, "X"c}
-            ' A PackQuantity without an x, or with a non-numeric part, throws here. That shows the
-            ' message and returns 0.
+            ' A PackQuantity without an x, or with a non-numeric part, throws here, and the error
+            ' is passed on to the caller.
             TotalLooseQuantity = CInt(PackQuantity.Split(Separators)(0)) * CInt(PackQuantity.Split(Separators)(1))
 
 
@@ -273,7 +273,7 @@ Partial Public Class NewSalePharma
             ' returns 0.
             Return IIf(LooseQuantity <= 0, 0, Value / (LooseQuantity / TotalLooseQuantity))
         Catch ex As Exception
-            MsgBox(ex.Message)
+            Throw
         Finally
 
         End Try
@@ -294,7 +294,7 @@ Partial Public Class NewSalePharma
             Value = dbCon.ExecuteScalar("Select CurrentValue from ProductsManager Where Code='" & Replace(ProductCode, "'", "''") & "'")
             Return IIf(LooseQuantity <= 0, 0, Value / LooseQuantity)
         Catch ex As Exception
-            MsgBox(ex.Message)
+            Throw
         Finally
 
         End Try

@@ -517,7 +517,7 @@ SkipNonAttributesError:
             Dim arrPack() As Char = {"x", "X"}
             ' PackQuantity is stored as text of the form "AxB", and the pack size is A times B, so
             ' "10x2" gives 20 loose units per pack. Text without an x or X makes the second index
-            ' fail; the error is shown and the function returns 0.
+            ' fail, and the error is passed on to the caller.
             Dim packsize As Integer = CInt(PackQuantity.Split(arrPack)(0)) * CInt(PackQuantity.Split(arrPack)(1))
             ' Cost per pack is the product's value divided by the packs on hand: value 500 with
             ' 100 loose units and pack size 20 is 500 / 5 = 100. IIf evaluates both branches, but
@@ -525,7 +525,7 @@ SkipNonAttributesError:
             ' returns 0.
             Return IIf(Stock <= 0, 0, CurrentValue / (Stock / packsize))
         Catch ex As Exception
-            MsgBox(ex.Message)
+            Throw
         Finally
 
         End Try
@@ -544,7 +544,7 @@ SkipNonAttributesError:
             ' returns 0.
             Return IIf(Stock <= 0, 0, CurrentValue / Stock)
         Catch ex As Exception
-            MsgBox(ex.Message)
+            Throw
         Finally
 
         End Try

@@ -486,7 +486,7 @@ Public Class SaleReturn
             Dim chArray() As Char = {"x", "X"}
             ' PackQuantity is stored as two numbers joined by x or X, and their product is the
             ' number of loose units in one pack, e.g. "10x10" gives 100. A value with no x fails
-            ' on index 1, and the catch then shows the error and returns 0.
+            ' on index 1, and the error is passed on to the caller.
             Dim iTotalLooseInPack As Int32 = CInt(sPack.Split(chArray)(0)) * CInt(sPack.Split(chArray)(1))
 
             ' One pack costs the current value divided by the number of whole packs in stock. For
@@ -496,7 +496,7 @@ Public Class SaleReturn
             GetAverageCostForPack = CDbl(IIf(iLooseStock <= 0, 0, dCurrentValue / (iLooseStock / iTotalLooseInPack)))
 
         Catch ex As Exception
-            MsgBox(ex.Message)
+            Throw
         Finally
 
         End Try
@@ -515,7 +515,7 @@ Public Class SaleReturn
             GetAverageCostForLoose = CDbl(IIf(iLooseStock <= 0, 0, dCurrentValue / iLooseStock))
 
         Catch ex As Exception
-            MsgBox(ex.Message)
+            Throw
         Finally
 
         End Try
