@@ -354,13 +354,14 @@ Partial Public Class NewSalePharma
     End Function
     ''' <summary>
     ''' Order matters: the header checks run first, then stock and bonus per row, then the save. The
-    ''' screen is reset after every save that is reached.
+    ''' screen is reset after every successful save.
     ''' </summary>
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         If VerifySave() = False Then Exit Sub
 
         If ValidateGridForBarCode() = False Then Exit Sub
         SaveSale()
+        If Not bLastSaveSucceeded Then Exit Sub
         ' The recovery form opens only for a chosen customer who paid a positive amount.
         If Not lkpCustomers.EditValue Is Nothing And IsNumericGreaterThanZero(txtPaidAmount.Text) Then
             ShowRecoveryForm()

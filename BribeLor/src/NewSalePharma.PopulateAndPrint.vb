@@ -214,6 +214,7 @@ Partial Public Class NewSalePharma
 
             'Save
             SaveSale()
+            If Not bLastSaveSucceeded Then Return
 
             'Recovery
             If lkpCustomers.EditValue IsNot Nothing And IsNumericGreaterThanZero(txtPaidAmount.Text) Then

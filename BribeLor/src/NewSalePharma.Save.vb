@@ -6,7 +6,10 @@ Imports DevExpress.Utils.Menu
 Partial Public Class NewSalePharma
     Inherits DevExpress.XtraEditors.XtraForm
 
+    Private bLastSaveSucceeded As Boolean = False
+
     Sub SaveSale()
+        bLastSaveSucceeded = False
 
         Dim in_smallestAmount As Double = 0
 
@@ -503,6 +506,7 @@ Partial Public Class NewSalePharma
             ' The commit comes only after every header, line, stock and ledger write has
             ' succeeded.
             localDBConn.CommitTransaction()
+            bLastSaveSucceeded = True
             ShowMessageToast(Me, "Sale Saved", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
 
             ' The product list is reloaded after commit so it shows the reduced stock.
