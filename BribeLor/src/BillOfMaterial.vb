@@ -39,9 +39,9 @@ Public Class BillOfMaterial
                 Dim Attributename As String = CStr(r("Name"))
                 GridView_Column_Setup(View, Attributename, -1, True, True, True, True, DTGrid.Columns.IndexOf(Attributename))
                 Dim DTAttribVal As DataTable
-                Dim d_cmd As New DBConn()
-                d_cmd.AddParameter("@Name", Attributename)
-                DTAttribVal = d_cmd.ExecuteDataTable("Select Value as Value from ItemAttributes Where Name = @Name Order By Value")
+                Dim dbCon As New DBConn()
+                dbCon.AddParameter("@Name", Attributename)
+                DTAttribVal = dbCon.ExecuteDataTable("Select Value as Value from ItemAttributes Where Name = @Name Order By Value")
                 View.Columns(Attributename).ColumnEdit = GridView_LookupEdit(DTAttribVal, 8, 100, "Value", "Value", "Value", "100", "Value")
                 View.Columns(Attributename).Tag = "Attribute"
             Next
@@ -71,13 +71,13 @@ Public Class BillOfMaterial
     End Sub
 
     Sub SaveBill()
-        Dim d_cmd As New DBConn()
+        Dim dbCon As New DBConn()
         Try
-            d_cmd.Open()
+            dbCon.Open()
             Dim TransactionID As Long = GetNewTransactionJournalID(g_SelectedCompanyCode)
             Dim BillID As Long = CLng(txtBillNo.Text)
-            d_cmd.BeginTransaction(IsolationLevel.ReadCommitted)
-            d_cmd.ExecuteNonQuery(cmd.GetCommand_BillOfMaterial_Master_Insert(BillID, dtpDate.Value, CLng(lkpLocation.EditValue), txtRemarks.Text, g_SelectedCompanyCode, LoginedUserName), True)
+            dbCon.BeginTransaction(IsolationLevel.ReadCommitted)
+            dbCon.ExecuteNonQuery(cmd.GetCommand_BillOfMaterial_Master_Insert(BillID, dtpDate.Value, CLng(lkpLocation.EditValue), txtRemarks.Text, g_SelectedCompanyCode, LoginedUserName), True)
 
             ' The inputs leave at their average cost, as TransferStock values a line.
             Dim TotalCost As Double = 0
@@ -85,20 +85,20 @@ Public Class BillOfMaterial
                 Dim Item As String = CStr(GridViewInput.GetRowCellValue(LoopI, "Item"))
                 Dim Quantity As Double = LineQuantity(GridViewInput, LoopI)
                 Dim Attributes As String = GetSelectedAttributesFromGrid(GridViewInput, LoopI)
-                If GetStockForProductAttributesLocationWise(lkpLocation.EditValue, Item, Attributes, d_cmd) < Quantity Then
+                If GetStockForProductAttributesLocationWise(lkpLocation.EditValue, Item, Attributes, dbCon) < Quantity Then
                     Throw New Exception("The selected location doesn't have sufficient stock of " & ItemRow(Item)("Item") & ".")
                 End If
                 Dim UnitCost As Double
                 If GlobalOptions.bItemAttributes = True Then
-                    UnitCost = GetAverageCostForProductAttributes(Item, Attributes, d_cmd)
+                    UnitCost = GetAverageCostForProductAttributes(Item, Attributes, dbCon)
                 Else
-                    UnitCost = GetAverageCostForLoose(Item, d_cmd)
+                    UnitCost = GetAverageCostForLoose(Item, dbCon)
                 End If
                 Dim Amount As Double = Math.Round(UnitCost * Quantity, 2)
                 TotalCost += Amount
                 Dim Account As String = GridViewInput.GetRowCellValue(LoopI, "InventoryCreditAccount")
-                d_cmd.ExecuteNonQuery(cmd.GetCommand_BillOfMaterial_Input_Insert(BillID, LoopI + 1, Item, Attributes, Quantity, ItemRow(Item)("Unit") & "", UnitCost, Amount, Account), True)
-                PostLine(d_cmd, TransactionID, BillID, LoopI + 1, Item, Attributes, -Quantity, -Amount, Account)
+                dbCon.ExecuteNonQuery(cmd.GetCommand_BillOfMaterial_Input_Insert(BillID, LoopI + 1, Item, Attributes, Quantity, ItemRow(Item)("Unit") & "", UnitCost, Amount, Account), True)
+                PostLine(dbCon, TransactionID, BillID, LoopI + 1, Item, Attributes, -Quantity, -Amount, Account)
             Next
 
             Dim TotalQuantity As Double = 0
@@ -115,18 +115,18 @@ Public Class BillOfMaterial
                 Dim Amount As Double = If(LoopI = GridViewOutput.RowCount - 1, Math.Round(Remaining, 2), Math.Round(TotalCost * Quantity / TotalQuantity, 2))
                 Remaining -= Amount
                 Dim Account As String = GridViewOutput.GetRowCellValue(LoopI, "InventoryDebitAccount")
-                d_cmd.ExecuteNonQuery(cmd.GetCommand_BillOfMaterial_Output_Insert(BillID, LoopI + 1, Item, Attributes, Quantity, ItemRow(Item)("Unit") & "", Val(ItemRow(Item)("SalePrice") & ""), Amount, Account, dtpDate.Value, 0), True)
-                PostLine(d_cmd, TransactionID, BillID, LoopI + 1, Item, Attributes, Quantity, Amount, Account)
+                dbCon.ExecuteNonQuery(cmd.GetCommand_BillOfMaterial_Output_Insert(BillID, LoopI + 1, Item, Attributes, Quantity, ItemRow(Item)("Unit") & "", Val(ItemRow(Item)("SalePrice") & ""), Amount, Account, dtpDate.Value, 0), True)
+                PostLine(dbCon, TransactionID, BillID, LoopI + 1, Item, Attributes, Quantity, Amount, Account)
             Next
 
-            d_cmd.CommitTransaction()
+            dbCon.CommitTransaction()
             ShowMessageToast(Me, "Bill of Material saved.", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
             ResetControls()
         Catch ex As Exception
-            d_cmd.RollbackTransaction()
+            dbCon.RollbackTransaction()
             MsgBox(ex.Message)
         Finally
-            d_cmd.Close()
+            dbCon.Close()
         End Try
     End Sub
 
@@ -144,52 +144,52 @@ Public Class BillOfMaterial
     ''' its value, and posts that value to the line's inventory account: a debit for an output, a credit
     ''' for an input.
     ''' </summary>
-    Sub PostLine(ByRef d_cmd As DBConn, ByVal TransactionID As Long, ByVal BillID As Long, ByVal RowID As Integer, ByVal Item As String, ByVal Attributes As String, ByVal Quantity As Double, ByVal Amount As Double, ByVal Account As String)
+    Sub PostLine(ByRef dbCon As DBConn, ByVal TransactionID As Long, ByVal BillID As Long, ByVal RowID As Integer, ByVal Item As String, ByVal Attributes As String, ByVal Quantity As Double, ByVal Amount As Double, ByVal Account As String)
         Dim SourceName As String = GetSourceName(Sources.Bill_Of_Material)
         Dim Location As Long = CLng(lkpLocation.EditValue)
-        Dim StockQty As Double = GetStockForProduct(Item, d_cmd)
-        Dim CurrentValue As Double = GetCurrentValueForProduct(Item, d_cmd)
-        d_cmd.AddParameter("@Quantity", Quantity)
-        d_cmd.AddParameter("@Amount", Amount)
-        d_cmd.AddParameter("@Code", CLng(Item))
-        d_cmd.ExecuteNonQuery("Update ProductsManager Set CurrentStockLoose = CurrentStockLoose + @Quantity, CurrentValue = CurrentValue + @Amount Where Code = @Code")
-        d_cmd.ClearParameters()
-        d_cmd.ExecuteNonQuery(cmd.GetCommand_InventoryLedger_Insert(dtpDate.Value, Item, BillID, SourceName, StockQty, StockQty + Quantity, CurrentValue, CurrentValue + Amount, g_SelectedCompanyCode, 0, 0, Attributes), True)
-        d_cmd.ExecuteNonQuery(cmd.GetCommand_ItemAttributesStockDetail_Insert(Item, RowID, Attributes, BillID, SourceName), True)
+        Dim StockQty As Double = GetStockForProduct(Item, dbCon)
+        Dim CurrentValue As Double = GetCurrentValueForProduct(Item, dbCon)
+        dbCon.AddParameter("@Quantity", Quantity)
+        dbCon.AddParameter("@Amount", Amount)
+        dbCon.AddParameter("@Code", CLng(Item))
+        dbCon.ExecuteNonQuery("Update ProductsManager Set CurrentStockLoose = CurrentStockLoose + @Quantity, CurrentValue = CurrentValue + @Amount Where Code = @Code")
+        dbCon.ClearParameters()
+        dbCon.ExecuteNonQuery(cmd.GetCommand_InventoryLedger_Insert(dtpDate.Value, Item, BillID, SourceName, StockQty, StockQty + Quantity, CurrentValue, CurrentValue + Amount, g_SelectedCompanyCode, 0, 0, Attributes), True)
+        dbCon.ExecuteNonQuery(cmd.GetCommand_ItemAttributesStockDetail_Insert(Item, RowID, Attributes, BillID, SourceName), True)
 
         If Quantity < 0 Then
-            d_cmd.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateDecrementStock(Item, Attributes, -Quantity, -Amount), True)
-            d_cmd.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateDecrementStock(Location, Item, Attributes, -Quantity, -Amount), True)
+            dbCon.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateDecrementStock(Item, Attributes, -Quantity, -Amount), True)
+            dbCon.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateDecrementStock(Location, Item, Attributes, -Quantity, -Amount), True)
         Else
-            If StockRows(d_cmd, "ItemAttributesCurrentStock", Item, Attributes, "") = 0 Then
-                d_cmd.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_Insert(Item, Attributes, Quantity, Amount, Account, "", ""), True)
+            If StockRows(dbCon, "ItemAttributesCurrentStock", Item, Attributes, "") = 0 Then
+                dbCon.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_Insert(Item, Attributes, Quantity, Amount, Account, "", ""), True)
             Else
-                d_cmd.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateIncrementStock(Item, Attributes, Quantity, Amount), True)
+                dbCon.ExecuteNonQuery(cmd.GetCommand_ItemAttributesCurrentStock_UpdateIncrementStock(Item, Attributes, Quantity, Amount), True)
             End If
-            If StockRows(d_cmd, "StockByLocation", Item, Attributes, " And LocationCode = @Location") = 0 Then
-                d_cmd.ExecuteNonQuery(cmd.GetCommand_StockByLocation_Insert(Location, Item, Attributes, Quantity, Amount), True)
+            If StockRows(dbCon, "StockByLocation", Item, Attributes, " And LocationCode = @Location") = 0 Then
+                dbCon.ExecuteNonQuery(cmd.GetCommand_StockByLocation_Insert(Location, Item, Attributes, Quantity, Amount), True)
             Else
-                d_cmd.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateIncrementStock(Location, Item, Attributes, Quantity, Amount), True)
+                dbCon.ExecuteNonQuery(cmd.GetCommand_StockByLocation_UpdateIncrementStock(Location, Item, Attributes, Quantity, Amount), True)
             End If
         End If
 
         Dim Debit As Double = If(Quantity > 0, Amount, 0)
         Dim Credit As Double = If(Quantity < 0, -Amount, 0)
-        g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
-        g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Debitor, g_SelectedCompanyCode, Debit, Credit, d_cmd)
-        g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, d_cmd)
-        InsertJournalEntry(TransactionID, CStandardDate(dtpDate.Value), SourceName, BillID, Account, -1, Item, Math.Abs(Quantity), -1, -1, -1, -1, "Bill of Material # " & BillID, Debit, Credit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, d_cmd, Attributes)
+        g_AccountOpeningBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, dbCon)
+        g_DebitOrCreditAmount = DebitOrCreditAccount(Account, AccountTypes.Debitor, g_SelectedCompanyCode, Debit, Credit, dbCon)
+        g_AccountClosingBalance = GetAccountClosingBalance(Account, g_SelectedCompanyCode, dbCon)
+        InsertJournalEntry(TransactionID, CStandardDate(dtpDate.Value), SourceName, BillID, Account, -1, Item, Math.Abs(Quantity), -1, -1, -1, -1, "Bill of Material # " & BillID, Debit, Credit, g_AccountOpeningBalance, g_AccountClosingBalance, g_SelectedCompanyCode, dbCon, Attributes)
     End Sub
 
     ''' <summary>
     ''' The product's rows with these attributes in a stock table; Criteria may add the bill's location.
     ''' </summary>
-    Function StockRows(ByRef d_cmd As DBConn, ByVal Table As String, ByVal Item As String, ByVal Attributes As String, ByVal Criteria As String) As Integer
-        d_cmd.AddParameter("@Code", CLng(Item))
-        d_cmd.AddParameter("@Attributes", Attributes)
-        d_cmd.AddParameter("@Location", CLng(lkpLocation.EditValue))
-        StockRows = d_cmd.ExecuteScalar("Select Count(*) From " & Table & " Where ProductCode = @Code And Attributes = @Attributes" & Criteria)
-        d_cmd.ClearParameters()
+    Function StockRows(ByRef dbCon As DBConn, ByVal Table As String, ByVal Item As String, ByVal Attributes As String, ByVal Criteria As String) As Integer
+        dbCon.AddParameter("@Code", CLng(Item))
+        dbCon.AddParameter("@Attributes", Attributes)
+        dbCon.AddParameter("@Location", CLng(lkpLocation.EditValue))
+        StockRows = dbCon.ExecuteScalar("Select Count(*) From " & Table & " Where ProductCode = @Code And Attributes = @Attributes" & Criteria)
+        dbCon.ClearParameters()
     End Function
 
     Sub ResetControls()
