@@ -70,10 +70,10 @@ Partial Public Class PurchaseBill
         If e.Button.Caption = "Refresh" Then
             PopulateSuppliers()
         ElseIf e.Button.Caption = "Add" Then
-            Dim ao As New SuppliersManager
+            Dim suppliersForm As New SuppliersManager
             ' The list is reloaded after the dialog closes whatever its result, so a newly added
             ' supplier shows up at once.
-            ao.ShowDialog()
+            suppliersForm.ShowDialog()
             PopulateSuppliers()
         End If
     End Sub

@@ -72,8 +72,8 @@ Public Class PurchaseOrder
         If e.Button.Caption = "Refresh" Then
             PopulateSuppliers()
         ElseIf e.Button.Caption = "Add" Then
-            Dim ao As New SuppliersManager
-            ao.ShowDialog()
+            Dim suppliersForm As New SuppliersManager
+            suppliersForm.ShowDialog()
             PopulateSuppliers()
         End If
     End Sub
