@@ -241,8 +241,9 @@ Public Class UserDefinedFields
     Public Function AdjustText(ByVal text As String) As String
         ' Order matters here. The " , ListBox10" replace must run before "ListBox1", or "ListBox1"
         ' would match inside "ListBox10" and leave a stray "0". "ListBox1" has no leading
-        ' separator because the first list's value always starts the string. For example, "Red ,
-        ' ListBox2 , ... , ListBox10" becomes "Red".
+        ' separator because the first list's value always starts the string, so it goes with the
+        ' separator after it. For example, "Red , ListBox2 , ... , ListBox10" becomes "Red", and
+        ' "ListBox1 , Red" becomes "Red".
         Return text.Replace(" , ListBox10", "").Replace(" , ListBox2", "").Replace(" , ListBox3", "").Replace(" , ListBox4", "").Replace(" , ListBox5", "").Replace(" , ListBox6", "").Replace(" , ListBox7", "").Replace(" , ListBox8", "").Replace(" , ListBox9", "").Replace("ListBox1 , ", "").Replace("ListBox1", "")
     End Function
 
