@@ -22,8 +22,8 @@ Partial Module mdlGeneral
             Dim UserName As String = GetUserNameForStaffID(DBKeyValue)
             If GetVerticalGridColumnValue(VGridControlDetails, "UserName") IsNot DBNull.Value AndAlso GetVerticalGridColumnValue(VGridControlDetails, "UserName") <> String.Empty Then
                 If UserName = String.Empty And GetLoginsCount() >= AllowedNumberOfLogins Then XtraMessageBox.Show("Maximum of " & AllowedNumberOfLogins & " logins can be created.", "", MessageBoxButtons.OK, MessageBoxIcon.Information) : Return False
+                If UserNameExists(GetVerticalGridColumnValue(VGridControlDetails, "UserName"), DBKeyValue) = True Then XtraMessageBox.Show("This UserName is already assigned to another staff member. Please choose some other.", "", MessageBoxButtons.OK, MessageBoxIcon.Information) : Return False
             End If
-            If GetVerticalGridColumnValue(VGridControlDetails, "UserName") IsNot DBNull.Value AndAlso GetVerticalGridColumnValue(VGridControlDetails, "UserName") <> String.Empty AndAlso UserNameExists(GetVerticalGridColumnValue(VGridControlDetails, "UserName"), DBKeyValue) = True Then XtraMessageBox.Show("This UserName is already assigned to another staff member. Please choose some other.", "", MessageBoxButtons.OK, MessageBoxIcon.Information) : Return False
         End If
 
         Dim strSql As String = "Insert Into " & DBTableName & "("
