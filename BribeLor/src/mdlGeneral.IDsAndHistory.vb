@@ -421,10 +421,9 @@ Partial Module mdlGeneral
     ''' second. "000012345" &amp; "987654321" gives "00001234598".
     ''' </summary>
     Public Function GetRandomBarcode() As String
-        Dim Generator As System.Random = BarcodeGenerator
-        Dim rs As String = Generator.Next(1, 1000000000).ToString("D9")
+        Dim rs As String = BarcodeGenerator.Next(1, 1000000000).ToString("D9")
         GetRandomBarcode = rs
-        rs = Generator.Next(1, 1000000000).ToString("D9")
+        rs = BarcodeGenerator.Next(1, 1000000000).ToString("D9")
         GetRandomBarcode = GetRandomBarcode & rs
         GetRandomBarcode = Left(GetRandomBarcode, 11)
         Return GetRandomBarcode
