@@ -125,11 +125,9 @@ Partial Module mdlGeneral
                 CategoryRow.Name = Enty.Category
                 Grid.Rows.Add(CategoryRow)
             Else
-                For Each ExistingRow As DevExpress.XtraVerticalGrid.Rows.BaseRow In Grid.Rows
-                    If TypeOf ExistingRow Is DevExpress.XtraVerticalGrid.Rows.CategoryRow AndAlso ExistingRow.Name = Enty.Category Then
-                        CategoryRow = CType(ExistingRow, DevExpress.XtraVerticalGrid.Rows.CategoryRow)
-                        Exit For
-                    End If
+                ' Top-level rows are all categories here, as VerticalGridRowExists takes them.
+                For Each ExistingRow As DevExpress.XtraVerticalGrid.Rows.CategoryRow In Grid.Rows
+                    If ExistingRow.Name = Enty.Category Then CategoryRow = ExistingRow : Exit For
                 Next
             End If
 
