@@ -156,7 +156,6 @@ Partial Module mdlGeneral
             ' beforehand and close it afterwards.
             Return dbCon.ExecuteScalar("Select Expires from ProductsManager Where Code='" & Replace(ProductCode, "'", "''") & "'")
         Catch ex As Exception
-            MsgBox(ex.Message)
             Throw
         Finally
 
