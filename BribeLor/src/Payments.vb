@@ -194,7 +194,7 @@ Public Class Payments
             .Item("PaymentMethod") = If(cmbMethod.SelectedIndex >= 0, cmbMethod.SelectedItem, "")
             .Item("ChequeNo") = ""
             .Item("ChequeDate") = dtpDate.Value
-            .Item("PDC") = dtpDate.Value.Date > Today.Date
+            .Item("PDC") = dtpDate.Value.Date > Today.Date AndAlso cmbMethod.SelectedItem = "Cheque"
             .Item("CreditOrDebitCardNo") = ""
             .Item("CreditOrDebitCardType") = ""
             .Item("CardExpiryDate") = New DateTime(Today.Year, Today.Month, 1)

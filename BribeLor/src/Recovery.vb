@@ -312,9 +312,9 @@ Public Class Recovery
 
         DSPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("ChequeNo") = ""
         ' ChequeDate and PDC follow the picker only when this handler runs, so changing the date
-        ' alone leaves them unchanged. PDC is True when the date is after today.
+        ' alone leaves them unchanged. PDC is True for a cheque dated after today.
         DSPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("ChequeDate") = dtpDate.Value
-        If dtpDate.Value.Date > Today.Date Then
+        If dtpDate.Value.Date > Today.Date AndAlso cmbMethod.SelectedItem = "Cheque" Then
             DSPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("PDC") = True
         Else
             DSPaymentMethodDetail.Tables("MethodDetail").Rows(0).Item("PDC") = False

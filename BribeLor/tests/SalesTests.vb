@@ -273,8 +273,13 @@ Public Class SalesTests
         Pick(frm.lkpCustomers, customer)
         Assert.Equal("600.00", frm.txtBalance.Text)
         frm.txtAmount.Text = "250"
+        ' Cash taken on a later date is no post-dated cheque: it goes to the chosen account.
+        frm.dtpDate.Value = Today.AddDays(1)
+        frm.cmbMethod.SelectedItem = "Cheque"
+        frm.cmbMethod.SelectedItem = "Cash"
         Click(frm.btnSave)
         Assert.Equal(350.0, CDbl(frm.txtBalance.Text))
+        Assert.Equal(250.0, CDbl(Scalar("Select DebitAmount From Journal Where AccountCode='001-001'")))
         frm.Close()
 
         Assert.Equal(350.0, CDbl(Scalar("Select Balance From Customers Where Code=" & customer)))

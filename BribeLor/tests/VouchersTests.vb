@@ -105,6 +105,10 @@ Public Class VouchersTests
         Dim refund = Open(Of CustomerPayments)(main, "Sales", "Customer Payment")
         Pick(refund.lkpContacts, customer)
         refund.txtAmount.Text = "15"
+        ' Cash paid on a later date is no post-dated cheque.
+        refund.dtpDate.Value = Today.AddDays(1)
+        refund.cmbMethod.SelectedItem = "Cheque"
+        refund.cmbMethod.SelectedItem = "Cash"
         Click(refund.btnSave)
         Assert.Equal("001-001 0 15, " & receivable & " 15 0", JournalLines(Sources.Customer_Payment_Voucher))
         Assert.Equal(15.0, CDbl(Scalar("Select Balance From Customers Where Code=" & customer)))
