@@ -71,8 +71,8 @@ Public Class SetOpeningBalances
     End Sub
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
 
-        ' The totals are compared as displayed text, not as numbers.
-        If txtLiabilititesAndEquity.Text <> txtTotalAssets.Text Then
+        ' The totals are compared in cents, so sums that differ only by floating-point error match.
+        If Math.Round(CDbl(txtLiabilititesAndEquity.Text), 2) <> Math.Round(CDbl(txtTotalAssets.Text), 2) Then
             ShowMessageToast(Me, "Changes can not be Saved as Total Assets are not equal to Sum of Liabilities and Equity", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
             Exit Sub
         End If
@@ -80,8 +80,9 @@ Public Class SetOpeningBalances
         Dim OpeningBalance As String, AccCode As String
         For RowHandle As Integer = 0 To GridView1.RowCount - 1
             OpeningBalance = GridView1.GetRowCellValue(RowHandle, "OpeningBalance")
-            ' Rows whose opening balance reads "0" are not written.
-            If OpeningBalance <> "0" Then
+            ' Rows whose opening balance reads "0" are not written, unless a stored opening balance
+            ' is being cleared.
+            If OpeningBalance <> "0" OrElse dsAccounts.Tables("Accounts").Rows.Find(GridView1.GetRowCellValue(RowHandle, "AccountCode"))("OpeningBalance") <> 0 Then
                 AccCode = GridView1.GetRowCellValue(RowHandle, "AccountCode")
                 Update_OpeningBalances(AccCode, OpeningBalance, g_SelectedCompanyCode)
             End If

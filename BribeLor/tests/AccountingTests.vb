@@ -161,6 +161,17 @@ Public Class AccountingTests
         Assert.Equal(5000.0, CDbl(view.GetRowCellValue(RowOf(view, "Account", "001-001"), "BeginningBalance")))
         Assert.Equal(5000.0, CDbl(view.GetRowCellValue(RowOf(view, "Account", "003-001"), "EndingBalance")))
         tb.Close()
+
+        ' A saved opening balance set back to zero is cleared; totals equal in cents (0.3 against
+        ' 100.1 - 99.8) are saved.
+        frm = Shown(New SetOpeningBalances)
+        For Each line In {"001-001 0.3", "003-001 0", "002-001 100.1", "003-002 99.8"}
+            Dim parts = line.Split(" "c)
+            TypeIntoCell(frm.GridControl1, RowOf(frm.GridView1, "AccountCode", parts(0)), "OpeningBalance", parts(1))
+        Next
+        Click(frm.btnSave)
+        Assert.Equal({"001-001 0.3", "002-001 100.1", "003-002 99.8"}, Table("Select AccountCode, OpeningBalance From ChartOfAccounts Where OpeningBalance<>0 Order By AccountCode").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & CDbl(r(1))).ToArray())
+        frm.Close()
     End Sub
 
     ' A post-dated cheque (PaymentMethodDetail ID 1, amount 700) to or from party 1: a payment to
