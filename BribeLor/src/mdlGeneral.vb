@@ -367,8 +367,8 @@ Partial Module mdlGeneral
         dbCon = Nothing
         ExecuteNonQuery(Query, dbCon)
 
-        ' This step and the ProductsManager steps have no CompanyCode filter, so matching
-        ' references are cleared in every company.
+        ' BankAccounts has no CompanyCode column, so matching references are cleared in every
+        ' company.
         Query = "Update BankAccounts Set LedgerAccountCode='' Where LedgerAccountCode='" & QuoteSqlText(AccountCode) & "'"
         dbCon = Nothing
         ExecuteNonQuery(Query, dbCon)
@@ -379,15 +379,15 @@ Partial Module mdlGeneral
         dbCon = Nothing
         ExecuteNonQuery(Query, dbCon)
 
-        Query = "Update ProductsManager Set InventoryAccountCode='' Where InventoryAccountCode='" & QuoteSqlText(AccountCode) & "'"
+        Query = "Update ProductsManager Set InventoryAccountCode='' Where CompanyCode='" & CompanyCode.ToString() & "' And InventoryAccountCode='" & QuoteSqlText(AccountCode) & "'"
         dbCon = Nothing
         ExecuteNonQuery(Query, dbCon)
 
-        Query = "Update ProductsManager Set COGSAccountCode='' Where COGSAccountCode='" & QuoteSqlText(AccountCode) & "'"
+        Query = "Update ProductsManager Set COGSAccountCode='' Where CompanyCode='" & CompanyCode.ToString() & "' And COGSAccountCode='" & QuoteSqlText(AccountCode) & "'"
         dbCon = Nothing
         ExecuteNonQuery(Query, dbCon)
 
-        Query = "Update ProductsManager Set IncomeAccountCode='' Where IncomeAccountCode='" & QuoteSqlText(AccountCode) & "'"
+        Query = "Update ProductsManager Set IncomeAccountCode='' Where CompanyCode='" & CompanyCode.ToString() & "' And IncomeAccountCode='" & QuoteSqlText(AccountCode) & "'"
         dbCon = Nothing
         ExecuteNonQuery(Query, dbCon)
 

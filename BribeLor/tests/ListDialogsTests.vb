@@ -135,9 +135,12 @@ Public Class ListDialogsTests
         Pick(frm, "002-004")
         Assert.Empty(CloseDialogs(Sub() frm.btnDelete.PerformClick(), DialogResult.Yes))
         Assert.Equal(1, Scalar("Select Count(*) From ChartOfAccounts Where CompanyCode=1 And AccountCode='002-004'"))
+        ' Another company's product on the same code keeps its account.
+        Execute("Insert Into ProductsManager(Code, Name, CompanyCode, IncomeAccountCode) Values(9, 'Tea', 2, '002-005-001')")
         Pick(frm, "002-005-001")
         Assert.Single(CloseDialogs(Sub() frm.btnDelete.PerformClick(), DialogResult.Yes))
         Assert.Equal(0, Scalar("Select Count(*) From ChartOfAccounts Where AccountCode='002-005-001'"))
+        Assert.Equal("002-005-001", Scalar("Select IncomeAccountCode From ProductsManager Where Code=9"))
     End Sub
 
     <Fact>
