@@ -55,6 +55,7 @@ Partial Class SalesRegister
         Me.ColumnHeader6 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader9 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader13 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
+        Me.txtSaleOrderAmount = New System.Windows.Forms.TextBox()
         Me.tpClosedBills = New System.Windows.Forms.TabPage()
         Me.lvClosedBills = New System.Windows.Forms.ListView()
         Me.ColumnHeader15 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
@@ -360,6 +361,7 @@ Partial Class SalesRegister
         '
         'tpSalesOrder
         '
+        Me.tpSalesOrder.Controls.Add(Me.txtSaleOrderAmount)
         Me.tpSalesOrder.Controls.Add(Me.lvSaleOrder)
         Me.tpSalesOrder.Location = New System.Drawing.Point(4, 22)
         Me.tpSalesOrder.Name = "tpSalesOrder"
@@ -405,6 +407,17 @@ Partial Class SalesRegister
         Me.ColumnHeader13.Text = "Amount        "
         Me.ColumnHeader13.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.ColumnHeader13.Width = 100
+        '
+        'txtSaleOrderAmount
+        '
+        Me.txtSaleOrderAmount.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtSaleOrderAmount.Location = New System.Drawing.Point(604, 332)
+        Me.txtSaleOrderAmount.Name = "txtSaleOrderAmount"
+        Me.txtSaleOrderAmount.ReadOnly = True
+        Me.txtSaleOrderAmount.Size = New System.Drawing.Size(104, 21)
+        Me.txtSaleOrderAmount.TabIndex = 3
+        Me.txtSaleOrderAmount.TabStop = False
+        Me.txtSaleOrderAmount.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'tpClosedBills
         '
@@ -709,6 +722,7 @@ Partial Class SalesRegister
         Me.tpReturns.ResumeLayout(False)
         Me.tpReturns.PerformLayout()
         Me.tpSalesOrder.ResumeLayout(False)
+        Me.tpSalesOrder.PerformLayout()
         Me.tpClosedBills.ResumeLayout(False)
         Me.tpClosedBills.PerformLayout()
         Me.tpSalesReturn.ResumeLayout(False)
@@ -780,6 +794,7 @@ Partial Class SalesRegister
     Friend WithEvents lkpCustomers As DevExpress.XtraEditors.SearchLookUpEdit
     Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
     Friend WithEvents tpSalesOrder As System.Windows.Forms.TabPage
+    Friend WithEvents txtSaleOrderAmount As System.Windows.Forms.TextBox
     Friend WithEvents lvSaleOrder As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader

@@ -112,8 +112,8 @@ Public Class SalesRegister
                 SRDueAmount = dsSalesRegister.Tables("SRs").Compute("Sum(DueAmount)", "")
             Catch ex As Exception
             End Try
-            txtSRAmount.Text = SRAmount.ToString("N2")
-            txtSRDueAmount.Text = SRDueAmount.ToString("N2")
+            TextBox1.Text = SRAmount.ToString("N2")
+            TextBox2.Text = SRDueAmount.ToString("N2")
 
             Query = "Select Replace(convert(nvarchar(20), A.SaleDate, 106), ' ', '-')+' '+convert(nvarchar, cast(A.SaleDate as datetime), 108) As SaleDate, A.SaleID, B.Name As Customer, A.TotalAmount As TotalAmount, A.TotalAmount-A.PaidAmount As DueAmount From [Sales] A LEFT JOIN Customers B ON A.CustomerCode=B.Code"
             If txtNo.Text <> String.Empty Then
@@ -137,8 +137,6 @@ Public Class SalesRegister
                 OpenBillsDueAmount = dsSalesRegister.Tables("OpenBills").Compute("Sum(DueAmount)", "")
             Catch ex As Exception
             End Try
-            ' These writes replace the sale-return totals set above, so the two boxes show
-            ' open-invoice figures.
             txtSRAmount.Text = OpenBillsAmount.ToString("N2")
             txtSRDueAmount.Text = OpenBillsDueAmount.ToString("N2")
 
@@ -206,9 +204,7 @@ Public Class SalesRegister
                 SaleOrderAmount = dsSalesRegister.Tables("SaleOrder").Compute("Sum(TotalAmount)", "")
             Catch ex As Exception
             End Try
-            ' This replaces the sale-invoice total written above, so the box shows the sale-order
-            ' total.
-            txtClosedBillAmount.Text = SaleOrderAmount.ToString("0.00")
+            txtSaleOrderAmount.Text = SaleOrderAmount.ToString("0.00")
 
             FillListView(lvOpenBill, New DataView(dsSalesRegister.Tables("OpenBills")), Color.LightYellow, 3, 160, 0, False)
             FillListView(lvReturns, New DataView(dsSalesRegister.Tables("BillsWithDebits")), Color.LightYellow, 3, 200, 0, False)

@@ -261,6 +261,11 @@ Public Class SalesTests
         Assert.Equal("View Sale Return", past.Text)
         Assert.Equal(2.0, CDbl(past.dgvSR.Rows.Cast(Of DataGridViewRow)().Single().Cells("Quantity").Value))
         past.Close()
+
+        ' The register's Sale Returns page totals the return.
+        Dim register = Shown(New SalesRegister)
+        Assert.Equal("180.00", register.TextBox1.Text)
+        register.Close()
     End Sub
 
     <Fact>
@@ -295,6 +300,7 @@ Public Class SalesTests
         frm.dtpToDate.Value = Today
         Click(frm.btnShow)
         Assert.Equal(id.ToString(), frm.lvClosedBills.Items.Cast(Of ListViewItem)().Single().SubItems(1).Text)
+        Assert.Equal("70.00", frm.txtClosedBillAmount.Text)
         frm.dtpFromDate.Value = Today.AddDays(1)
         frm.dtpToDate.Value = Today.AddDays(2)
         Click(frm.btnShow)
