@@ -82,7 +82,7 @@ Partial Public Class NewSalePharma
             Query = "  Select D.RowID, Barcode, D.ProductCode, [Name], PackQuantity, Type, D.RetailPrice, Quantity, D.Bonus, 0 As StockOnHand, " & _
             "D.Discount as [Discount%], D.Discount*D.RetailPrice/100 as Discount, Amount AS [LineTotal], D.BatchNo, Quantity as Original_Quantity, ExpiryDate, P.Company, Att.Attributes "
             Query &= " From SalesOrderDetail D Inner Join ProductsManager P ON P.Code=D.ProductCode " & _
-            "Left Join ExpiryManager E on E.ProductCode=D.ProductCode And D.BatchNo=E.BatchNo Left Join (Select * From ItemAttributesStockDetail Where Source='" & GetSourceName(Sources.Sale_Invoice) & "') Att on Att.RowID=D.RowID " & _
+            "Left Join ExpiryManager E on E.ProductCode=D.ProductCode And D.BatchNo=E.BatchNo Left Join (Select * From ItemAttributesStockDetail Where Source='" & GetSourceName(Sources.Sale_Order) & "') Att on Att.RowID=D.RowID " & _
             "And Att.ProductCode=D.ProductCode And D.SaleID=Att.SourceID "
             Query &= " Where SaleID = " & CLng(SaleID)
             Query &= " Order By D.RowID"

@@ -213,13 +213,15 @@ Public Class SalesTests
         Assert.Equal(100.0, CDbl(Scalar("Select TotalAmount From SalesOrder Where SaleID=1")))
         Assert.Equal(30.0, Stock(salt))
 
-        ' The sale opens as a tab of the main window.
+        ' The sale opens as a tab of the main window. Sale invoice 1's attributes are not the order's.
+        Execute(BribeLor.cmd.GetCommand_ItemAttributesStockDetail_Insert(salt, 1, "Color=Red", 1, GetSourceName(Sources.Sale_Invoice)))
         Dim main = StartMain()
         Dim view = Shown(New NewSaleOrderPharma With {.bViewMode = True, .InvoiceID = 1})
         Assert.Equal(1, view.dgvNewSaleOrder.Rows.Count)
         Click(view.btnConvertToSale)
         Dim sale = main.MdiChildren.OfType(Of NewSalePharma)().Single()
         Assert.Equal(1, sale.dgvNewSale.Rows.Count)
+        Assert.Equal("", sale.dgvNewSale.Rows(0).Cells(17).Value & "")
         Assert.Equal(100.0, CDbl(sale.txtTotalAmount.Text))
         Click(sale.btnSave)
         sale.Close()
