@@ -89,10 +89,9 @@ Partial Public Class NewSaleOrderPharma
         Dim MyConn As DBConn = New DBConn
         Try
             MyConn.Open()
-            ' Unlike the screen load, the discount amount here is the percentage of the line
-            ' Amount rather than the retail price.
+            ' As on the screen load, the discount amount is the percentage of the retail price.
             Query = "  Select D.RowID, Barcode, D.ProductCode, [Name], PackQuantity, Type, D.RetailPrice, Quantity, D.Bonus, 0 As StockOnHand, " & _
-                                "D.Discount as [Discount%], D.Discount*Amount/100 as Discount, Amount AS [LineTotal], D.BatchNo, Quantity as Original_Quantity," & _
+                                "D.Discount as [Discount%], D.Discount*RetailPrice/100 as Discount, Amount AS [LineTotal], D.BatchNo, Quantity as Original_Quantity," & _
                                 " ExpiryDate, P.Company, Att.Attributes "
             Query = Query & " From SalesOrderDetail D Inner Join ProductsManager P ON P.Code=D.ProductCode " & _
                                 "Left Join ExpiryManager E on E.ProductCode=D.ProductCode And D.BatchNo=E.BatchNo" & _
