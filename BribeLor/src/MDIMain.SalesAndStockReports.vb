@@ -55,6 +55,13 @@ Partial Public Class MDIMain
             ShowMessageToast(Me, "Database Restored Successfully.", JellyEntityFormSimple.ToastPosition.ScreenCenter, JellyEntityFormSimple.ToastIcon.Information)
 
         Catch ex As Exception
+            ' A failed restore would leave BribeLor in single-user mode, so it is opened to every
+            ' connection again.
+            Try
+                oConn.ExecuteNonQuery("ALTER DATABASE [BribeLor] SET MULTI_USER")
+            Catch exReset As Exception
+
+            End Try
             MsgBox(ex.Message)
         Finally
             ' Runs even when Open failed, so the connection is never left open.
