@@ -80,10 +80,10 @@ Public Class SetOpeningBalances
         Dim OpeningBalance As String, AccCode As String
         For RowHandle As Integer = 0 To GridView1.RowCount - 1
             OpeningBalance = GridView1.GetRowCellValue(RowHandle, "OpeningBalance")
+            AccCode = GridView1.GetRowCellValue(RowHandle, "AccountCode")
             ' Rows whose opening balance reads "0" are not written, unless a stored opening balance
             ' is being cleared.
-            If OpeningBalance <> "0" OrElse dsAccounts.Tables("Accounts").Rows.Find(GridView1.GetRowCellValue(RowHandle, "AccountCode"))("OpeningBalance") <> 0 Then
-                AccCode = GridView1.GetRowCellValue(RowHandle, "AccountCode")
+            If OpeningBalance <> "0" OrElse dsAccounts.Tables("Accounts").Rows.Find(AccCode)("OpeningBalance") <> 0 Then
                 Update_OpeningBalances(AccCode, OpeningBalance, g_SelectedCompanyCode)
             End If
         Next
